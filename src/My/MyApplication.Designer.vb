@@ -17,12 +17,12 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.MainForm
+            Me.MainForm = Global.ExploradorFF.MainForm
         End Sub
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = Global.Ventana_Splash_Principal
+            Me.SplashScreen = Global.ExploradorFF.SplashForm
         End Sub
     End Class
 End Namespace

@@ -1,0 +1,6 @@
+''' <summary>
+''' The dialogs that cjq opens.
+''' </summary>
+Friend Enum DialogAction
+    MessageDialog
+End Enum
