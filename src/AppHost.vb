@@ -1,36 +1,37 @@
 ''' <summary>
-''' The program's own My namespace under the names its code uses.
+''' The program's own My namespace under the names its code uses. A class rather than a module,
+''' so that its Application does not hide System.Windows.Forms.Application from unqualified code.
 ''' </summary>
-Friend Module AppHost
-    Friend Function Forms() As My.MyProject.MyForms
+Friend NotInheritable Class AppHost
+    Friend Shared Function Forms() As My.MyProject.MyForms
         Return My.Forms
     End Function
 
-    Friend Function cig() As My.MyProject.MyForms
+    Friend Shared Function cig() As My.MyProject.MyForms
         Return My.Forms
     End Function
 
-    Friend Function GetForms() As My.MyProject.MyForms
+    Friend Shared Function GetForms() As My.MyProject.MyForms
         Return My.Forms
     End Function
 
-    Friend Function GetInstance() As My.MyProject.MyForms
+    Friend Shared Function GetInstance() As My.MyProject.MyForms
         Return My.Forms
     End Function
 
-    Friend Function Application() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
+    Friend Shared Function Application() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
         Return My.Application
     End Function
 
-    Friend Function cie() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
+    Friend Shared Function cie() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
         Return My.Application
     End Function
 
-    Friend Function GetApplication() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
+    Friend Shared Function GetApplication() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
         Return My.Application
     End Function
 
-    Friend Function GetComputer() As Microsoft.VisualBasic.Devices.Computer
+    Friend Shared Function GetComputer() As Microsoft.VisualBasic.Devices.Computer
         Return My.Computer
     End Function
-End Module
+End Class

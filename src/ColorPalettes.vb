@@ -24,7 +24,100 @@ Friend Module ColorPalettes
             If Not IsNothing(Me.arrColores) Then intNumerodeFilas = Me.arrColores.Length
 
         End Sub
+
+        ''' <summary>
+        ''' The colour array. Colors, cqc, getColor and BColors are other names for it.
+        ''' </summary>
+        Friend Function GetColors() As Color()
+            Return arrColores
+        End Function
+
+        Friend Function Colors() As Color()
+            Return GetColors()
+        End Function
+
+        Friend Function cqc() As Color()
+            Return GetColors()
+        End Function
+
+        Friend Function getColor() As Color()
+            Return GetColors()
+        End Function
+
+        Friend Function BColors() As Color()
+            Return GetColors()
+        End Function
+
+        ''' <summary>
+        ''' The number of colours. cqb, GetCount, ColorCount, GetColorCount, Num, GetWidth and
+        ''' GetLength are other names for it.
+        ''' </summary>
+        Friend Function Count() As Integer
+            Return intNumerodeFilas
+        End Function
+
+        Friend Function cqb() As Integer
+            Return Count()
+        End Function
+
+        Friend Function GetCount() As Integer
+            Return Count()
+        End Function
+
+        Friend Function ColorCount() As Integer
+            Return Count()
+        End Function
+
+        Friend Function GetColorCount() As Integer
+            Return Count()
+        End Function
+
+        Friend Function Num() As Integer
+            Return Count()
+        End Function
+
+        Friend Function GetWidth() As Integer
+            Return Count()
+        End Function
+
+        Friend Function GetLength() As Integer
+            Return Count()
+        End Function
+
+        ''' <summary>
+        ''' The palette's name. cqa is another name for it.
+        ''' </summary>
+        Friend Function GetName() As String
+            Return strNombre
+        End Function
+
+        Friend Function cqa() As String
+            Return GetName()
+        End Function
     End Structure
+
+    ''' <summary>
+    ''' Where a palette comes from. Standard is the palette the kind itself calls for, the same as
+    ''' ByFractal.
+    ''' </summary>
+    Friend Enum Category
+        ByFractal = 0
+        Random = 1
+        Grayscale = 2
+        Ember = 3
+        Full = 4
+        Standard = ByFractal
+    End Enum
+
+    ''' <summary>
+    ''' Which palette receives the new one: Primary the main palette, Secondary the second one,
+    ''' Both the two of them.
+    ''' </summary>
+    Friend Enum [Option]
+        Primary = 0
+        Secondary = 1
+        Both = 2
+    End Enum
 
 #End Region
 

@@ -108,6 +108,12 @@ Public Class DLGVisorFormulas
         End Select
 
     End Sub
+    ''' <summary>
+    ''' The main window's name for RefreshVisor.
+    ''' </summary>
+    Friend Sub LoadData(ByVal Tipo As GridState)
+        RefreshVisor(Tipo)
+    End Sub
     Private Sub DLGVisorFormulas_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' ResizeEnd also fires when a drag of the window ends, so each move is passed to
         ' ArrangeMdiChildren.

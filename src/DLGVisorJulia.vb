@@ -232,6 +232,13 @@ Public Class DLGVisorJulia
     End Sub
 
     ''' <summary>
+    ''' The main window's name for OnRenderEvent.
+    ''' </summary>
+    Friend Sub LoadData(ByVal Mens As GridState)
+        OnRenderEvent(Mens)
+    End Sub
+
+    ''' <summary>
     ''' Timer handler that does the actual drawing. Every Calc method calls DoEvents, so this
     ''' handler and OnRenderEvent can run again while a render is still in progress. The Detener
     ''' flag keeps the nested call from starting a second render.

@@ -209,6 +209,7 @@ Public Class FRMHibernacion
             End If
         Next
         AppHost.Application.DoEvents()
+        dialogoActividad.Close()
     End Sub
 
     ''' <summary>
@@ -506,6 +507,8 @@ Public Class FRMHibernacion
         toolt.IsBalloon = True
         toolt.BackColor = Color.FromArgb(211, 235, 249)
         toolt.SetToolTip(CHKSeleccionarTodosLosCalculos, LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671537625), LocalizationSettings._primaryCulture))
+        ' The hibernated renders are listed when the window first opens.
+        If IO.Directory.Exists(AppPaths.ReportDirectory) Then SubdescongelarCalculosExploradorFF()
     End Sub
 
     Private Sub FRMHibernacion_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd

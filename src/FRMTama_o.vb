@@ -65,6 +65,13 @@ Public Class FRMTamaño
     End Sub
 
     ''' <summary>
+    ''' The main window's name for ApplyWindowState.
+    ''' </summary>
+    Friend Sub LoadData(ByVal C As GridState)
+        ApplyWindowState(C)
+    End Sub
+
+    ''' <summary>
     ''' Only the Checked state acts here. Unchecking from the slider handlers falls through
     ''' harmlessly.
     ''' </summary>

@@ -1,8 +1,6 @@
 Partial Friend NotInheritable Class FractalForm
     Inherits Form
 
-    Friend Cells()(), GreenHits()(), BlueHits()() As Integer
-
     Private Sub RenderSupersampled2()
         Dim epa As Integer = 0
 
@@ -525,6 +523,56 @@ Partial Friend NotInheritable Class FractalForm
 
     End Sub
 
+    ''' <summary>
+    ''' Buddhabrot (invert False) and Antibuddhabrot (invert True). Each pass sends one random
+    ''' orbit per canvas column into each colour channel: red with MaxIterations steps, green with
+    ''' a tenth and blue with a hundredth of them. CurrentColumn counts the passes up to
+    ''' MaxIterations, so a cancelled render resumes on the hits gathered so far.
+    ''' </summary>
+    Private Sub RenderBuddhabrot(ByVal invert As Boolean)
+
+        Dim orbits As Integer = 0
+
+        ' A fresh start clears the three hit maps; a resume keeps them.
+        If CurrentColumn = 0 Or IsNothing(Cells) Then
+            ReDim Cells(Canvas.Width - 1), GreenHits(Canvas.Width - 1), BlueHits(Canvas.Width - 1)
+            For X As Integer = 0 To Canvas.Width - 1
+                Cells(X) = New Integer(Canvas.Height - 1) {}
+                GreenHits(X) = New Integer(Canvas.Height - 1) {}
+                BlueHits(X) = New Integer(Canvas.Height - 1) {}
+            Next
+            MaxCellHits = 0
+            MaxGreenHits = 0
+            MaxBlueHits = 0
+        End If
+
+        For i = CurrentColumn To MaxIterations - 1
+            My.Application.DoEvents()
+
+            For k As Integer = 1 To Canvas.Width
+                AccumulateOrbit(Cells, MaxIterations, MaxCellHits, orbits, invert)
+                AccumulateOrbit(GreenHits, MaxIterations \ 10, MaxGreenHits, orbits, invert)
+                AccumulateOrbit(BlueHits, MaxIterations \ 100, MaxBlueHits, orbits, invert)
+            Next
+
+            CurrentColumn = i + 1
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / MaxIterations, 2, False) + StringDecoder.GetText(-671546033)
+            Text = Join(StatusParts, StringDecoder.GetText(-671535689))
+
+            If RefreshWhileRendering Then RenderHitCounts()
+            If CancelRequested Then Exit For
+        Next
+
+        RenderHitCounts()
+
+        If CancelRequested Then
+            CancelRequested = False
+        Else
+            CurrentColumn = 0
+        End If
+
+    End Sub
+
     Friend Sub RenderHitCounts()
 
         Dim Graphic As Graphics = Graphics.FromImage(Canvas)
@@ -535,9 +583,10 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Counts at or above 255/561 of the channel's maximum saturate, e.g. a maximum of 1000
         ' gives 455 hits reaching 255.
-        K1 = 561 / MaxCellHits
-        K2 = 561 / MaxGreenHits
-        K3 = 561 / MaxBlueHits
+        ' A channel with no hits at all stays black instead of dividing by zero.
+        K1 = 561 / Math.Max(MaxCellHits, 1)
+        K2 = 561 / Math.Max(MaxGreenHits, 1)
+        K3 = 561 / Math.Max(MaxBlueHits, 1)
 
         For X = 0 To Canvas.Width - 1
             My.Application.DoEvents()

@@ -59,12 +59,6 @@ Partial Friend NotInheritable Class FractalForm
     ' Límites del dominio
 
     ' Menus de historial
-    Friend GripRight As FractalRenderer
-    Friend GripBottom As FractalRenderer
-    Friend GripLeft As FractalRenderer
-    Friend GripCenter As FractalRenderer
-    Friend GripNorth As FractalRenderer
-    Friend GripSouth As FractalRenderer
 
     ' Indica si hay que restaurar la ventana maximizada
 

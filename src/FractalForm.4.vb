@@ -241,8 +241,22 @@ Partial Friend NotInheritable Class FractalForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Releasing Ctrl or Shift ends the pan or rotation preview that HandleKeyDown shows: the
+    ''' pointer returns to normal and, while a button is still held, the canvas comes back, so the
+    ''' release goes on as a plain drag.
+    ''' </summary>
+    Private Sub HandleKeyUp(ByVal sender As Object,
+                            ByVal e As KeyEventArgs)
+
+        If e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.ShiftKey Then
+            GetPictureBox().Cursor = Cursors.Default
+            If MouseButtons <> MouseButtons.None And Not (_isInitialized) Then GetPictureBox().Image = Canvas
+        End If
+    End Sub
+
     Private Sub ApplyTitleValue(ByVal sender As Object,
-                                ByVal e As EventArgs)
+                                ByVal e As EventArgs) Handles Me.TextChanged
 
         'Comprobamos que aún no se haya destruido y sea visible
         If Not (AppHost.GetForms().GetPreviewForm().Disposing) AndAlso AppHost.GetForms().GetPreviewForm().Visible AndAlso
@@ -265,7 +279,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' set while CurrentColumn is non-zero, which means a render is unfinished.
     ''' </summary>
     Private Sub HandleFormClosing(ByVal sender As Object,
-                                  ByVal e As FormClosingEventArgs)
+                                  ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         'guardamos las dimensiones y posición de la ventana
         If e.CloseReason = CloseReason.UserClosing Then
             'el usuario cierra la aplicación
@@ -306,7 +320,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Friend Sub HandleShown(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub HandleShown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
 
         ControlBox = True
         ' When this check is true no render starts. The window is sized to the canvas and shows
@@ -359,7 +373,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RecenterView(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RecenterView(ByVal sender As Object, ByVal e As EventArgs) Handles _pictureCanvas.DoubleClick
 
         'calculamos las dimensiones y reposicionamos la ventana
         Dim pasoX As Double = (MaxReal - MinReal) / Canvas.Width
@@ -392,7 +406,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub HandleMouseDown(ByVal sender As Object,
-                                ByVal e As MouseEventArgs)
+                                ByVal e As MouseEventArgs) Handles _pictureCanvas.MouseDown
 
         ' Clears an Escape cancel left over from an earlier drag.
         _isInitialized = False
@@ -419,7 +433,7 @@ Partial Friend NotInheritable Class FractalForm
 
     End Sub
 
-    Private Sub HandleIdleTick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleIdleTick(ByVal sender As Object, ByVal e As EventArgs) Handles _pictureCanvas.MouseLeave
 
         CenterPoint = Complex.Origin()
         If GetPictureBox().Enabled Then SetDetailLevel(True)
@@ -433,7 +447,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub HandleMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _pictureCanvas.MouseUp
 
         Dim grados As Integer
         Dim refrescado As Boolean = False

@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class FractalForm
     Friend WithEvents _pictureCanvas As System.Windows.Forms.PictureBox
 
 #Region "Declaraciones"
-    Private Resources As System.Resources.ResourceManager
+    Private Resources As System.Resources.ResourceManager = LocalizationSettings.Resources
 
     'Variables principales
     Friend FixedWidth, FixedHeight As Integer 'dimensiones de la imagen del usuario
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class FractalForm
 
     Friend InitialValue, Relaxation As Complex
     Friend Momentum, Offset As Complex
-    Friend Roots() As RootLocator.Root
+    Friend Roots() As RootLocator.Root = {New RootLocator.Root(New Complex(0, 0), 0)}
     Friend Mode As RepeatChoice, Quality As ColorizeMode
     Friend Samples As Byte
     Friend Caption As String, Mask() As Boolean
@@ -106,8 +106,8 @@ Partial Friend NotInheritable Class FractalForm
     Friend MinReal, MaxReal, MinImaginary, MaxImaginary As Double
     Friend StartX, StartY, EndX As Double
     Friend EndY As Double
-    Friend GripTop As FractalRenderer, GripRight As FractalRenderer, GripBottom As FractalRenderer, GripLeft As FractalRenderer, GripCenter As FractalRenderer, _
-           GripNorth As FractalRenderer, GripSouth As FractalRenderer
+    Friend GripTop As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripRight As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripBottom As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripLeft As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripCenter As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), _
+           GripNorth As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripSouth As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30)
     Friend IsDirty As Boolean
     Friend IsMoving As Boolean
 
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class FractalForm
     Friend DragEndX, DragEndY As Integer
 
     'Pens
-    Private _gridPen, _borderPen, _selectionPen, _guidePen, _handlePen, _dashPen As Pen
+    Private _gridPen As New Pen(Color.Black), _borderPen As New Pen(Color.Black), _selectionPen As New Pen(Color.Black), _guidePen As New Pen(Color.Black), _handlePen As New Pen(Color.Black), _dashPen As New Pen(Color.Black)
 
     'Rectangles
     Private _sourceRect, _targetRect, _clipRect, _previewRect As Rectangle
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class FractalForm
     Friend MaxCellHits, MaxGreenHits, MaxBlueHits As Integer
     Friend StatusParts As String()
 
-    Friend CenterPoint As Complex
+    Friend CenterPoint As New Complex(0, 0)
     Friend Footer As Complex
 
     Friend Label As String
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class FractalForm
         Return result
     End Function
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         StatusParts = New String() {String.Empty, String.Empty, StringDecoder.GetText(-671539252) & Author}
         AddHandler _pictureCanvas.KeyDown, AddressOf HandleKeyDown
         AddHandler _pictureCanvas.KeyUp, AddressOf HandleKeyUp

@@ -470,6 +470,13 @@ Partial Class FractalForm2
     End Sub
 
     ''' <summary>
+    ''' The main window's name for ActualizarInterfaz.
+    ''' </summary>
+    Friend Sub LoadData(ByVal modo As GridState)
+        ActualizarInterfaz(modo)
+    End Sub
+
+    ''' <summary>
     ''' Only digits and control keys such as Backspace get through, so neither the
     ''' GetText(-671543668) character nor a separator can be typed here. Enter commits the value
     ''' through the LostFocus logic, then recomputes the kind and redraws.

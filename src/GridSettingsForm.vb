@@ -98,6 +98,47 @@ Partial Class GridSettingsForm
 
     End Sub
 
+    ''' <summary>
+    ''' The main window's name for ApplyGridState.
+    ''' </summary>
+    Friend Sub LoadData(ByVal Estado_Imagen As GridState)
+        ApplyGridState(Estado_Imagen)
+    End Sub
+
+    ''' <summary>
+    ''' The names under which the options window and this window reach the grid combo and the
+    ''' apply step.
+    ''' </summary>
+    Friend ReadOnly Property GridComboBox As ComboBox
+        Get
+            Return CBRejillas
+        End Get
+    End Property
+
+    Friend ReadOnly Property GridSizeComboBox As ComboBox
+        Get
+            Return CBRejillas
+        End Get
+    End Property
+
+    Friend Sub ApplyAntiAlias(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        OnApplyClick(sender, e)
+    End Sub
+
+    Friend Sub ApplyGrid(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        OnApplyClick(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' The main window's antialias item: checked while antialiasing stays on, so a new grid is
+    ''' applied at once.
+    ''' </summary>
+    Friend ReadOnly Property AutoApplyMenuItem As ToolStripMenuItem
+        Get
+            Return MainForm.GetMenuDropDown49()
+        End Get
+    End Property
+
     Private Sub Ventana_Dos_Agregar_Formato_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         MainForm.GetMenuItem47().Checked = False
@@ -119,24 +160,24 @@ Partial Class GridSettingsForm
             Case "Multiplicar por 2"
 
                 MainForm.ActiveChild.GridMode = ColorizeMode.Por_2
-                ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 2"
+                My.Forms.ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 2"
 
             Case "Multiplicar por 4"
 
                 MainForm.ActiveChild.GridMode = ColorizeMode.Por_4
-                ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 4"
+                My.Forms.ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 4"
 
             Case "Multiplicar por 8"
 
                 MainForm.ActiveChild.GridMode = ColorizeMode.Por_8
-                ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 8"
+                My.Forms.ToolsForm.GridSizeComboBox.SelectedItem = "Multiplicar por 8"
 
         End Select
 
         LocalizationSettings._showTerms = False
 
-        If ToolsForm.AutoApplyMenuItem.Checked = True Then
-            ToolsForm.ApplyGrid(Nothing, Nothing)
+        If My.Forms.ToolsForm.AutoApplyMenuItem.Checked = True Then
+            My.Forms.ToolsForm.ApplyGrid(Nothing, Nothing)
         End If
 
     End Sub

@@ -9,10 +9,10 @@ Partial Friend NotInheritable Class ImageViewerForm
         If AppHost.GetForms().GetMainForm().FractalView.Canvas.Width = 0 Or AppHost.GetForms().GetMainForm().FractalView.Canvas.Height = 0 Then Exit Sub
         ' The run starts only when the button shows the cancel text on entry, compared without
         ' regard to case; any other text leads to the Else branch.
-        If UCase(GetButton62().Text) = UCase(LocalizationSettings.Resources.GetString("CancelButtonText", LocalizationSettings._primaryCulture)) Then
+        If UCase(GetButton62().Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
             ' The button shows the go text during the run, so a call made while the loop runs
             ' takes the Else branch, which writes the cancel text back.
-            GetButton62().Text = LocalizationSettings.Resources.GetString("GoButtonText", LocalizationSettings._primaryCulture)
+            GetButton62().Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)
             CancelRequested = False
             SwitchEditing(True)
             ResetOtherTabImages(GetTabPage61())
@@ -83,10 +83,10 @@ Partial Friend NotInheritable Class ImageViewerForm
             ' the two copies built inside the loop. Otherwise the comparison there redraws on
             ' every pass or misses changes. The field set depends on UseInteriorColor and Mode2,
             ' so toggling either one also changes the text.
-            zoomratiotext = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
+            zoomratiotext = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
+                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
                 " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxIterations &
                 " - " & UCase(AppHost.GetForms().GetMainForm().ActiveFractal.Palette.GetName()) &
                 " - " & AppHost.GetForms().GetMainForm().ActiveFractal.PaletteOffset &
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                     " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ColorMap.GetName() &
                     " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Preview), String.Empty) &
                 " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ActiveTool.ToString() &
-                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString(" - ", LocalizationSettings._secondaryCulture) &
+                " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString("R", LocalizationSettings._secondaryCulture) &
                 " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Offset) &
                 " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.InitialValue) &
                 " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Relaxation) &
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                 ' lets event handlers, this one included, run while the loop is active. Leaving
                 ' calls ApplyTabState and SwitchEditing(False), the counterpart of the
                 ' SwitchEditing(True) call made before the loop.
-                If UCase(GetButton62().Text) = UCase(LocalizationSettings.Resources.GetString("CancelButtonText", LocalizationSettings._primaryCulture)) Then
+                If UCase(GetButton62().Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
                     ApplyTabState(DisplayMode.Animating)
                     SwitchEditing(False)
                     Exit Do
@@ -460,10 +460,10 @@ Partial Friend NotInheritable Class ImageViewerForm
                         End If
                     End If
                 Next
-                currentStateText = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
+                currentStateText = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
+                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
                     " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxIterations &
                     " - " & UCase(AppHost.GetForms().GetMainForm().ActiveFractal.Palette.GetName()) &
                     " - " & AppHost.GetForms().GetMainForm().ActiveFractal.PaletteOffset &
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                         " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ColorMap.GetName() &
                         " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Preview), String.Empty) &
                     " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ActiveTool.ToString() &
-                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString(" - ", LocalizationSettings._secondaryCulture) &
+                    " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString("R", LocalizationSettings._secondaryCulture) &
                     " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Offset) &
                     " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.InitialValue) &
                     " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Relaxation) &
@@ -490,10 +490,10 @@ Partial Friend NotInheritable Class ImageViewerForm
                 ' field that Render itself changes is taken in without a second redraw.
                 If zoomratiotext <> currentStateText Then
                     AppHost.GetForms().GetMainForm().ActiveFractal.Render(False, True, AppHost.GetForms().GetMainForm().GetRenderOption(), False)
-                    zoomratiotext = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
-                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString(" - ", LocalizationSettings._secondaryCulture) &
+                    zoomratiotext = " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxReal.ToString("R", LocalizationSettings._secondaryCulture) &
+                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MinImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
+                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxImaginary.ToString("R", LocalizationSettings._secondaryCulture) &
                         " - " & AppHost.GetForms().GetMainForm().ActiveFractal.MaxIterations &
                         " - " & UCase(AppHost.GetForms().GetMainForm().ActiveFractal.Palette.GetName()) &
                         " - " & AppHost.GetForms().GetMainForm().ActiveFractal.PaletteOffset &
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                             " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ColorMap.GetName() &
                             " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Preview), String.Empty) &
                         " - " & AppHost.GetForms().GetMainForm().ActiveFractal.ActiveTool.ToString() &
-                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString(" - ", LocalizationSettings._secondaryCulture) &
+                        " - " & AppHost.GetForms().GetMainForm().ActiveFractal.Exponent.ToString("R", LocalizationSettings._secondaryCulture) &
                         " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Offset) &
                         " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.InitialValue) &
                         " - " & RootLocator.FormatComplex(AppHost.GetForms().GetMainForm().ActiveFractal.Relaxation) &
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class ImageViewerForm
             CancelRequested = True
             GetListView63().Enabled = False
             GetButton62().Enabled = False
-            GetButton62().Text = LocalizationSettings.Resources.GetString("CancelButtonText", LocalizationSettings._primaryCulture)
+            GetButton62().Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)
         End If
     End Sub
 End Class

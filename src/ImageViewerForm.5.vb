@@ -102,12 +102,12 @@ Partial Friend NotInheritable Class ImageViewerForm
             CancelRequested = False
             SwitchEditing(True)
             ResetOtherTabImages(GetTabGeneral())
-            ApplyTabState(DisplayMode.Palette)
+            ApplyTabState(DisplayMode.ColorCycle)
 
             Do
                 Application.DoEvents()
                 If UCase(Me.GetButton75().Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
-                    ApplyTabState(DisplayMode.Palette)
+                    ApplyTabState(DisplayMode.ColorCycle)
                     SwitchEditing(False)
                     Exit Do
                 End If

@@ -173,8 +173,8 @@ Partial Friend NotInheritable Class ImageViewerForm
 		ElseIf GetHScrollBar34().Value < 0 And GetHScrollBar34().Value >= GetHScrollBar34().Minimum Then
 			GetLabel31().Text = StringDecoder.GetText(-671514872) & IIf(CInt(GetHScrollBar34().Value / _increment) - GetHScrollBar34().Value / _increment = 0, CInt(Math.Abs(GetHScrollBar34().Value / _increment)), LocalizationSettings.Redondear(Math.Abs(GetHScrollBar34().Value / _increment), GetTrackBar4().Maximum, False))
 		End If
-		' The seventh, ninth and tenth sliders all enable GetButton38.
-		GetButton38().Enabled = True
+		' The seventh and eighth sliders share GetButton32, the ninth and tenth GetButton38.
+		GetButton32().Enabled = True
 	End Sub
 
 	''' <summary>Actualiza la etiqueta del octavo deslizador</summary>

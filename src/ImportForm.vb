@@ -10,6 +10,15 @@ Partial Class ImportForm
     End Sub
 
     ''' <summary>
+    ''' The open dialog of the parameter packages (PresetsForm.OpenPresetDialog).
+    ''' </summary>
+    Friend ReadOnly Property OpenPresetDialog As OpenFileDialog
+        Get
+            Return OFDImportarParametros
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Unpacks one package into a new folder under the icon directory. It queues the package's
     ''' images and at most one icon, deletes the folder, and returns the first line of the
     ''' parameters file, or an empty string when there is none.

@@ -20,6 +20,47 @@ Friend Module KindTextConverter
         Tenth = 9
         Eleventh = 10
         Twelfth = 11
+        ' Other names the callers use for the same twelve values.
+        None = First
+        Ninguno = First
+        Ninguna = First
+        CAF_SIN_SUAVIZADO = First
+        Horizontal = Second
+        CAF_COEFICIENTE_LUMINANCIA_X = Second
+        AUXR = Second
+        Vertical = Third
+        CAF_COEFICIENTE_LUMINANCIA_Y = Third
+        TOURR = Third
+        Cruz = Fourth
+        CAF_COEFICIENTE_LUMINANCIA_XY = Fourth
+        IDX = Fourth
+        Diagonal = Fifth
+        CAF_COEFICIENTE_LUMINANCIA_XMY = Fifth
+        ELR = Fifth
+        Antidiagonal = Sixth
+        CAF_COEFICIENTE_LUMINANCIA_XPY = Sixth
+        XBASR = Sixth
+        DobleDiagonal = Seventh
+        CAF_COEFICIENTE_LUMINANCIA_XZmY = Seventh
+        YBASR = Seventh
+        Cuadrado = Eighth
+        CAF_MAXIMO = Eighth
+        AUXP = Eighth
+        Circulo = Ninth
+        CAF_MODULO_1 = Ninth
+        BRP = Ninth
+        MarcoCuadrado = Tenth
+        CAF_MAXIMO_LIMITADO_1 = Tenth
+        AUXP_P = Tenth
+        MarcoCirculo = Eleventh
+        CAF_MODULO_LIMITADO_1 = Eleventh
+        BRP_P = Eleventh
+        Imagen = Twelfth
+        Image = Twelfth
+        Picture = Twelfth
+        Personalizada = Twelfth
+        IDXP_P_Customized = Twelfth
+        CAF_FONDO_SAMPLE = Twelfth
     End Enum
 
     ''' <summary>

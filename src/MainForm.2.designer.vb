@@ -5,9 +5,7 @@ Partial Friend NotInheritable Class MainForm
 	Friend WithEvents _cascadeItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _tileHorizontalItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _saveImageChangesItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator4 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _exitItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator5 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _newTypeItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _fileMenu As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _loadPointItem As System.Windows.Forms.ToolStripMenuItem
@@ -30,17 +28,11 @@ Partial Friend NotInheritable Class MainForm
 	Friend WithEvents _closeAllItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _copyCanvasItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _viewEditItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator3 As System.Windows.Forms.ToolStripSeparator
-	Friend WithEvents _separator1 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _deletePaletteItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator2 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _saveImageItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator6 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _undoItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _redoItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator7 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _minimizeAllItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator9 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _restoreAllItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _recoverPointItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _antialiasFilterMenu As System.Windows.Forms.ToolStripMenuItem
@@ -53,23 +45,18 @@ Partial Friend NotInheritable Class MainForm
 	Friend WithEvents _pauseCalculationItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _recalculateItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _adjustAspectRatioItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator10 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _openImagesItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _helpMenu As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _webTutorialItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _importColorPalettesItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _aboutItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator8 As System.Windows.Forms.ToolStripSeparator
-	Friend WithEvents _separator11 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _viewNavigationItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _exportParametersItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _importParametersItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _separator12 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _pdfTutorialItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _newItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _separator13 As System.Windows.Forms.ToolStripSeparator
 	Friend WithEvents _resumeCalculationItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _viewHibernationItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents _mandelbrotTypeItem As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents _newMandelbrotItem As System.Windows.Forms.ToolStripMenuItem
 End Class

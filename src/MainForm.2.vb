@@ -45,4 +45,242 @@ Partial Friend NotInheritable Class MainForm
         End If
         MyBase.Dispose(disposing)
     End Sub
+
+    ' The designer's menu items under the names the rest of the program reaches them by.
+    Friend Function GetMainMenu() As MenuStrip
+        Return mainMenu
+    End Function
+    Friend Function GetMenuDropDown1() As ToolStripMenuItem
+        Return menuDropDown1
+    End Function
+    Friend Function GetMenuDropDown20() As ToolStripMenuItem
+        Return menuDropDown20
+    End Function
+    Friend Function GetMenuDropDown22() As ToolStripMenuItem
+        Return menuDropDown22
+    End Function
+    Friend Function GetMenuDropDown43() As ToolStripMenuItem
+        Return menuDropDown43
+    End Function
+    Friend Function GetMenuDropDown49() As ToolStripMenuItem
+        Return menuDropDown49
+    End Function
+    Friend Function GetCheckMenuItem4() As ToolStripMenuItem
+        Return checkMenuItem4
+    End Function
+    Friend Function GetCheckMenuItem21() As ToolStripMenuItem
+        Return checkMenuItem21
+    End Function
+    Friend Function GetNonaryMenuItem() As ToolStripMenuItem
+        Return nonaryMenuItem
+    End Function
+    Friend Function GetDenaryMenuItem() As ToolStripMenuItem
+        Return denaryMenuItem
+    End Function
+    Friend Function GetUndenaryMenuItem() As ToolStripMenuItem
+        Return undenaryMenuItem
+    End Function
+    Friend Function GetDuodenaryMenuItem() As ToolStripMenuItem
+        Return duodenaryMenuItem
+    End Function
+    Friend Function GetMenuItem10() As ToolStripMenuItem
+        Return menuItem10
+    End Function
+    Friend Function GetMenuItem11() As ToolStripMenuItem
+        Return menuItem11
+    End Function
+    Friend Function GetMenuItem15() As ToolStripMenuItem
+        Return menuItem15
+    End Function
+    Friend Function GetMenuItem18() As ToolStripMenuItem
+        Return menuItem18
+    End Function
+    Friend Function GetMenuItem19() As ToolStripMenuItem
+        Return menuItem19
+    End Function
+    Friend Function GetMenuItem23() As ToolStripMenuItem
+        Return menuItem23
+    End Function
+    Friend Function GetMenuItem25() As ToolStripMenuItem
+        Return menuItem25
+    End Function
+    Friend Function GetMenuItem26() As ToolStripMenuItem
+        Return menuItem26
+    End Function
+    Friend Function GetMenuItem28() As ToolStripMenuItem
+        Return menuItem28
+    End Function
+    Friend Function GetMenuItem36() As ToolStripMenuItem
+        Return menuItem36
+    End Function
+    Friend Function GetMenuItem37() As ToolStripMenuItem
+        Return menuItem37
+    End Function
+    Friend Function GetMenuItem42() As ToolStripMenuItem
+        Return menuItem42
+    End Function
+    Friend Function GetMenuItem47() As ToolStripMenuItem
+        Return menuItem47
+    End Function
+    Friend Function GetMenuItem50() As ToolStripMenuItem
+        Return menuItem50
+    End Function
+    Friend Function GetMenuItem51() As ToolStripMenuItem
+        Return menuItem51
+    End Function
+    Friend Function GetMenuItem52() As ToolStripMenuItem
+        Return menuItem52
+    End Function
+    Friend Function GetMenuItem66() As ToolStripMenuItem
+        Return menuItem66
+    End Function
+    Friend Function GetMenuItem68() As ToolStripMenuItem
+        Return menuItem68
+    End Function
+    Friend Function GetMenuItem69() As ToolStripMenuItem
+        Return menuItem69
+    End Function
+    Friend Function GetMenuItem333() As ToolStripMenuItem
+        Return menuItem333
+    End Function
+    Friend Function GetMenuItem352() As ToolStripMenuItem
+        Return menuItem352
+    End Function
+    Friend Function GetMenuItem373() As ToolStripMenuItem
+        Return menuItem373
+    End Function
+    Friend Function GetMenuItem443() As ToolStripMenuItem
+        Return menuItem443
+    End Function
+    Friend Function GetMenuItem452() As ToolStripMenuItem
+        Return menuItem452
+    End Function
+    Friend Function GetMenuItem473() As ToolStripMenuItem
+        Return menuItem473
+    End Function
+    Friend Function GetMenuItem482() As ToolStripMenuItem
+        Return menuItem482
+    End Function
+    Friend Function GetMenuItem492() As ToolStripMenuItem
+        Return menuItem492
+    End Function
+    Friend Function GetMenuItem503() As ToolStripMenuItem
+        Return menuItem503
+    End Function
+    Friend Function GetMenuItem532() As ToolStripMenuItem
+        Return menuItem532
+    End Function
+    Friend Function GetMenuItem543() As ToolStripMenuItem
+        Return menuItem543
+    End Function
+    Friend Function GetMenuItem552() As ToolStripMenuItem
+        Return menuItem552
+    End Function
+    Friend Function GetMenuItem572() As ToolStripMenuItem
+        Return menuItem572
+    End Function
+    ' The View item of the browsing window the link notices open.
+    Friend Function atp() As ToolStripMenuItem
+        Return menuItem61
+    End Function
+    ' No text box of the main window takes the input focus from the animations window.
+    Friend InputTextBox As TextBox
+    ' The View item of the animations window.
+    Friend Function GetThumbnailMenuItem() As ToolStripMenuItem
+        Return menuItem16
+    End Function
+    ' The New menu's family items (Mandelbrot and Julia, Phoenix, Burning Ship, Nova), checked when
+    ' the constant of such a kind is animated.
+    Friend Function GetFirstKindItem() As ToolStripMenuItem
+        Return menuItem70
+    End Function
+    Friend Function GetSecondKindItem() As ToolStripMenuItem
+        Return menuItem4
+    End Function
+    Friend Function GetThirdKindItem() As ToolStripMenuItem
+        Return menuItem82
+    End Function
+    Friend Function GetFourthKindItem() As ToolStripMenuItem
+        Return menuItem192
+    End Function
+
+    ' Other names of ActiveChild, PreviousDocument, ChildTags, IsActiveDocumentUnchanged and
+    ' ApplyLayoutMode.
+    Friend Property aqd As FractalForm
+        Get
+            Return ActiveChild
+        End Get
+        Set(ByVal value As FractalForm)
+            ActiveChild = value
+        End Set
+    End Property
+    Friend Property ActiveView As FractalForm
+        Get
+            Return ActiveChild
+        End Get
+        Set(ByVal value As FractalForm)
+            ActiveChild = value
+        End Set
+    End Property
+    Friend ReadOnly Property FractalView As FractalForm
+        Get
+            Return ActiveChild
+        End Get
+    End Property
+    Friend ReadOnly Property Viewer As FractalForm
+        Get
+            Return ActiveChild
+        End Get
+    End Property
+    Friend ReadOnly Property PreviewState As FractalForm
+        Get
+            Return ActiveChild
+        End Get
+    End Property
+    Friend Property aqe As FractalForm
+        Get
+            Return PreviousDocument
+        End Get
+        Set(ByVal value As FractalForm)
+            PreviousDocument = value
+        End Set
+    End Property
+    Friend Property EditingView As FractalForm
+        Get
+            Return PreviousDocument
+        End Get
+        Set(ByVal value As FractalForm)
+            PreviousDocument = value
+        End Set
+    End Property
+    Friend ReadOnly Property ActiveFractal As FractalForm
+        Get
+            Return PreviousDocument
+        End Get
+    End Property
+    Friend ReadOnly Property Fractal As FractalForm
+        Get
+            Return PreviousDocument
+        End Get
+    End Property
+    Friend Property aqf As String()()
+        Get
+            Return ChildTags
+        End Get
+        Set(ByVal value As String()())
+            ChildTags = value
+        End Set
+    End Property
+    Friend Function bai() As Boolean
+        Return IsActiveDocumentUnchanged()
+    End Function
+    Friend Function UseSmoothing() As Boolean
+        Return IsActiveDocumentUnchanged()
+    End Function
+    Friend Function GetRenderOption() As Boolean
+        Return IsActiveDocumentUnchanged()
+    End Function
+    Friend Sub aqx(ByVal e As LoadLevel)
+        ApplyLayoutMode(e)
+    End Sub
 End Class

@@ -437,4 +437,533 @@ Partial Friend NotInheritable Class MainForm
 
 #End Region
 
+#Region "Carga y menús"
+
+    Private _childNumber As Integer
+
+    Private Sub OnMainFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        Dim splash As SplashForm = My.Forms.SplashForm
+        splash.ProgressValue = 10
+        ' The MDI client the designer's IsMdiContainer created; files dropped on the window land on it.
+        For Each control As Control In Controls
+            If TypeOf control Is MdiClient Then _mdiClient = CType(control, MdiClient)
+        Next
+        AllowDrop = True
+        _mdiClient.AllowDrop = True
+        AddHandler DragEnter, AddressOf OnFormDragEnter
+        AddHandler DragDrop, AddressOf OnFormDragDrop
+        AddHandler _mdiClient.DragEnter, AddressOf OnFormDragEnter
+        AddHandler _mdiClient.DragDrop, AddressOf OnFormDragDrop
+        WireMenus()
+        splash.ProgressValue = 20
+        FillSizeMenu(menuItem543, SquareSizes)
+        FillSizeMenu(menuItem473, Sizes4x3)
+        FillSizeMenu(menuItem482, Sizes3x2)
+        FillSizeMenu(menuItem532, Sizes16x10)
+        FillSizeMenu(menuItem492, Sizes16x9)
+        FillPaletteMenu()
+        FillPatternMenu()
+        RefreshPointMenus()
+        splash.ProgressValue = 30
+        ' The first window is the FractalForm ActiveChild starts with.
+        NewFractal(FractalKind.MANDELBROT2, ActiveChild)
+        ' A file named on the command line is taken as if it had been dropped on the window.
+        If Trim(_commandLine) <> String.Empty Then
+            OnFormDragDrop(Me, New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Trim(Replace(_commandLine, Chr(34), String.Empty))}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        End If
+        splash.ProgressValue = 100
+    End Sub
+
+    Private Sub WireMenus()
+        ' Menu drop-downs refresh their items as they open.
+        AddHandler menuDropDown9.DropDownOpening, AddressOf UpdateTitle
+        AddHandler menuDropDown43.DropDownOpening, AddressOf UpdateFileMenuState
+        AddHandler menuDropDown48.DropDownOpening, AddressOf UpdateViewMenuState
+        AddHandler menuItem312.DropDownOpening, AddressOf SyncCheckState
+        AddHandler menuDropDown13.DropDownOpening, AddressOf UpdateZoomMenuState
+        AddHandler menuDropDown20.DropDownOpening, AddressOf InvokeNewDocument
+        AddHandler menuItem572.DropDownOpening, AddressOf InvokeOpenDocument
+        AddHandler menuDropDown17.DropDownOpening, AddressOf UpdateCaptionMenuState
+        AddHandler menuDropDown22.DropDownOpening, AddressOf ShowHelp
+        AddHandler menuDropDown14.DropDownOpening, AddressOf ShowOptions
+        AddHandler menuDropDown1.DropDownOpening, AddressOf RefreshWindowMenu
+        ' File menu: the New tree, one item per kind.
+        Dim kinds As New Dictionary(Of ToolStripMenuItem, FractalKind) From {
+            {menuItem71, FractalKind.MANDELBROT2}, {menuItem22, FractalKind.MANDELBROTI}, {menuItem33, FractalKind.JULIA2}, {menuItem322, FractalKind.JULIAI},
+            {menuItem5, FractalKind.PHOENIXM}, {menuItem64, FractalKind.PHOENIXMI}, {menuItem7, FractalKind.PHOENIXJ}, {menuItem332, FractalKind.PHOENIXJI}, {menuItem513, FractalKind.PHOENIXJ}, {menuItem523, FractalKind.PHOENIXJI},
+            {menuItem9, FractalKind.BURNINGSHIPM}, {menuItem102, FractalKind.BURNINGSHIPMI}, {menuItem112, FractalKind.BURNINGSHIPJ}, {menuItem342, FractalKind.BURNINGSHIPJI},
+            {menuItem13, FractalKind.NEWTON}, {menuItem35, FractalKind.NEWTONI}, {menuItem14, FractalKind.HALLEY}, {menuItem362, FractalKind.HALLEYI}, {menuItem152, FractalKind.SECANTE}, {menuItem372, FractalKind.SECANTEI},
+            {menuItem162, FractalKind.HOUSEHOLDER}, {menuItem38, FractalKind.HOUSEHOLDERI}, {menuItem17, FractalKind.SCHRODER}, {menuItem392, FractalKind.SCHRODERI}, {menuItem182, FractalKind.STEFFENSEN}, {menuItem40, FractalKind.STEFFENSENI},
+            {menuItem20, FractalKind.NOVAMN}, {menuItem21, FractalKind.NOVAMNI}, {menuItem222, FractalKind.NOVAJN}, {menuItem412, FractalKind.NOVAJNI},
+            {menuItem232, FractalKind.NOVAMH}, {menuItem242, FractalKind.NOVAMHI}, {menuItem252, FractalKind.NOVAJH}, {menuItem422, FractalKind.NOVAJHI},
+            {menuItem262, FractalKind.NOVAMHO}, {menuItem272, FractalKind.NOVAMHOI}, {menuItem282, FractalKind.NOVAJHO}, {menuItem43, FractalKind.NOVAJHOI},
+            {menuItem292, FractalKind.NOVAMSC}, {menuItem30, FractalKind.NOVAMSCI}, {menuItem31, FractalKind.NOVAJSC}, {menuItem442, FractalKind.NOVAJSCI},
+            {menuItem573, FractalKind.BIFMANDELBROT}, {menuItem563, FractalKind.BIFLOGISTICA},
+            {menuItem73, FractalKind.BIFLYAPUNOVL}, {secondaryMenuItem, FractalKind.BIFLYAPUNOVM}, {primaryMenuItem, FractalKind.BIFLYAPUNOVL}, {tertiaryMenuItem, FractalKind.BIFLYAPUNOVM},
+            {menuItem612, FractalKind.BUDDHABROT}, {menuItem622, FractalKind.ANTIBUDDHABROT}}
+        For Each pair As KeyValuePair(Of ToolStripMenuItem, FractalKind) In kinds
+            pair.Key.Tag = pair.Value
+            AddHandler pair.Key.Click, AddressOf OnNewFractalClick
+        Next
+        AddHandler menuItem11.Click, AddressOf Entrada
+        AddHandler menuItem42.Click, AddressOf OnRecoverClick
+        AddHandler menuItem6.Click, AddressOf OnExitClick
+        ' Edit menu.
+        AddHandler menuItem36.Click, AddressOf OnHistoryBackClick
+        AddHandler menuItem37.Click, AddressOf OnHistoryForwardClick
+        AddHandler menuItem28.Click, AddressOf OnCopyClick
+        Dim traps() As ToolStripMenuItem = {menuItem02, menuItem273, menuItem283, menuItem59, menuItem293, menuItem302, menuItem263, menuItem01, menuItem682, menuItem582, menuItem692}
+        For i As Integer = 0 To traps.Length - 1
+            traps(i).Tag = CType(i, KindTextConverter.ItemKind)
+            AddHandler traps(i).Click, AddressOf OnTrapClick
+        Next
+        Dim angles() As ToolStripMenuItem = {menuItem462, menuItem472, menuItem48, menuItem49, menuItem502, menuItem512, menuItem522, menuItem53}
+        For i As Integer = 0 To angles.Length - 1
+            angles(i).Tag = i * 45
+            AddHandler angles(i).Click, AddressOf OnRotateClick
+        Next
+        AddHandler menuItem542.Click, AddressOf OnRotateClick
+        ' Options menu: antialias grid (1x1 is off), last-iteration colour, and the two check items.
+        Dim grids() As ToolStripMenuItem = {menuItem212, menuItem223, menuItem233, menuItem243}
+        For i As Integer = 0 To grids.Length - 1
+            grids(i).Tag = CByte(2 ^ i)
+            AddHandler grids(i).Click, AddressOf OnAntialiasClick
+        Next
+        Dim colours() As ToolStripMenuItem = {menuItem09, menuItem122, menuItem132, menuItem142, menuItem153, menuItem163, menuItem172, menuItem183, menuItem193}
+        Dim values() As Color = {Color.Black, Color.Gray, Color.White, Color.Red, Color.Lime, Color.Blue, Color.Cyan, Color.Magenta, Color.Yellow}
+        For i As Integer = 0 To colours.Length - 1
+            colours(i).Tag = values(i)
+            AddHandler colours(i).Click, AddressOf OnInteriorColorClick
+        Next
+        AddHandler menuItem07.Click, AddressOf OnInteriorColorClick
+        AddHandler menuItem113.Click, AddressOf OnInteriorColorClick
+        AddHandler checkMenuItem21.Click, AddressOf OnRefreshWhileRenderingClick
+        AddHandler checkMenuItem4.Click, AddressOf OnSaveSnapshotsClick
+        ' Calculation menu: start, stop, resume.
+        AddHandler menuItem51.Click, AddressOf OnStartCalculationClick
+        AddHandler menuItem50.Click, AddressOf OnStopCalculationClick
+        AddHandler menuItem68.Click, AddressOf OnResumeCalculationClick
+        ' View menu: each item shows or hides its tool window.
+        AddHandler menuItem61.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem343.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem352.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem15.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem47.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem26.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem23.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem16.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem69.Click, AddressOf OnToolWindowClick
+        AddHandler nonaryMenuItem.Click, AddressOf OnToolWindowClick
+        AddHandler menuItem632.Click, AddressOf OnToolWindowClick
+        ' Window menu.
+        AddHandler menuItem443.Click, AddressOf MaximizeAll
+        AddHandler menuItem503.Click, AddressOf ApplyPaperSize
+        AddHandler menuItem373.Click, AddressOf FitToScreenAspect
+        AddHandler menuItem382.Click, AddressOf SetAspectSquare
+        AddHandler menuItem393.Click, AddressOf SetAspect4By3
+        AddHandler menuItem402.Click, AddressOf SetAspect3By2
+        AddHandler menuItem413.Click, AddressOf SetAspect16By9
+        AddHandler menuItem423.Click, AddressOf SetAspect239
+        AddHandler menuItem2.Click, AddressOf ArrangeCascade
+        AddHandler menuItem3.Click, AddressOf ArrangeTileHorizontal
+        AddHandler menuItem39.Click, AddressOf MinimizeOtherChildren
+        AddHandler menuItem41.Click, AddressOf RestoreAllChildren
+        AddHandler menuItem27.Click, AddressOf CloseOtherChildren
+        AddHandler denaryMenuItem.Click, AddressOf OnCheckItemClick
+        AddHandler duodenaryMenuItem.Click, AddressOf OnCheckItemClick
+        ' File menu dialogs.
+        AddHandler menuItem62.Click, AddressOf OnDialogClick
+        AddHandler menuItem63.Click, AddressOf OnDialogClick
+        AddHandler menuItem712.Click, AddressOf OnDialogClick
+        AddHandler menuItem562.Click, AddressOf OnDialogClick
+        AddHandler menuItem57.Click, AddressOf AppHost.Forms.ImageLibraryForm.ImportFiles
+        AddHandler menuItem32.Click, AddressOf AppHost.Forms.ImageLibraryForm.ImportExtraFiles
+        ' Help menu.
+        AddHandler menuItem58.Click, AddressOf OnDialogClick
+    End Sub
+
+    ''' <summary>
+    ''' Sets the view, iterations and parameters a new window of the given kind starts with,
+    ''' makes it a child of this window and shows it; its Load renders it.
+    ''' </summary>
+    Friend Function NewFractal(ByVal kind As FractalKind, Optional ByVal child As FractalForm = Nothing) As FractalForm
+        If IsNothing(child) OrElse child.IsDisposed Then child = New FractalForm
+        With child
+            .ActiveTool = kind
+            If String.IsNullOrEmpty(.Author) Then _childNumber += 1 : .Author = CStr(_childNumber)
+            .EscapeRadius = 2
+            .Exponent = 2
+            .MaxIterations = 256
+            .InitialValue = Complex.Zero
+            .Offset = Complex.Zero
+            .Relaxation = New Complex(1, 0)
+            .Momentum = Complex.Zero
+            .Roots = New RootLocator.Root() {New RootLocator.Root(Complex.Zero, 0)}
+            .Mode = RepeatChoice.No
+            .Quality = CType(2, ColorizeMode)
+            .Mode2 = KindTextConverter.ItemKind.Ninguno
+            .SelectionRadius = 0.5
+            .Preview = Complex.Zero
+            .FallbackColor = Color.Black
+            .BitmapFileName = LocalizedResources.GetString06()
+            .UseInteriorColor = True
+            .InteriorColor = Color.Black
+            .RefreshWhileRendering = True
+            Dim bounds() As Double = {-2, 2, -2, 2}
+            Select Case kind
+                Case FractalKind.JULIA2, FractalKind.JULIA, FractalKind.JULIAI, FractalKind.BURNINGSHIPJ, FractalKind.BURNINGSHIPJI
+                    .Offset = New Complex(-0.8, 0.156)
+                Case FractalKind.PHOENIXM, FractalKind.PHOENIXMI, FractalKind.PHOENIXJ, FractalKind.PHOENIXJI
+                    .Momentum = New Complex(-0.5, 0)
+                    If FlagsHelper.IsBottom(kind) AndAlso Not FlagsHelper.HasOffset(kind) Then .Offset = New Complex(0.5667, 0)
+                Case FractalKind.BIFMANDELBROT, FractalKind.BIFLOGISTICA, FractalKind.BIFLYAPUNOVL, FractalKind.BIFLYAPUNOVM
+                    ' The presets FractalForm2 loads for the same kinds.
+                    .Exponent = IIf(kind = FractalKind.BIFMANDELBROT Or kind = FractalKind.BIFLYAPUNOVM, 2, 1)
+                    Select Case kind
+                        Case FractalKind.BIFMANDELBROT : .MaxIterations = 5000
+                        Case FractalKind.BIFLOGISTICA : bounds = New Double() {-2, 4, -2, 2} : .MaxIterations = 5000
+                        Case FractalKind.BIFLYAPUNOVL : bounds = New Double() {2, 4, 2, 4} : .MaxIterations = 40
+                        Case FractalKind.BIFLYAPUNOVM : bounds = New Double() {-1, 3, -1, 3} : .MaxIterations = 40
+                    End Select
+            End Select
+            If FlagsHelper.IsRight(kind) AndAlso FlagsHelper.HasOffset(kind) Then .InitialValue = New Complex(1, 0)
+            If FlagsHelper.UsesMask(kind) Then
+                ' The first Lyapunov item of each kind takes the AB sequence, the second a random one.
+                .Mask = New Boolean() {False, True}
+                If _newFractalItem Is primaryMenuItem Or _newFractalItem Is tertiaryMenuItem Then
+                    Randomize()
+                    ReDim .Mask(15)
+                    For i As Integer = 0 To .Mask.Length - 1
+                        .Mask(i) = Rnd() >= 0.5
+                    Next
+                End If
+            End If
+            .OffsetX = bounds(0) : .OffsetY = bounds(1) : .ImagMin = bounds(2) : .ImagMax = bounds(3)
+            .MinReal = bounds(0) : .MaxReal = bounds(1) : .MinImaginary = bounds(2) : .MaxImaginary = bounds(3)
+            .MdiParent = Me
+        End With
+        ActiveChild = child
+        child.Show()
+        Return child
+    End Function
+
+    Private _newFractalItem As ToolStripMenuItem
+
+    Private Sub OnNewFractalClick(ByVal sender As Object, ByVal e As EventArgs)
+        _newFractalItem = CType(sender, ToolStripMenuItem)
+        NewFractal(CType(_newFractalItem.Tag, FractalKind))
+        _newFractalItem = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The fractal window that becomes active is the one the menus and tool windows work on.
+    ''' </summary>
+    Private Sub OnMdiChildActivate(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MdiChildActivate
+        If TypeOf ActiveMdiChild Is FractalForm Then
+            ActiveChild = CType(ActiveMdiChild, FractalForm)
+            ApplyLayoutMode(LoadLevel.COMPLETO)
+        ElseIf Not IsNothing(ActiveMdiChild) Then
+            ApplyLayoutMode(LoadLevel.SELECTIVO)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Called when a closing window has written its record to History: the history window, if
+    ''' shown, lists it.
+    ''' </summary>
+    Friend Sub RefreshState()
+        If AppHost.Forms.HistoryForm.Visible Then AppHost.Forms.HistoryForm.RefreshHistory()
+    End Sub
+
+    Private Sub OnExitClick(ByVal sender As Object, ByVal e As EventArgs)
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Steps the active family's history back or forward and applies that record.
+    ''' </summary>
+    Private Sub StepHistory(ByVal steps As Integer)
+        Dim grip As FractalRenderer = Nothing
+        Dim tool As FractalKind = ActiveChild.ActiveTool
+        Select Case True
+            Case FlagsHelper.IsTop(tool) : grip = ActiveChild.GripTop
+            Case FlagsHelper.IsBottom(tool) : grip = ActiveChild.GripBottom
+            Case FlagsHelper.IsCenter(tool) : grip = ActiveChild.GripCenter
+            Case FlagsHelper.IsRight(tool) : grip = ActiveChild.GripRight
+            Case FlagsHelper.IsLeft(tool) : grip = ActiveChild.GripLeft
+            Case FlagsHelper.IsNorth(tool) : grip = ActiveChild.GripNorth
+            Case FlagsHelper.IsSouth(tool) : grip = ActiveChild.GripSouth
+        End Select
+        grip.ahb += steps
+        AppHost.cig().cpc().bjc(CInt(grip.ahb), ImportService.ImportKind.TODAS)
+    End Sub
+
+    Private Sub OnHistoryBackClick(ByVal sender As Object, ByVal e As EventArgs)
+        StepHistory(-1)
+    End Sub
+
+    Private Sub OnHistoryForwardClick(ByVal sender As Object, ByVal e As EventArgs)
+        StepHistory(1)
+    End Sub
+
+    Private Sub OnCopyClick(ByVal sender As Object, ByVal e As EventArgs)
+        Clipboard.SetImage(ActiveChild.Canvas)
+    End Sub
+
+    Private Sub OnPaletteClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.ApplyPalette(CType(CType(sender, ToolStripMenuItem).Tag, ColorPalettes.Category), ColorPalettes.Option.Primary)
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    Private Sub OnTrapClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.Mode2 = CType(CType(sender, ToolStripMenuItem).Tag, KindTextConverter.ItemKind)
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    Private Sub OnPatternClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.Mode2 = KindTextConverter.ItemKind.IDXP_P_Customized
+        ActiveChild.BitmapFileName = CStr(CType(sender, ToolStripMenuItem).Tag)
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    ''' <summary>
+    ''' Turns the view to the item's angle (or one asked for) about its centre.
+    ''' </summary>
+    Private Sub OnRotateClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim degrees As Double
+        If IsNothing(CType(sender, ToolStripMenuItem).Tag) Then
+            Dim answer As String = InputBox(CType(sender, ToolStripMenuItem).Text, Text, "0")
+            If Not IsNumeric(answer) Then Exit Sub
+            degrees = CDbl(answer)
+        Else
+            degrees = CInt(CType(sender, ToolStripMenuItem).Tag)
+        End If
+        With ActiveChild
+            Dim pivot As Complex = RootLocator.Transform(.Roots, New Complex(.MaxReal - (.MaxReal - .MinReal) / 2, .MaxImaginary - (.MaxImaginary - .MinImaginary) / 2))
+            .Roots = New RootLocator.Root() {New RootLocator.Root(Complex.Zero, 0)}
+            RootLocator.RotateRoots(.Roots, pivot, -(degrees * (Math.PI / 180)))
+            .Render(False, True, True, False)
+        End With
+    End Sub
+
+    Private Sub OnAntialiasClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim side As Byte = CByte(CType(sender, ToolStripMenuItem).Tag)
+        ActiveChild.Mode = IIf(side > 1, RepeatChoice.Yes, RepeatChoice.No)
+        If side > 1 Then ActiveChild.Quality = CType(side, ColorizeMode)
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    Private Sub OnInteriorColorClick(ByVal sender As Object, ByVal e As EventArgs)
+        If sender Is menuItem07 Then
+            ActiveChild.UseInteriorColor = False
+        ElseIf sender Is menuItem113 Then
+            Using dialog As New ColorDialog With {.Color = ActiveChild.InteriorColor}
+                If dialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+                ActiveChild.InteriorColor = dialog.Color
+            End Using
+            ActiveChild.UseInteriorColor = True
+        Else
+            ActiveChild.InteriorColor = CType(CType(sender, ToolStripMenuItem).Tag, Color)
+            ActiveChild.UseInteriorColor = True
+        End If
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    Private Sub OnRefreshWhileRenderingClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.RefreshWhileRendering = checkMenuItem21.Checked
+    End Sub
+
+    Private Sub OnSaveSnapshotsClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.SaveSnapshots = checkMenuItem4.Checked
+    End Sub
+
+    Private Sub OnStartCalculationClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.CancelRequested = False
+        ActiveChild.Render(False, True, True, False)
+    End Sub
+
+    Private Sub OnStopCalculationClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.CancelRequested = True
+    End Sub
+
+    Private Sub OnResumeCalculationClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActiveChild.CancelRequested = False
+        ActiveChild.Render(False, True, True, True)
+    End Sub
+
+    ''' <summary>
+    ''' The tool window each View item shows; its FormClosing hides it again and unchecks the item.
+    ''' </summary>
+    Private Function GetToolWindow(ByVal item As ToolStripMenuItem) As Form
+        Select Case True
+            Case item Is menuItem343 : Return My.Forms.DLGVisorJulia
+            Case item Is menuItem352 : Return My.Forms.DLGVisorFormulas
+            Case item Is menuItem15 : Return My.Forms.SettingsForm
+            Case item Is menuItem47 : Return My.Forms.GridSettingsForm
+            Case item Is menuItem26 : Return My.Forms.FractalForm2
+            Case item Is menuItem23 : Return My.Forms.Propiedades
+            Case item Is menuItem16 : Return My.Forms.ImageViewerForm
+            Case item Is menuItem69 : Return My.Forms.FRMHibernacion
+            Case item Is menuItem61 : Return AppHost.Forms.ImageLibraryForm
+            Case Else : Return My.Forms.FRMTamaño
+        End Select
+    End Function
+
+    Private Sub OnToolWindowClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim window As Form = GetToolWindow(item)
+        If window.Visible Then
+            window.Hide()
+        Else
+            window.MdiParent = Me
+            window.Show()
+            window.BringToFront()
+        End If
+        item.Checked = window.Visible
+        If item Is menuItem632 Then nonaryMenuItem.Checked = window.Visible
+    End Sub
+
+    ''' <summary>
+    ''' Each View item is checked while its tool window is shown.
+    ''' </summary>
+    Private Sub UpdateMenuCheckStates()
+        For Each item As ToolStripMenuItem In New ToolStripMenuItem() {menuItem61, menuItem343, menuItem352, menuItem15, menuItem47, menuItem26, menuItem23, menuItem16, menuItem69, nonaryMenuItem}
+            item.Checked = GetToolWindow(item).Visible
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The arranging items of the Window menu act only when there are windows to arrange.
+    ''' </summary>
+    Private Sub RefreshArrangeMenuItems()
+        For Each item As ToolStripMenuItem In New ToolStripMenuItem() {menuItem2, menuItem3, menuItem39, menuItem41, menuItem27}
+            item.Enabled = MdiChildren.Length > 0
+        Next
+    End Sub
+
+    Private Sub ArrangeCascade(ByVal sender As Object, ByVal e As EventArgs)
+        ArrangeMdiChildren(MdiLayout.Cascade)
+    End Sub
+
+    Private Sub OnCheckItemClick(ByVal sender As Object, ByVal e As EventArgs)
+        CType(sender, ToolStripMenuItem).Checked = Not CType(sender, ToolStripMenuItem).Checked
+    End Sub
+
+    ''' <summary>
+    ''' The dialogs of the File and Help menus: export and import of parameters, import from
+    ''' another installation, the startup line and About.
+    ''' </summary>
+    Private Sub OnDialogClick(ByVal sender As Object, ByVal e As EventArgs)
+        Select Case True
+            Case sender Is menuItem62 : My.Forms.ParametersExportForm.ShowDialog(Me)
+            Case sender Is menuItem63 : My.Forms.ImportForm.ShowDialog(Me)
+            Case sender Is menuItem712 : My.Forms.DLGImportarArchivos.ShowDialog(Me)
+            Case sender Is menuItem562 : My.Forms.PointsEditorForm.ShowDialog(Me)
+            Case sender Is menuItem58 : My.Forms.AboutForm.ShowDialog(Me)
+        End Select
+        RefreshPointMenus()
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the active window's client area, as the size items and FRMTamaño ask.
+    ''' </summary>
+    Friend Sub ApplyChildSize(ByVal sender As Object, ByVal e As EventArgs, ByVal size As Size)
+        If ActiveChild.WindowState <> FormWindowState.Normal Then ActiveChild.WindowState = FormWindowState.Normal
+        ActiveChild.ResizeClientArea(size.Width, size.Height)
+        ActiveChild.Render(True, False, True, False)
+    End Sub
+
+    Friend Sub main_ResizeNEW(ByVal sender As Object, ByVal e As EventArgs, ByVal size As Size)
+        ApplyChildSize(sender, e, size)
+    End Sub
+
+    Private Sub OnSizeItemClick(ByVal sender As Object, ByVal e As EventArgs)
+        ApplyChildSize(sender, e, CType(CType(sender, ToolStripMenuItem).Tag, Size))
+    End Sub
+
+    ''' <summary>
+    ''' One item per size, in the "width&amp;height" text DisableOversizedItems reads back.
+    ''' </summary>
+    Private Sub FillSizeMenu(ByVal menu As ToolStripMenuItem, ByVal sizes() As Size)
+        For Each size As Size In sizes
+            menu.DropDownItems.Add(New ToolStripMenuItem(size.Width & "&" & size.Height, Nothing, AddressOf OnSizeItemClick) With {.Tag = size})
+        Next
+    End Sub
+
+    Private Sub FillPaletteMenu()
+        Dim names() As String = {LocalizedResources.GetString06(), LocalizedResources.GetString05(), LocalizedResources.GetString04(), LocalizedResources.GetString03(), LocalizedResources.GetString02()}
+        Dim categories() As ColorPalettes.Category = {ColorPalettes.Category.ByFractal, ColorPalettes.Category.Full, ColorPalettes.Category.Ember, ColorPalettes.Category.Random, ColorPalettes.Category.Grayscale}
+        For i As Integer = 0 To names.Length - 1
+            menuDropDown20.DropDownItems.Add(New ToolStripMenuItem(names(i), Nothing, AddressOf OnPaletteClick) With {.Tag = categories(i)})
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The sample bitmaps an orbit trap can take: the built-in one and the files of the examples
+    ''' folder.
+    ''' </summary>
+    Private Sub FillPatternMenu()
+        menuItem03.DropDownItems.Add(New ToolStripMenuItem(LocalizedResources.GetString06(), Nothing, AddressOf OnPatternClick) With {.Tag = LocalizedResources.GetString06()})
+        If IO.Directory.Exists(AppPaths.ExampleDirectory) Then
+            For Each file As String In IO.Directory.GetFiles(AppPaths.ExampleDirectory)
+                menuItem03.DropDownItems.Add(New ToolStripMenuItem(IO.Path.GetFileName(file), Nothing, AddressOf OnPatternClick) With {.Tag = IO.Path.GetFileName(file)})
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The load and delete submenus list the point library, one item per ChildTags entry under
+    ''' its name.
+    ''' </summary>
+    Friend Sub RefreshPointMenus()
+        menuItem10.DropDownItems.Clear()
+        menuItem552.DropDownItems.Clear()
+        menuItem25.DropDownItems.Clear()
+        For Each point As String() In ChildTags
+            menuItem10.DropDownItems.Add(point(0), Nothing, AddressOf OnPageMenuItemClick)
+            menuItem552.DropDownItems.Add(point(0), Nothing, AddressOf OnRenamePointClick)
+            menuItem25.DropDownItems.Add(point(0), Nothing, AddressOf ConfirmAndRemovePage)
+        Next
+    End Sub
+
+    Private Sub OnRenamePointClick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim index As Integer = menuItem552.DropDown.Items.IndexOf(sender)
+        Dim name As String = InputBox(menuItem552.Text, Text, ChildTags(index)(0))
+        If name = String.Empty Then Exit Sub
+        ChildTags(index)(0) = name
+        RefreshPointMenus()
+    End Sub
+
+    ''' <summary>
+    ''' Opens again the last fractal window closed, from the record it left in History.
+    ''' </summary>
+    Private Sub OnRecoverClick(ByVal sender As Object, ByVal e As EventArgs)
+        ImportService.AbrirRegistro(History.Items(History.Items.Length - 1), Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Adds the active fractal to the point library under a name asked for.
+    ''' </summary>
+    Friend Sub Entrada(ByVal sender As Object, ByVal e As EventArgs)
+        Dim name As String = InputBox(menuItem11.Text, Text, ActiveChild.Text)
+        If name = String.Empty Then Exit Sub
+        AppHost.cig().cpc().bjc(name, True, Nothing)
+        RefreshPointMenus()
+    End Sub
+
+    ''' <summary>
+    ''' True when the file opens as an image, as the files of the image library must.
+    ''' </summary>
+    Friend Function CheckFile(ByVal fileName As String) As Boolean
+        Try
+            Using image As Image = Image.FromFile(fileName)
+            End Using
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+#End Region
+
 End Class

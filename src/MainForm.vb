@@ -49,7 +49,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _separator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _separator18 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _separator19 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _separator20 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _separator21 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _newNovaJNIItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _newNovaJHIItem As System.Windows.Forms.ToolStripMenuItem
@@ -68,7 +67,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _separator23 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _separator24 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _renamePointItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _separator25 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _importPatternsItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _applyOrbitTrapItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separator26 As System.Windows.Forms.ToolStripSeparator
@@ -177,13 +175,6 @@ Partial Friend NotInheritable Class MainForm
     ''' form, whose IsDisposed is then True.
     ''' </summary>
     Friend PreviousDocument As FractalForm 'Instancia de los formularios secundarios que se usarán en la ventana principal
-    ''' <summary>
-    ''' Only ChildTags has its own As clause here. _filters, _history and _extensions take String
-    ''' from the clause that ends the list, so all three are one-dimensional String arrays.
-    ''' ChildTags is jagged: each inner array has its own length and stays Nothing until assigned,
-    ''' so ChildTags(i)(j) throws NullReferenceException when row i was never created.
-    ''' </summary>
-    Friend ChildTags()() As String
     ''' <summary>
     ''' A String field starts as Nothing, not as a zero-length string. Calling a member on it before
     ''' a file name is set throws NullReferenceException, while Len and String.IsNullOrEmpty accept

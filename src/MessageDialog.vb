@@ -40,7 +40,7 @@ Friend NotInheritable Class MessageDialog
         Me.Close()
 
     End Sub
-    Private Sub KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub MessageDialog_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         'Si se presiona escape, se cierra la ventana
         If e.KeyCode = Keys.Escape Then Me.Close()

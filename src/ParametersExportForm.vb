@@ -15,6 +15,19 @@ Friend NotInheritable Class ParametersExportForm
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
 
     End Sub
+
+    ''' <summary>
+    ''' The save dialog of the parameter packages (PresetManagerForm.SavePresetDialog).
+    ''' </summary>
+    Friend ReadOnly Property SavePresetDialog As SaveFileDialog
+        Get
+            Return SFDExportarParametros
+        End Get
+    End Property
+
+    Private Sub AlMostrar(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.VisibleChanged
+        If Me.Visible Then RefreshPreview()
+    End Sub
 #Region " Iniciar "
     ''' <summary>
     ''' Called before showing the dialog. It clears any earlier export text and takes the preview
@@ -27,15 +40,15 @@ Friend NotInheritable Class ParametersExportForm
 
         ' True when the primary preset name lacks the marker. This is the same test that decides
         ' whether its preset file is packed.
-        Dim ProyectoTieneArmas As Boolean = (InStr(MainForm.ActiveChild.PrimaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0)
-        Dim ClaseTieneArmas As Boolean = (MainForm.ActiveChild.Kind = KindTextConverter.ItemKind.Personalizada) AndAlso
-                                         Not (InStr(MainForm.ActiveChild.ExampleFile, CStr(Constantes.TipoArchivoArma)) <> 0)
+        Dim ProyectoTieneArmas As Boolean = (InStr(MainForm.ActiveChild.Palette.GetName(), CStr(Constantes.TipoArchivoArma)) = 0)
+        Dim ClaseTieneArmas As Boolean = (MainForm.ActiveChild.Mode2 = KindTextConverter.ItemKind.Personalizada) AndAlso
+                                         Not (InStr(MainForm.ActiveChild.BitmapFileName, CStr(Constantes.TipoArchivoArma)) <> 0)
         ' The caption gains the "+" part exactly when the full export will pack preset or example
         ' files.
         Dim TieneArchivos As Boolean = ProyectoTieneArmas Or ClaseTieneArmas
-        Dim ClaseTieneShields As Boolean = (MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Personalizada) AndAlso
-                                           (MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Ninguna) AndAlso
-                                           (InStr(MainForm.ActiveChild.SecondaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0)
+        Dim ClaseTieneShields As Boolean = (MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Personalizada) AndAlso
+                                           (MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Ninguna) AndAlso
+                                           (InStr(MainForm.ActiveChild.ColorMap.GetName(), CStr(Constantes.TipoArchivoArma)) = 0)
 
         Me.RBCompleto.Text = LocalizationSettings.Resources.GetString(CCaptions.DatosPersonajeTitulo, LocalizationSettings._primaryCulture) &
             IIf(
@@ -60,38 +73,38 @@ Friend NotInheritable Class ParametersExportForm
         ' Numbers use NumeroEntero with the secondary culture, so the exported text does not
         ' depend on the user's display culture.
         Dim DatosProyecto As Object = Constantes.TipoEnter &
-                                      MainForm.ActiveChild.ImageWidth.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MinReal.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.ImageHeight.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MaxReal.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Quality.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MinImaginary.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Oversample.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MaxImaginary.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Gamma &
+                                      MainForm.ActiveChild.MaxIterations &
                                       Constantes.TipoEnter &
-                                      UCase(MainForm.ActiveChild.PrimaryPreset.GetName()) &
+                                      UCase(MainForm.ActiveChild.Palette.GetName()) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Description &
+                                      MainForm.ActiveChild.PaletteOffset &
                                       IIf(MainForm.ActiveChild.UseGroupColor,
                                        "+GroupName=" & ColorPalettes.FormatColor(MainForm.ActiveChild.GroupColor, False, True) _
                                        , String.Empty)
 
-        Dim Personaje As Boolean = Not (MainForm.ActiveChild.Kind = KindTextConverter.ItemKind.Ninguna)
+        Dim Personaje As Boolean = Not (MainForm.ActiveChild.Mode2 = KindTextConverter.ItemKind.Ninguna)
 
         ' IIf evaluates both branches, so these members, SecondaryPreset included, are read even
         ' when Kind is Ninguna. Concatenating Kind writes its underlying number.
         Dim DatosPersonaje As Object = IIf(Personaje,
-                                       "DCC=" & MainForm.ActiveChild.Kind & Constantes.TipoEnter &
-                                       MainForm.ActiveChild.KindLevel &
+                                       "DCC=" & MainForm.ActiveChild.Mode2 & Constantes.TipoEnter &
+                                       MainForm.ActiveChild.SelectionRadius &
                                        Constantes.TipoEnter &
-                                       ColorPalettes.FormatColor(MainForm.ActiveChild.KindColor, False, True) &
+                                       ColorPalettes.FormatColor(MainForm.ActiveChild.FallbackColor, False, True) &
                                        Constantes.TipoEnter &
-                                       MainForm.ActiveChild.ExampleFile &
+                                       MainForm.ActiveChild.BitmapFileName &
                                        Constantes.TipoEnter &
-                                       MainForm.ActiveChild.SecondaryPreset.GetName() &
+                                       MainForm.ActiveChild.ColorMap.GetName() &
                                        Constantes.TipoEnter &
-                                       RootLocator.ColorText(MainForm.ActiveChild.KindBackColor),
+                                       RootLocator.ColorText(MainForm.ActiveChild.Preview),
                                        String.Empty)
 
         ' The signature is computed over the normalized text and appended with no separator.
@@ -99,12 +112,12 @@ Friend NotInheritable Class ParametersExportForm
         ' signature.
         Dim Datos As String = CStr(StaticDefaults.Normalize(StaticDefaults.Normalize(CStr(DatosProyecto & DatosPersonaje &
                                           Constantes.TipoEnter & S &
-                                          Constantes.TipoEnter & MainForm.ActiveChild.Iterations.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
-                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.BackgroundColor) &
-                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.FirstColor) &
-                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.SecondColor) &
-                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.ThirdColor) &
-                                          Constantes.TipoEnter & RootLocator.IntegerText(MainForm.ActiveChild.Seed) &
+                                          Constantes.TipoEnter & MainForm.ActiveChild.Exponent.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Offset) &
+                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.InitialValue) &
+                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Relaxation) &
+                                          Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Momentum) &
+                                          Constantes.TipoEnter & RootLocator.IntegerText(MainForm.ActiveChild.Roots) &
                                           Constantes.TipoEnter & String.Empty &
                                           Constantes.TipoEnter & String.Empty), String.Empty, String.Empty), True))
         Datos = Datos & StaticDefaults.Signature(Datos)
@@ -141,22 +154,22 @@ Friend NotInheritable Class ParametersExportForm
                     ' the new item goes at index 0.
                     Dim Archivos(-1) As String
 
-                    If (InStr(MainForm.ActiveChild.PrimaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
+                    If (InStr(MainForm.ActiveChild.Palette.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
                         ReDim Preserve Archivos(Archivos.Length)
-                        Archivos(Archivos.Length - 1) = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.PrimaryPreset.GetName() & "." & Constantes.ArchivoArmaEXT
+                        Archivos(Archivos.Length - 1) = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.Palette.GetName() & "." & Constantes.ArchivoArmaEXT
                     End If
 
-                    If MainForm.ActiveChild.Kind = KindTextConverter.ItemKind.Personalizada Then
-                        If Not (InStr(MainForm.ActiveChild.ExampleFile, CStr(Constantes.TipoArchivoArma)) <> 0) = True Then
+                    If MainForm.ActiveChild.Mode2 = KindTextConverter.ItemKind.Personalizada Then
+                        If Not (InStr(MainForm.ActiveChild.BitmapFileName, CStr(Constantes.TipoArchivoArma)) <> 0) = True Then
                             ReDim Preserve Archivos(Archivos.Length)
-                            Archivos(Archivos.Length - 1) = AppPaths.ExampleDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.ExampleFile
+                            Archivos(Archivos.Length - 1) = AppPaths.ExampleDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.BitmapFileName
                         End If
                     End If
 
-                    If (MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Personalizada) Then
-                        If (MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Ninguna) Then
-                            If (InStr(MainForm.ActiveChild.SecondaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
-                                Dim ArchivoB As String = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.SecondaryPreset.GetName() & "." & Constantes.ArchivoArmaEXT
+                    If (MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Personalizada) Then
+                        If (MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Ninguna) Then
+                            If (InStr(MainForm.ActiveChild.ColorMap.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
+                                Dim ArchivoB As String = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.ColorMap.GetName() & "." & Constantes.ArchivoArmaEXT
                                 Dim EncontradoA As Boolean = False
 
                                 Dim DI As Int32
@@ -198,6 +211,8 @@ Friend NotInheritable Class ParametersExportForm
                     Comprimir.AñadirEntradas(Archivos)
                     ' Deleted only after the files have been added to the package.
                     DIE.Delete(True)
+                    ' The list package beside it: preview and a link to this export.
+                    SaveExportPackage(Exportar.DirectoryName, Exportar.FullName)
                 Catch When Err.Number <> 0
                     MsgBox(Err.Description, MsgBoxStyle.Exclamation, LocalizationSettings.Resources.GetString(CCaptions.TituloExportarParametros, LocalizationSettings._primaryCulture))
                     ' Removes the partly written package so a failed export leaves no file at the
@@ -240,46 +255,46 @@ Friend NotInheritable Class ParametersExportForm
         End If
 
         Dim DatosProyecto As Object = Constantes.TipoEnter &
-                                      MainForm.ActiveChild.ImageWidth.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MinReal.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.ImageHeight.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MaxReal.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Quality.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MinImaginary.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Oversample.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                      MainForm.ActiveChild.MaxImaginary.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Gamma &
+                                      MainForm.ActiveChild.MaxIterations &
                                       Constantes.TipoEnter &
-                                      UCase(MainForm.ActiveChild.PrimaryPreset.GetName()) &
+                                      UCase(MainForm.ActiveChild.Palette.GetName()) &
                                       Constantes.TipoEnter &
-                                      MainForm.ActiveChild.Description &
+                                      MainForm.ActiveChild.PaletteOffset &
                                       IIf(MainForm.ActiveChild.UseGroupColor,
                                        "+GroupName=" & ColorPalettes.FormatColor(MainForm.ActiveChild.GroupColor, False, True) _
                                        , String.Empty)
 
-        Dim Personaje As Boolean = Not (MainForm.ActiveChild.Kind = KindTextConverter.ItemKind.Ninguna)
+        Dim Personaje As Boolean = Not (MainForm.ActiveChild.Mode2 = KindTextConverter.ItemKind.Ninguna)
 
         Dim DatosPersonaje As Object = IIf(Personaje,
-                                       "DCC=" & MainForm.ActiveChild.Kind & Constantes.TipoEnter &
-                                       MainForm.ActiveChild.KindLevel &
+                                       "DCC=" & MainForm.ActiveChild.Mode2 & Constantes.TipoEnter &
+                                       MainForm.ActiveChild.SelectionRadius &
                                        Constantes.TipoEnter &
-                                       ColorPalettes.FormatColor(MainForm.ActiveChild.KindColor, False, True) &
+                                       ColorPalettes.FormatColor(MainForm.ActiveChild.FallbackColor, False, True) &
                                        Constantes.TipoEnter &
-                                       MainForm.ActiveChild.ExampleFile &
+                                       MainForm.ActiveChild.BitmapFileName &
                                        Constantes.TipoEnter &
-                                       MainForm.ActiveChild.SecondaryPreset.GetName() &
+                                       MainForm.ActiveChild.ColorMap.GetName() &
                                        Constantes.TipoEnter &
-                                       RootLocator.ColorText(MainForm.ActiveChild.KindBackColor),
+                                       RootLocator.ColorText(MainForm.ActiveChild.Preview),
                                        String.Empty)
 
         Dim Texto As String = CStr(StaticDefaults.Normalize(StaticDefaults.Normalize(CStr(DatosProyecto & DatosPersonaje &
                                                 Constantes.TipoEnter & S &
-                                                Constantes.TipoEnter & MainForm.ActiveChild.Iterations.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
-                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.BackgroundColor) &
-                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.FirstColor) &
-                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.SecondColor) &
-                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.ThirdColor) &
-                                                Constantes.TipoEnter & RootLocator.IntegerText(MainForm.ActiveChild.Seed) &
+                                                Constantes.TipoEnter & MainForm.ActiveChild.Exponent.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
+                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Offset) &
+                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.InitialValue) &
+                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Relaxation) &
+                                                Constantes.TipoEnter & RootLocator.ColorText(MainForm.ActiveChild.Momentum) &
+                                                Constantes.TipoEnter & RootLocator.IntegerText(MainForm.ActiveChild.Roots) &
                                                 Constantes.TipoEnter & String.Empty &
                                                 Constantes.TipoEnter & String.Empty), String.Empty, String.Empty), True))
 
@@ -295,22 +310,22 @@ Friend NotInheritable Class ParametersExportForm
         Dim ArchivosE(-1) As String
         Dim ArchivosC(-1) As String
 
-        If (InStr(MainForm.ActiveChild.PrimaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
+        If (InStr(MainForm.ActiveChild.Palette.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
             ReDim Preserve ArchivosE(ArchivosE.Length)
-            ArchivosE(ArchivosE.Length - 1) = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.PrimaryPreset.GetName() & "." & Constantes.ArchivoArmaEXT
+            ArchivosE(ArchivosE.Length - 1) = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.Palette.GetName() & "." & Constantes.ArchivoArmaEXT
         End If
 
-        If MainForm.ActiveChild.Kind = KindTextConverter.ItemKind.Personalizada Then
-            If Not (InStr(MainForm.ActiveChild.ExampleFile, CStr(Constantes.TipoArchivoArma)) <> 0) = True Then
+        If MainForm.ActiveChild.Mode2 = KindTextConverter.ItemKind.Personalizada Then
+            If Not (InStr(MainForm.ActiveChild.BitmapFileName, CStr(Constantes.TipoArchivoArma)) <> 0) = True Then
                 ReDim Preserve ArchivosE(ArchivosE.Length)
-                ArchivosE(ArchivosE.Length - 1) = AppPaths.ExampleDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.ExampleFile
+                ArchivosE(ArchivosE.Length - 1) = AppPaths.ExampleDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.BitmapFileName
             End If
         End If
 
-        If MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Personalizada Then
-            If MainForm.ActiveChild.Kind <> KindTextConverter.ItemKind.Ninguna Then
-                If (InStr(MainForm.ActiveChild.SecondaryPreset.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
-                    Dim ArchivoB As String = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.SecondaryPreset.GetName() & "." & Constantes.ArchivoArmaEXT
+        If MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Personalizada Then
+            If MainForm.ActiveChild.Mode2 <> KindTextConverter.ItemKind.Ninguna Then
+                If (InStr(MainForm.ActiveChild.ColorMap.GetName(), CStr(Constantes.TipoArchivoArma)) = 0) Then
+                    Dim ArchivoB As String = AppPaths.PresetDirectory & mEngine.Constantes.Barra & MainForm.ActiveChild.ColorMap.GetName() & "." & Constantes.ArchivoArmaEXT
                     Dim EncontradoA As Boolean = False
 
                     Dim DI As Int32

@@ -253,6 +253,13 @@ Friend NotInheritable Class Propiedades
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The main window's name for Adaptarte.
+    ''' </summary>
+    Friend Sub LoadData(ByVal Opcion As GridState)
+        Adaptarte(Opcion)
+    End Sub
+
     Private Sub Propiedades_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Unchecks the main menu entry so its check mark matches the closed window.
         My.Forms.MainForm.GetMenuItem23().Checked = False

@@ -73,6 +73,22 @@ Partial Friend NotInheritable Class SettingsForm
         LocalizationSettings._showTerms = False
     End Sub
 
+    ''' <summary>
+    ''' The main window's name for UpdateControlsFromSettings.
+    ''' </summary>
+    Friend Sub LoadData(ByVal estado As GridState)
+        UpdateControlsFromSettings(estado)
+    End Sub
+
+    ''' <summary>
+    ''' The colour window's name for the last-iteration colour panel.
+    ''' </summary>
+    Friend ReadOnly Property LastIterationColorPanel As Panel
+        Get
+            Return PColorUltimaIteracion
+        End Get
+    End Property
+
     Private Sub FOpciones_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         My.Forms.MainForm.GetMenuItem15().Checked = False
     End Sub
@@ -122,7 +138,7 @@ Partial Friend NotInheritable Class SettingsForm
     Private Sub OnRefreshToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKRefresco.CheckStateChanged
         My.Forms.MainForm.ActiveChild.AutoRefresh = CHKRefresco.Checked
         If My.Forms.MainForm.ActiveChild.IsCalculating And CHKRefresco.Checked Then
-            My.Forms.MainForm.ActiveChild.Canvas.Image = My.Forms.MainForm.ActiveChild.RenderedImage
+            My.Forms.MainForm.ActiveChild.GetPictureBox().Image = My.Forms.MainForm.ActiveChild.RenderedImage
         End If
     End Sub
 

@@ -9,9 +9,42 @@ Partial Friend NotInheritable Class SplashForm
     Friend ProgressValue As Integer
     Friend IsHidden As Boolean
 
+    ' The names under which the recovery of hibernated renders writes the same two fields.
+    Friend Property ProgressText As String
+        Get
+            Return StatusText
+        End Get
+        Set(ByVal value As String)
+            StatusText = value
+        End Set
+    End Property
+    Friend Property ProgressPercent As Integer
+        Get
+            Return ProgressValue
+        End Get
+        Set(ByVal value As Integer)
+            ProgressValue = value
+        End Set
+    End Property
+
+    ' The timer that restores the window's visibility from IsHidden.
+    Friend ReadOnly Property RestoreTimer As Timer
+        Get
+            Return Temporizador
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The main window asks its visible windows to reload with LoadData while a fractal renders.
+    ''' The splash runs on its own thread and its timer already polls the fields above, so there is
+    ''' nothing more to load here.
+    ''' </summary>
+    Friend Sub LoadData(ByVal state As GridState)
+    End Sub
+
     Private ci As CultureInfo
 
-    Private Sub cargarInformacion(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cargarInformacion(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' DriveInfo accepts only a drive letter or root. A network (UNC) startup path raises
         ' ArgumentException here, before the timer starts.
         Dim Infodis = New DriveInfo(Application.StartupPath)
@@ -26,11 +59,11 @@ Partial Friend NotInheritable Class SplashForm
         Temporizador.Start()
     End Sub
 
-    Private Sub CargarIcono(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CargarIcono(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = LocalizedResources.GetIcon01
     End Sub
 
-    Private Sub DshOnResize(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DshOnResize(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim item As String = My.Application.Info.ProductName & ": " & _
                              String.Format(CultureInfo.InvariantCulture, "Versión {0}.{1}", _
                                            My.Application.Info.Version.Major, _

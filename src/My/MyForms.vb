@@ -39,6 +39,52 @@ Namespace My
                     Return FractalForm2
                 End Get
             End Property
+
+            Friend ReadOnly Property GetMainMenu As MainForm
+                Get
+                    Return MainForm
+                End Get
+            End Property
+
+            Friend ReadOnly Property GetOptionsForm As MainForm
+                Get
+                    Return MainForm
+                End Get
+            End Property
+
+            Friend ReadOnly Property GetStatusForm As MainForm
+                Get
+                    Return MainForm
+                End Get
+            End Property
+
+            ''' <summary>
+            ''' The splash screen shows the progress of the start: the first fractal's render
+            ''' (ProgressValue) and the recovery of hibernated renders (ProgressText/Percent).
+            ''' </summary>
+            Friend ReadOnly Property GetPreviewForm As SplashForm
+                Get
+                    Return SplashForm
+                End Get
+            End Property
+
+            Friend ReadOnly Property PreviewForm As SplashForm
+                Get
+                    Return SplashForm
+                End Get
+            End Property
+
+            Friend ReadOnly Property ProgressForm As SplashForm
+                Get
+                    Return SplashForm
+                End Get
+            End Property
+
+            Friend ReadOnly Property OverviewForm As SplashForm
+                Get
+                    Return SplashForm
+                End Get
+            End Property
         End Class
     End Module
 End Namespace

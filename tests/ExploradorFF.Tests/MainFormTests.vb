@@ -1,0 +1,137 @@
+''' <summary>
+''' The main window's jobs, each run from its start (Show runs its Load) through its menus.
+''' </summary>
+Public Class MainFormTests
+
+    Private Shared Function StartMainWindow() As MainForm
+        Dim main As MainForm = AppHost.Forms.MainForm
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    Private Shared Function CountColors(ByVal image As Bitmap) As Integer
+        Dim colors As New HashSet(Of Integer)
+        For x As Integer = 0 To image.Width - 1 Step 3
+            For y As Integer = 0 To image.Height - 1 Step 3
+                colors.Add(image.GetPixel(x, y).ToArgb())
+            Next
+        Next
+        Return colors.Count
+    End Function
+
+    <Fact>
+    Public Sub StartShowsARenderedMandelbrot()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Assert.Single(main.MdiChildren)
+            Dim child As FractalForm = main.ActiveChild
+            Assert.Same(child, main.MdiChildren(0))
+            Assert.Equal(FractalKind.MANDELBROT2, child.ActiveTool)
+            ' The centre of the default view lies in the main cardioid, drawn in the interior colour.
+            Assert.Equal(Color.Black.ToArgb(), child.Canvas.GetPixel(child.Canvas.Width \ 2, child.Canvas.Height \ 2).ToArgb())
+            Assert.True(CountColors(child.Canvas) > 3)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewMenuOpensARenderedWindowOfEachFamily()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            For Each item As ToolStripMenuItem In {main.menuItem33, main.menuItem5, main.menuItem9, main.menuItem13, main.menuItem20, main.menuItem573, main.menuItem73, main.menuItem612}
+                Dim count As Integer = main.MdiChildren.Length
+                item.PerformClick()
+                Application.DoEvents()
+                Assert.Equal(count + 1, main.MdiChildren.Length)
+                Assert.Equal(CType(item.Tag, FractalKind), main.ActiveChild.ActiveTool)
+                Assert.True(CountColors(main.ActiveChild.Canvas) > 1, item.Tag.ToString())
+            Next
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenuSizesArrangesAndClosesWindows()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            CType(main.menuItem543.DropDownItems(0), ToolStripMenuItem).PerformClick()
+            Assert.Equal(New Size(160, 160), main.ActiveChild.Canvas.Size)
+            main.menuItem413.PerformClick()
+            Assert.Equal(CInt(160 / 1.7777777777777777), main.ActiveChild.Canvas.Height)
+            main.menuItem33.PerformClick()
+            main.menuItem3.PerformClick()
+            main.menuItem39.PerformClick()
+            Assert.All(main.MdiChildren, Sub(child) Assert.Equal(FormWindowState.Minimized, child.WindowState))
+            main.menuItem41.PerformClick()
+            Assert.All(main.MdiChildren, Sub(child) Assert.Equal(FormWindowState.Normal, child.WindowState))
+            main.menuItem27.PerformClick()
+            Application.DoEvents()
+            Assert.Empty(main.MdiChildren)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CalculationStopLeavesTheRenderUnfinishedAndResumeFinishesIt()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim child As FractalForm = main.ActiveChild
+            main.menuItem50.PerformClick()
+            Assert.True(child.CancelRequested)
+            child.Render(False, True, True, False)
+            Assert.NotEqual(0, child.CurrentColumn)
+            main.menuItem68.PerformClick()
+            Assert.Equal(0, child.CurrentColumn)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ColourMenusChangeTheFractalAndRenderIt()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim child As FractalForm = main.ActiveChild
+            Dim centre As New Point(child.Canvas.Width \ 2, child.Canvas.Height \ 2)
+            main.menuItem142.PerformClick()
+            Assert.Equal(Color.Red.ToArgb(), child.Canvas.GetPixel(centre.X, centre.Y).ToArgb())
+            main.menuItem233.PerformClick()
+            Assert.Equal(RepeatChoice.Yes, child.Mode)
+            Assert.Equal(4, CInt(child.Quality))
+            main.menuItem273.PerformClick()
+            Assert.Equal(KindTextConverter.ItemKind.AUXR, child.Mode2)
+            Dim before As Integer = child.Canvas.GetPixel(1, 1).ToArgb()
+            CType(main.menuDropDown20.DropDownItems(3), ToolStripMenuItem).PerformClick()
+            Assert.NotEqual(before, child.Canvas.GetPixel(1, 1).ToArgb())
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RotationTurnsTheViewAboutItsCentre()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim child As FractalForm = main.ActiveChild
+            Dim before As Bitmap = CType(child.Canvas.Clone(), Bitmap)
+            main.menuItem48.PerformClick()
+            Dim turned As Complex = RootLocator.Transform(child.Roots, New Complex(1, 0))
+            Assert.Equal(0, turned.Real(), 6)
+            Assert.Equal(1, Math.Abs(turned.Imaginary()), 6)
+            Assert.NotEqual(before.GetPixel(1, before.Height \ 2).ToArgb(), child.Canvas.GetPixel(1, before.Height \ 2).ToArgb())
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesTheMainWindow()
+        Dim main As MainForm = StartMainWindow()
+        main.menuItem6.PerformClick()
+        Assert.True(main.IsDisposed)
+    End Sub
+End Class
