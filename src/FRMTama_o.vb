@@ -75,7 +75,7 @@ Public Class FRMTamaño
     ''' Only the Checked state acts here. Unchecking from the slider handlers falls through
     ''' harmlessly.
     ''' </summary>
-    Private Sub CHKVerTamañoActual_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKVerTamañoActual.CheckStateChanged
+    Private Sub CHKVerTamañoActual_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKVerTamañoActual.CheckedChanged
         If Me.Visible Then
             If Me.CHKVerTamañoActual.CheckState = CheckState.Checked Then
                 ' This must come first: it sets the free slider ranges, and its handler ends by

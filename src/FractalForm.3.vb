@@ -844,7 +844,7 @@ Partial Friend NotInheritable Class FractalForm
     Friend Function GetFractalName(ByVal e As FractalKind, ByVal [as] As Boolean) As String
         ' With [as] set, names come from a fixed culture, so stored parameters do not depend on
         ' the interface language. Some kinds return the same text in every culture.
-        Dim by As CultureInfo = IIf([as], New CultureInfo(StringDecoder.GetText(-671535729)), LocalizationSettings._primaryCulture)
+        Dim by As CultureInfo = If([as], New CultureInfo(StringDecoder.GetText(-671535729)), LocalizationSettings._primaryCulture)
 
         Select Case e
 

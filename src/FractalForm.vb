@@ -203,6 +203,9 @@ Partial Friend NotInheritable Class FractalForm
         Dim width As Integer = 0
         Dim height As Integer = 0
         Canvas = New Bitmap(1, 1, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        ' Under Mono a new bitmap reports 0 DPI, which would size the window to nothing: it is
+        ' given the usual screen resolution of 96 DPI instead.
+        If Canvas.HorizontalResolution = 0 Then Canvas.SetResolution(96, 96)
         If FixedWidth = 0 And FixedHeight = 0 Then
             ' Both fixed sizes must be zero to size from resolution. The 1x1 bitmap exists only to
             ' read the default DPI. 0.3937… is inches per centimetre, so EscapeRadius*2 is taken

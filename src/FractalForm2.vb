@@ -10,7 +10,11 @@ Partial Class FractalForm2
     Dim SecuenciaLyapunovCHK() As CheckBox = {}
 
     Public Sub New()
+        ' Setting the length bar's Value in InitializeComponent raises its ValueChanged, which
+        ' must not resize the active window's sequence.
+        LocalizationSettings._showTerms = True
         InitializeComponent()
+        LocalizationSettings._showTerms = False
     End Sub
 
     ''' <summary>
@@ -477,6 +481,58 @@ Partial Class FractalForm2
     End Sub
 
     ''' <summary>
+    ''' The Julia boxes of the Mandelbrot, Phoenix, Nova and Burning Ship tabs, under the names
+    ''' the animations window checks them by.
+    ''' </summary>
+    Friend ReadOnly Property GetFormulaMenuItem1 As CheckBox
+        Get
+            Return CHKJuliaSet
+        End Get
+    End Property
+
+    Friend ReadOnly Property GetFormulaMenuItem2 As CheckBox
+        Get
+            Return CHKJuliaPhoenix
+        End Get
+    End Property
+
+    Friend ReadOnly Property GetFormulaMenuItem3 As CheckBox
+        Get
+            Return CHKJuliaNova
+        End Get
+    End Property
+
+    Friend ReadOnly Property GetFormulaMenuItem4 As CheckBox
+        Get
+            Return CHKJuliaBShip
+        End Get
+    End Property
+
+    Friend ReadOnly Property kp As CheckBox
+        Get
+            Return CHKJuliaSet
+        End Get
+    End Property
+
+    Friend ReadOnly Property lr As CheckBox
+        Get
+            Return CHKJuliaPhoenix
+        End Get
+    End Property
+
+    Friend ReadOnly Property ku As CheckBox
+        Get
+            Return CHKJuliaNova
+        End Get
+    End Property
+
+    Friend ReadOnly Property mf As CheckBox
+        Get
+            Return CHKJuliaBShip
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Only digits and control keys such as Backspace get through, so neither the
     ''' GetText(-671543668) character nor a separator can be typed here. Enter commits the value
     ''' through the LostFocus logic, then recomputes the kind and redraws.
@@ -688,19 +744,19 @@ Partial Class FractalForm2
         ValidarTexto(sender, EditAction.ParteImaginaria, EditTarget.ConstanteC)
     End Sub
 
-    Private Sub CHKJuliaSet_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaSet.CheckStateChanged
+    Private Sub CHKJuliaSet_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaSet.CheckedChanged
         Me.CambiarModoJulia(sender, e)
     End Sub
 
-    Private Sub CHKJuliaNova_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaNova.CheckStateChanged
+    Private Sub CHKJuliaNova_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaNova.CheckedChanged
         Me.CambiarModoJulia(sender, e)
     End Sub
 
-    Private Sub CHKJuliaPhoenix_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaPhoenix.CheckStateChanged
+    Private Sub CHKJuliaPhoenix_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaPhoenix.CheckedChanged
         Me.CambiarModoJulia(sender, e)
     End Sub
 
-    Private Sub CHKJuliaBShip_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaBShip.CheckStateChanged
+    Private Sub CHKJuliaBShip_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKJuliaBShip.CheckedChanged
         Me.CambiarModoJulia(sender, e)
     End Sub
 
@@ -870,15 +926,15 @@ Partial Class FractalForm2
         End If
     End Sub
 
-    Private Sub CHKInvertirMandelbrot_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirMandelbrot.CheckStateChanged
+    Private Sub CHKInvertirMandelbrot_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirMandelbrot.CheckedChanged
         CambiarInversion(sender, e)
     End Sub
 
-    Private Sub CHKInvertirPhoenix_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirPhoenix.CheckStateChanged
+    Private Sub CHKInvertirPhoenix_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirPhoenix.CheckedChanged
         CambiarInversion(sender, e)
     End Sub
 
-    Private Sub CHKInvertirNova_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirNova.CheckStateChanged
+    Private Sub CHKInvertirNova_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirNova.CheckedChanged
         CambiarInversion(sender, e)
     End Sub
 
@@ -890,7 +946,7 @@ Partial Class FractalForm2
         CambiarInversion(sender, e)
     End Sub
 
-    Private Sub CHKInvertirBuddhabrot_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirBuddhabrot.CheckStateChanged
+    Private Sub CHKInvertirBuddhabrot_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKInvertirBuddhabrot.CheckedChanged
         CambiarInversion(sender, e)
     End Sub
 

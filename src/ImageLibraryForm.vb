@@ -169,7 +169,7 @@ Friend NotInheritable Class ImageLibraryForm
         RefreshItems()
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub AlCerrar(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Hide()
@@ -177,7 +177,7 @@ Friend NotInheritable Class ImageLibraryForm
         End If
     End Sub
 
-    Private Sub OnVisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+    Private Sub AlCambiarVisible(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
         If Visible Then RefreshItems()
     End Sub
 End Class

@@ -128,8 +128,8 @@ Friend NotInheritable Class ImportService
     End Function
 
     ''' <summary>
-    ''' Writes the fields of a record into a window. A number that does not read back keeps the
-    ''' window's value.
+    ''' Writes the fields of a record into a window. A number or colour that does not read back
+    ''' keeps the window's value.
     ''' </summary>
     Friend Shared Sub AplicarRegistro(ByVal Hijo As FractalForm, ByVal Registro As String())
         Dim SepA As String = StringDecoder.GetText(-671535737)
@@ -150,7 +150,7 @@ Friend NotInheritable Class ImportService
                 .Mode2 = CType(CInt(Numero(Mid(Desplazamiento, InStr(Desplazamiento, SepC) + SepC.Length), 0)), KindTextConverter.ItemKind)
                 Desplazamiento = Strings.Left(Desplazamiento, InStr(Desplazamiento, SepC) - 1)
                 .SelectionRadius = Numero(Paleta(2), .SelectionRadius)
-                .FallbackColor = ColorPalettes.ParseColor(Paleta(3))
+                .FallbackColor = Tono(Paleta(3), .FallbackColor)
                 .BitmapFileName = Paleta(4)
                 .ColorMap = PaletaPorNombre(Hijo, Paleta(5))
                 .Preview = Complejo(Paleta(6), .Preview)
@@ -159,7 +159,7 @@ Friend NotInheritable Class ImportService
             End If
             .UseInteriorColor = InStr(Desplazamiento, SepB) > 0
             If .UseInteriorColor Then
-                .InteriorColor = ColorPalettes.ParseColor(Mid(Desplazamiento, InStr(Desplazamiento, SepB) + SepB.Length))
+                .InteriorColor = Tono(Mid(Desplazamiento, InStr(Desplazamiento, SepB) + SepB.Length), .InteriorColor)
                 Desplazamiento = Strings.Left(Desplazamiento, InStr(Desplazamiento, SepB) - 1)
             End If
             .PaletteOffset = CInt(Numero(Desplazamiento, .PaletteOffset))
@@ -205,6 +205,14 @@ Friend NotInheritable Class ImportService
         Dim Valor As Double
         If Double.TryParse(Texto, NumberStyles.Float, LocalizationSettings._secondaryCulture, Valor) Then Return Valor
         Return Anterior
+    End Function
+
+    Private Shared Function Tono(ByVal Texto As String, ByVal Anterior As Color) As Color
+        Try
+            Return ColorPalettes.ParseColor(Texto)
+        Catch ex As FormatException
+            Return Anterior
+        End Try
     End Function
 
     Private Shared Function Complejo(ByVal Texto As String, ByVal Anterior As Complex) As Complex

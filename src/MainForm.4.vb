@@ -236,9 +236,9 @@ Partial Friend NotInheritable Class MainForm
                     Case UCase(Item).EndsWith(StringDecoder.GetText(-671533365)), UCase(Item).EndsWith(StringDecoder.GetText(-671533514)), UCase(Item).EndsWith(StringDecoder.GetText(-671530321)) : ReDim Preserve NovetudFiles(NovetudFiles.Length) : NovetudFiles(NovetudFiles.Length - 1) = Item
                 End Select
             Next
-            If VentaFiles.Length > -1 Then AppHost.Forms.ImportForm.OnImportRequested(VentaFiles, Nothing)
-            If DeclinadosFiles.Length > -1 Then AppHost.Forms.ImageLibraryForm.ImportFiles(DeclinadosFiles, Nothing)
-            If NovetudFiles.Length > -1 Then AppHost.Forms.ImageLibraryForm.ImportExtraFiles(NovetudFiles, Nothing)
+            If VentaFiles.Length > 0 Then AppHost.Forms.ImportForm.OnImportRequested(VentaFiles, Nothing)
+            If DeclinadosFiles.Length > 0 Then AppHost.Forms.ImageLibraryForm.ImportFiles(DeclinadosFiles, Nothing)
+            If NovetudFiles.Length > 0 Then AppHost.Forms.ImageLibraryForm.ImportExtraFiles(NovetudFiles, Nothing)
         End If
     End Sub
 #End Region

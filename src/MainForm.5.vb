@@ -134,10 +134,10 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub ApplyPaperSize(ByVal sender As Object, ByVal e As EventArgs)
 
-        With New Bitmap(1, 1, PixelFormat.Format24bppRgb)
-            ' 0.3937... is inches per centimetre, so this is 4 cm at the resolution a new bitmap
-            ' reports; at 96 dpi that is 4 × 0.3937 × 96 ≈ 151, giving 151 × 151 pixels.
-            ApplyChildSize(Nothing, Nothing, New Drawing.Size(CInt(.HorizontalResolution * 4 * 0.39370078740157477), CInt(.VerticalResolution * 4 * 0.39370078740157477)))
+        With CreateGraphics()
+            ' 0.3937... is inches per centimetre, so this is 4 cm at the screen's resolution (a new
+            ' bitmap reports 0 under Mono); at 96 dpi that is 4 × 0.3937 × 96 ≈ 151, giving 151 × 151 pixels.
+            ApplyChildSize(Nothing, Nothing, New Drawing.Size(CInt(.DpiX * 4 * 0.39370078740157477), CInt(.DpiY * 4 * 0.39370078740157477)))
         End With
 
     End Sub
@@ -311,10 +311,10 @@ Partial Friend NotInheritable Class MainForm
 
         Dim dpiSize As Size
 
-        With New Bitmap(1, 1, PixelFormat.Format24bppRgb)
+        With CreateGraphics()
             ' Same 4 cm conversion as the paper size command, so the label shows the size that
             ' command applies.
-            dpiSize = New Drawing.Size(CInt(.HorizontalResolution * 4 * 0.39370078740157477), CInt(.VerticalResolution * 4 * 0.39370078740157477))
+            dpiSize = New Drawing.Size(CInt(.DpiX * 4 * 0.39370078740157477), CInt(.DpiY * 4 * 0.39370078740157477))
         End With
 
         ' The screen ratio is shown to three decimals, e.g. 1920 / 1080 gives 1.778.
@@ -607,7 +607,8 @@ Partial Friend NotInheritable Class MainForm
             .FallbackColor = Color.Black
             .BitmapFileName = LocalizedResources.GetString06()
             .UseInteriorColor = True
-            .InteriorColor = Color.Black
+            ' The bifurcation diagrams plot their points in the interior colour, on black.
+            .InteriorColor = IIf(FlagsHelper.IsNorth(kind), Color.White, Color.Black)
             .RefreshWhileRendering = True
             Dim bounds() As Double = {-2, 2, -2, 2}
             Select Case kind
@@ -626,6 +627,8 @@ Partial Friend NotInheritable Class MainForm
                         Case FractalKind.BIFLYAPUNOVM : bounds = New Double() {-1, 3, -1, 3} : .MaxIterations = 40
                     End Select
             End Select
+            ' The root-finding and Nova kinds solve z^3 - 1; the Nova M kinds start from its root 1.
+            If FlagsHelper.IsCenter(kind) Or FlagsHelper.IsRight(kind) Then .Exponent = 3
             If FlagsHelper.IsRight(kind) AndAlso FlagsHelper.HasOffset(kind) Then .InitialValue = New Complex(1, 0)
             If FlagsHelper.UsesMask(kind) Then
                 ' The first Lyapunov item of each kind takes the AB sequence, the second a random one.

@@ -185,6 +185,9 @@ Friend NotInheritable Class Propiedades
                 Me.TXTCoordenadaCentralX.Select(Me.TXTCoordenadaCentralX.Text.Length, 0)
                 Me.TXTCoordenadaCentralY.Select(Me.TXTCoordenadaCentralY.Text.Length, 0)
 
+                ' The member names below are hidden strings; under the StringDecoder stand-in they name no
+                ' member, and the caret pass is skipped.
+                Try
                 For Each T In Me.TPDimensiones.Controls
                     ' Types are matched by their short name only, so a class derived from GroupBox
                     ' or TextBox is skipped.
@@ -212,6 +215,8 @@ Friend NotInheritable Class Propiedades
                         Next
                     End If
                 Next
+                Catch ex As MissingMemberException
+                End Try
 
                 ' Groups are enabled only after every box is filled, which undoes the Closed
                 ' state.

@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class SettingsForm
     ''' Ignored while _showTerms is set. Turning the option on runs the tools window's anti-alias
     ''' step, and turning it off redraws. While calculating, only the setting is stored.
     ''' </summary>
-    Friend Sub OnAntiAliasToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKAntiAlias.CheckStateChanged
+    Friend Sub OnAntiAliasToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKAntiAlias.CheckedChanged
         If Not LocalizationSettings._showTerms Then
             My.Forms.MainForm.ActiveChild.AntiAlias = CType(IIf(CHKAntiAlias.Checked, RepeatChoice.Yes, RepeatChoice.No), RepeatChoice)
             If Not My.Forms.MainForm.ActiveChild.IsCalculating Then
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class SettingsForm
     ''' Turning this off resets LastIterationColor to entry 0 of the kind's palette for palette and
     ''' gradient kinds. Other kinds keep their colour.
     ''' </summary>
-    Friend Sub OnColorLastIterationToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKColorearUltimaIteracion.CheckStateChanged
+    Friend Sub OnColorLastIterationToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKColorearUltimaIteracion.CheckedChanged
         If Not LocalizationSettings._showTerms Then
             If Not CHKColorearUltimaIteracion.Checked Then
                 Dim tipo As FractalKind = My.Forms.MainForm.ActiveChild.Kind
@@ -135,14 +135,14 @@ Partial Friend NotInheritable Class SettingsForm
     ''' This handler has no _showTerms guard, so loading the settings writes the same value back.
     ''' Switching on mid-calculation shows the rendered image at once.
     ''' </summary>
-    Private Sub OnRefreshToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKRefresco.CheckStateChanged
+    Private Sub OnRefreshToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKRefresco.CheckedChanged
         My.Forms.MainForm.ActiveChild.AutoRefresh = CHKRefresco.Checked
         If My.Forms.MainForm.ActiveChild.IsCalculating And CHKRefresco.Checked Then
             My.Forms.MainForm.ActiveChild.GetPictureBox().Image = My.Forms.MainForm.ActiveChild.RenderedImage
         End If
     End Sub
 
-    Friend Sub OnSaveToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKGuardar.CheckStateChanged
+    Friend Sub OnSaveToggled(ByVal sender As Object, ByVal e As EventArgs) Handles CHKGuardar.CheckedChanged
         My.Forms.MainForm.ActiveChild.AutoSave = CHKGuardar.Checked
     End Sub
 

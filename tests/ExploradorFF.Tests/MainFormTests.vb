@@ -20,6 +20,16 @@ Public Class MainFormTests
         Return colors.Count
     End Function
 
+    Private Shared Function Signature(ByVal image As Bitmap) As Long
+        Dim sum As Long = 0
+        For x As Integer = 0 To image.Width - 1 Step 3
+            For y As Integer = 0 To image.Height - 1 Step 3
+                sum = (sum * 31 + image.GetPixel(x, y).ToArgb()) Mod 1000000007
+            Next
+        Next
+        Return sum
+    End Function
+
     <Fact>
     Public Sub StartShowsARenderedMandelbrot()
         Dim main As MainForm = StartMainWindow()
@@ -80,9 +90,9 @@ Public Class MainFormTests
         Dim main As MainForm = StartMainWindow()
         Try
             Dim child As FractalForm = main.ActiveChild
-            main.menuItem50.PerformClick()
-            Assert.True(child.CancelRequested)
-            child.Render(False, True, True, False)
+            ' The stop item is clicked while the start item's render runs (its loop pumps messages).
+            main.BeginInvoke(New Action(Sub() main.menuItem50.PerformClick()))
+            main.menuItem51.PerformClick()
             Assert.NotEqual(0, child.CurrentColumn)
             main.menuItem68.PerformClick()
             Assert.Equal(0, child.CurrentColumn)
@@ -97,16 +107,16 @@ Public Class MainFormTests
         Try
             Dim child As FractalForm = main.ActiveChild
             Dim centre As New Point(child.Canvas.Width \ 2, child.Canvas.Height \ 2)
+            Dim before As Long = Signature(child.Canvas)
+            CType(main.menuDropDown20.DropDownItems(3), ToolStripMenuItem).PerformClick()
+            Assert.NotEqual(before, Signature(child.Canvas))
             main.menuItem142.PerformClick()
             Assert.Equal(Color.Red.ToArgb(), child.Canvas.GetPixel(centre.X, centre.Y).ToArgb())
+            main.menuItem273.PerformClick()
+            Assert.Equal(KindTextConverter.ItemKind.AUXR, child.Mode2)
             main.menuItem233.PerformClick()
             Assert.Equal(RepeatChoice.Yes, child.Mode)
             Assert.Equal(4, CInt(child.Quality))
-            main.menuItem273.PerformClick()
-            Assert.Equal(KindTextConverter.ItemKind.AUXR, child.Mode2)
-            Dim before As Integer = child.Canvas.GetPixel(1, 1).ToArgb()
-            CType(main.menuDropDown20.DropDownItems(3), ToolStripMenuItem).PerformClick()
-            Assert.NotEqual(before, child.Canvas.GetPixel(1, 1).ToArgb())
         Finally
             main.Close()
         End Try

@@ -1,0 +1,105 @@
+Imports System.IO
+
+''' <summary>
+''' The parameter files: export of the active fractal to a signed text, import of that text and of a
+''' package holding it into a new fractal window, and the refusal of a corrupted signature.
+''' </summary>
+Public Class ParameterFilesTests
+
+    Private Shared Function StartMainWindow() As MainForm
+        Dim main As MainForm = AppHost.Forms.MainForm
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Runs the action while closing every message box it shows; returns how many it showed.
+    ''' </summary>
+    Private Shared Function ClosingMessages(ByVal action As Action) As Integer
+        Dim count As Integer = 0
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                       count += 1
+                                       box.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+        End Try
+        Return count
+    End Function
+
+    ''' <summary>
+    ''' A zoomed Julia window exported through the dialog's simple (clipboard) export.
+    ''' </summary>
+    Private Shared Function ExportZoomedJulia(ByVal main As MainForm) As String
+        Dim child As FractalForm = main.NewFractal(FractalKind.JULIA2)
+        child.MinReal = -0.7512 : child.MaxReal = 0.4137 : child.MinImaginary = -0.3101 : child.MaxImaginary = 0.5523
+        child.MaxIterations = 321
+        Dim export As ParametersExportForm = AppHost.Forms.ParametersExportForm
+        export.Show()
+        export.RBSencillo.Checked = True
+        ClosingMessages(Sub() export.BTNExportar.PerformClick())
+        export.Close()
+        Return Clipboard.GetText()
+    End Function
+
+    Private Shared Sub AssertSameFractal(ByVal expected As FractalForm, ByVal actual As FractalForm)
+        Assert.NotSame(expected, actual)
+        Assert.Equal(expected.ActiveTool, actual.ActiveTool)
+        Assert.Equal(New Double() {expected.MinReal, expected.MaxReal, expected.MinImaginary, expected.MaxImaginary},
+                     New Double() {actual.MinReal, actual.MaxReal, actual.MinImaginary, actual.MaxImaginary})
+        Assert.Equal(expected.MaxIterations, actual.MaxIterations)
+        Assert.Equal(expected.Exponent, actual.Exponent)
+    End Sub
+
+    <Fact>
+    Public Sub ExportedTextAndPackageImportIntoWindowsWithTheSameFractal()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim text As String = ExportZoomedJulia(main)
+            Dim exported As FractalForm = main.ActiveChild
+            Dim import As ImportForm = AppHost.Forms.ImportForm
+            import.Show()
+            import.TXTDatos.Text = text
+            Assert.Equal(0, ClosingMessages(Sub() import.BTNImportar.PerformClick()))
+            AssertSameFractal(exported, main.ActiveChild)
+
+            ' The full export's package: the signed text in its parameters file.
+            Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+            Directory.CreateDirectory(folder)
+            File.WriteAllText(Path.Combine(folder, "1" & mEngine.Constantes.Extension), text & vbCrLf)
+            Dim package As String = Path.Combine(folder, "p" & mEngine.Constantes.Comprimido)
+            Call New ImportSession(package).AñadirEntradas(Directory.GetFiles(folder))
+            import.OnImportRequested(New String() {package}, Nothing)
+            AssertSameFractal(exported, main.ActiveChild)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CorruptedSignatureOrShortTextIsRefusedWithAMessage()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim text As String = ExportZoomedJulia(main)
+            Dim windows As Integer = main.MdiChildren.Length
+            Dim import As ImportForm = AppHost.Forms.ImportForm
+            Dim corrupted As String = text.Substring(0, 5) & If(text(5) = "A"c, "B", "A") & text.Substring(6)
+            Dim accepted As Boolean = True
+            Assert.Equal(1, ClosingMessages(Sub() accepted = import.ProcessImportedFile(corrupted, Nothing)))
+            Assert.False(accepted)
+            Assert.Equal(1, ClosingMessages(Sub() accepted = import.ProcessImportedFile(Strings.Right(text, 27), "x.ff5")))
+            Assert.False(accepted)
+            Assert.Equal(windows, main.MdiChildren.Length)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+End Class
