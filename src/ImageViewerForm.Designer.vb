@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class ImageViewerForm
         Me._taskImageList.ImageSize = New Size(16, 16)
         Me._tabAreas.ImageList = Me._taskImageList
         Me._tabAreas.Multiline = True
-        Me._tabAreas.Bounds = New Rectangle(4, 4, 340, 292)
+        Me._tabAreas.Bounds = New Rectangle(4, 4, 470, 292)
         Me._tabAreas.TabPages.AddRange(pages)
 
         ' General: exponent, zoom, iterations, rotation and palette shift, one row each.
@@ -174,16 +174,16 @@ Partial Friend NotInheritable Class ImageViewerForm
         PlacePair(Me._trapTab, Me._trapSizeGroup, Me._txIncrementLabel, Me._txIncrementScroll, Me._txDecLabel, Me._tyIncrementLabel, Me._tyIncrementScroll, Me._tyDecLabel, Me._trapShiftButton, 54)
 
         ' Combined: the rows of every enabled animation, checked to run together.
-        Me._typeColumn.Width = 90 : Me._valuesColumn.Width = 120 : Me._actionColumn.Width = 90
+        Me._typeColumn.Width = 120 : Me._valuesColumn.Width = 180 : Me._actionColumn.Width = 120
         Me._combinedTaskList.Columns.AddRange(New ColumnHeader() {Me._typeColumn, Me._valuesColumn, Me._actionColumn})
         Me._combinedTaskList.View = View.Details
         Me._combinedTaskList.CheckBoxes = True
         Me._combinedTaskList.FullRowSelect = True
         Me._combinedTaskList.SmallImageList = Me._taskImageList
-        Me._combinedTaskList.Bounds = New Rectangle(4, 4, 322, 190)
+        Me._combinedTaskList.Bounds = New Rectangle(4, 4, 452, 190)
         Me._selectAllCheck.Name = "CheckBox67" : Me._selectAllCheck.Text = Me._selectAllCheck.Name
         Me._selectAllCheck.Bounds = New Rectangle(6, 200, 150, 24)
-        Me._combinedButton.Bounds = New Rectangle(246, 200, 80, 24)
+        Me._combinedButton.Bounds = New Rectangle(366, 200, 90, 24)
         Me._combinedTab.Controls.AddRange(New Control() {Me._combinedTaskList, Me._selectAllCheck, Me._combinedButton})
 
         ' Julia map: tiles per side, the fit option, start, progress, preview, save and discard.
@@ -193,18 +193,18 @@ Partial Friend NotInheritable Class ImageViewerForm
         Me._juliaMapLabel.Location = New Point(8, 18)
         Me._juliaMapLabel.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515570), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671535314) & Me._juliaMapScroll.Value
         Me._squareLabel.AutoSize = True
-        Me._juliaMapScroll.Bounds = New Rectangle(8, 40, 150, 17)
+        Me._juliaMapScroll.Bounds = New Rectangle(8, 40, 220, 17)
         Me._fitJuliasCheck.Name = "CheckBox49" : Me._fitJuliasCheck.Text = Me._fitJuliasCheck.Name
-        Me._fitJuliasCheck.Bounds = New Rectangle(8, 64, 150, 24)
-        Me._juliaMapButton.Bounds = New Rectangle(8, 94, 150, 24)
-        Me._taskProgressLabel.Bounds = New Rectangle(8, 126, 150, 40)
+        Me._fitJuliasCheck.Bounds = New Rectangle(8, 64, 220, 24)
+        Me._juliaMapButton.Bounds = New Rectangle(8, 94, 220, 24)
+        Me._taskProgressLabel.Bounds = New Rectangle(8, 126, 220, 40)
         Me._taskProgressLabel.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515529), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671546041)
         Me._progressPreview.BorderStyle = BorderStyle.FixedSingle
-        Me._progressPreview.Bounds = New Rectangle(166, 18, 150, 150)
+        Me._progressPreview.Bounds = New Rectangle(264, 18, 180, 150)
         Me._saveImageButton.Name = "Button47" : Me._saveImageButton.Text = Me._saveImageButton.Name
-        Me._saveImageButton.Bounds = New Rectangle(166, 174, 72, 24)
+        Me._saveImageButton.Bounds = New Rectangle(264, 174, 86, 24)
         Me._discardButton.Name = "Button50" : Me._discardButton.Text = Me._discardButton.Name
-        Me._discardButton.Bounds = New Rectangle(244, 174, 72, 24)
+        Me._discardButton.Bounds = New Rectangle(358, 174, 86, 24)
         Me._juliaMapGroup.Controls.AddRange(New Control() {Me._squareLabel, Me._juliaMapLabel, Me._juliaMapScroll, Me._fitJuliasCheck, Me._juliaMapButton, Me._taskProgressLabel, Me._progressPreview, Me._saveImageButton, Me._discardButton})
         Me._juliaMapTab.Controls.Add(Me._juliaMapGroup)
 
@@ -232,15 +232,15 @@ Partial Friend NotInheritable Class ImageViewerForm
         Me._tyIncrementLabel.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515417), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671546041)
 
         ' The step trackbar, its label and the reset button under the tabs.
-        Me._taskGroup.Bounds = New Rectangle(4, 300, 340, 76)
-        Me._decimalLabel.Bounds = New Rectangle(8, 16, 220, 16)
-        Me._decimalTrackBar.Bounds = New Rectangle(8, 34, 220, 36)
+        Me._taskGroup.Bounds = New Rectangle(4, 300, 470, 76)
+        Me._decimalLabel.Bounds = New Rectangle(8, 16, 340, 16)
+        Me._decimalTrackBar.Bounds = New Rectangle(8, 34, 340, 36)
         Me._decimalTrackBar.Maximum = 2
         Me._resetValuesButton.Name = "Button6" : Me._resetValuesButton.Text = Me._resetValuesButton.Name
-        Me._resetValuesButton.Bounds = New Rectangle(246, 36, 86, 24)
+        Me._resetValuesButton.Bounds = New Rectangle(366, 36, 96, 24)
         Me._taskGroup.Controls.AddRange(New Control() {Me._decimalLabel, Me._decimalTrackBar, Me._resetValuesButton})
 
-        Me.ClientSize = New Size(348, 380)
+        Me.ClientSize = New Size(478, 380)
         Me.Controls.AddRange(New Control() {Me._tabAreas, Me._taskGroup})
         Me.FormBorderStyle = FormBorderStyle.FixedToolWindow
         Me.MaximizeBox = False
@@ -303,11 +303,11 @@ Partial Friend NotInheritable Class ImageViewerForm
     Private Shared Sub PlaceRow(ByVal group As GroupBox, ByVal row As Control(), ByVal top As Integer)
         row(0).AutoSize = True
         row(0).Location = New Point(8, top)
-        row(1).Bounds = New Rectangle(8, top + 16, 226, 17)
-        row(2).Bounds = New Rectangle(242, top + 10, 82, 24)
+        row(1).Bounds = New Rectangle(8, top + 16, 340, 17)
+        row(2).Bounds = New Rectangle(358, top + 10, 90, 24)
         group.Controls.AddRange(New Control() {row(0), row(1), row(2)})
         If row(3) IsNot Nothing Then
-            row(3).Bounds = New Rectangle(222, top, 12, 14)
+            row(3).Bounds = New Rectangle(336, top, 12, 14)
             group.Controls.Add(row(3))
         End If
     End Sub

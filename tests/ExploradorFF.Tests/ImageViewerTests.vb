@@ -34,10 +34,13 @@ Public Class ImageViewerTests
     End Sub
 
     Private Shared Function State(ByVal fractal As FractalForm) As String
-        Return String.Join("|", fractal.Exponent, fractal.MaxIterations, fractal.MinReal, fractal.MaxReal, fractal.MinImaginary, fractal.MaxImaginary,
-                           fractal.PaletteOffset, RootLocator.FormatComplex(fractal.InitialValue), RootLocator.FormatComplex(fractal.Offset),
-                           RootLocator.FormatComplex(fractal.Momentum), RootLocator.FormatComplex(fractal.Relaxation), fractal.SelectionRadius,
-                           RootLocator.FormatComplex(fractal.Preview), RootLocator.FormatRoots(fractal.Roots))
+        Dim values As New List(Of Object) From {fractal.Exponent, fractal.MaxIterations, fractal.MinReal, fractal.MaxReal, fractal.MinImaginary,
+                                                fractal.PaletteOffset, fractal.SelectionRadius, fractal.Roots.Length}
+        For Each value As Complex In New Complex() {fractal.InitialValue, fractal.Offset, fractal.Momentum, fractal.Relaxation, fractal.Preview}
+            values.Add(value.Real())
+            values.Add(value.Imaginary())
+        Next
+        Return String.Join("|", values)
     End Function
 
     <Fact>
@@ -62,15 +65,15 @@ Public Class ImageViewerTests
                 New Object() {viewer.TabPage56, New HScrollBar() {viewer.GetHScrollBar60()}, viewer.GetButton58()},
                 New Object() {viewer.TabPage56, New HScrollBar() {viewer.GetHScrollBar69(), viewer.GetHScrollBar71()}, viewer.GetButton72()}}
             For Each job As Object() In jobs
+                Dim button As Button = job(2)
                 viewer.TabAreas.SelectedTab = job(0)
                 Application.DoEvents()
                 For Each bar As HScrollBar In job(1)
                     bar.Value = bar.Maximum \ 10
                 Next
-                Dim button As Button = job(2)
                 Dim before As String = State(main.ActiveChild)
                 ClickThrough(button, 600)
-                Assert.NotEqual(before, State(main.ActiveChild))
+                Assert.True(before <> State(main.ActiveChild), "job " & Array.IndexOf(jobs, job))
                 Assert.Equal(idle, button.Text)
                 Assert.Null(main.EditingView)
                 For Each bar As HScrollBar In job(1)
