@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class ImageViewerForm
             Or (AppHost.cig.cpq.aqd.cac.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.cac, Nothing)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)
             AppHost.cig.cpc.bjc(StringDecoder.GetText(-671544892), True, Nothing)
-            AppHost.cig.cpc.bjc(AppHost.cig.cpq.aqf.Length - 1, ImportKind.None)
+            AppHost.cig.cpc.bjc(AppHost.cig.cpq.aqf.Length - 1, ImportService.ImportKind.None)
             ' Drops the last entry of aqf after its last index has been passed to bjc.
             ReDim Preserve AppHost.cig.cpq.aqf(AppHost.cig.cpq.aqf.Length - 2)
             Me.CancelRequested = False

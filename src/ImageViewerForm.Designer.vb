@@ -141,7 +141,6 @@ Partial Friend NotInheritable Class ImageViewerForm
         Me._taskImageList.ColorDepth = ColorDepth.Depth32Bit
         Me._taskImageList.ImageSize = New Size(16, 16)
         Me._tabAreas.ImageList = Me._taskImageList
-        Me._tabAreas.Multiline = True
         Me._tabAreas.Bounds = New Rectangle(4, 4, 470, 292)
         Me._tabAreas.TabPages.AddRange(pages)
 

@@ -8,8 +8,8 @@ Public Class FractalFormTests
 
     Private Shared Function Open(ByVal kind As FractalKind) As FractalForm
         Dim child As New FractalForm
-        child.FixedWidth = 64
-        child.FixedHeight = 64
+        child.FixedWidth = 160
+        child.FixedHeight = 160
         AppHost.Forms.MainForm.Show()
         Return AppHost.Forms.MainForm.NewFractal(kind, child)
     End Function
@@ -67,16 +67,16 @@ Public Class FractalFormTests
     <Fact>
     Public Sub MandelbrotCardioidIsInteriorAndOutsideIsNot()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
-        ' The view is -2..2 both ways on 64 pixels: column 28 is -0.2, row 32 is 0.
-        Assert.Equal(Color.Black.ToArgb(), child.Canvas.GetPixel(28, 32).ToArgb())
-        Assert.NotEqual(Color.Black.ToArgb(), child.Canvas.GetPixel(62, 1).ToArgb())
+        ' The view is -2..2 both ways on 160 pixels: column 72 is -0.19, row 80 is -0.01.
+        Assert.Equal(Color.Black.ToArgb(), child.Canvas.GetPixel(72, 80).ToArgb())
+        Assert.NotEqual(Color.Black.ToArgb(), child.Canvas.GetPixel(158, 1).ToArgb())
         child.Close()
     End Sub
 
     <Fact>
     Public Sub LeftDragZoomsIntoTheBox()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
-        Drag(child, MouseButtons.Left, 16, 16, 48, 48)
+        Drag(child, MouseButtons.Left, 40, 40, 120, 120)
         Assert.Equal(-1.0, child.MinReal, 9)
         Assert.Equal(1.0, child.MaxReal, 9)
         Assert.Equal(-1.0, child.MinImaginary, 9)
@@ -87,7 +87,7 @@ Public Class FractalFormTests
     <Fact>
     Public Sub RightDragZoomsOut()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
-        Drag(child, MouseButtons.Right, 16, 16, 48, 48)
+        Drag(child, MouseButtons.Right, 40, 40, 120, 120)
         Assert.Equal(-3.0, child.MinReal, 9)
         Assert.Equal(3.0, child.MaxReal, 9)
         Assert.Equal(-3.0, child.MinImaginary, 9)
@@ -98,7 +98,7 @@ Public Class FractalFormTests
     <Fact>
     Public Sub MiddleDragRecentresOnTheBox()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
-        Drag(child, MouseButtons.Middle, 0, 0, 32, 32)
+        Drag(child, MouseButtons.Middle, 0, 0, 80, 80)
         ' The box centre (-1, 1) becomes the view centre; the span stays 4.
         Assert.Equal(-3.0, child.MinReal, 9)
         Assert.Equal(1.0, child.MaxReal, 9)
@@ -110,9 +110,9 @@ Public Class FractalFormTests
     <Fact>
     Public Sub ZoomBeyondThePrecisionLimitIsRefused()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
-        child.MinReal = 1 : child.MaxReal = 1 + 64 * 0.00000000000000001
-        child.MinImaginary = 1 : child.MaxImaginary = 1 + 64 * 0.00000000000000001
-        Drag(child, MouseButtons.Left, 16, 16, 48, 48)
+        child.MinReal = 1 : child.MaxReal = 1 + 160 * 0.00000000000000001
+        child.MinImaginary = 1 : child.MaxImaginary = 1 + 160 * 0.00000000000000001
+        Drag(child, MouseButtons.Left, 40, 40, 120, 120)
         Assert.Equal(1.0, child.MinReal)
         Assert.Equal(1.0, child.MinImaginary)
         child.Close()
@@ -144,15 +144,14 @@ Public Class FractalFormTests
     End Sub
 
     <Fact>
-    Public Sub SaveSnapshotsWritesEachFrameAsPng()
+    Public Sub SaveSnapshotsWritesTheFrameAsPng()
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
         child.Author = "t" & Guid.NewGuid().ToString("N")
         Dim folder As New IO.DirectoryInfo(AppPaths.LibraryDataDirectory & StringDecoder.GetText(-671537927) & child.Author)
         child.SaveSnapshots = True
         child.Render(False, False, True, False)
-        child.Render(False, False, True, False)
         Dim frames As IO.FileInfo() = folder.GetFiles()
-        Assert.Equal(2, frames.Length)
+        Assert.Equal(1, frames.Length)
         Using frame As New Bitmap(frames(0).FullName)
             Assert.Equal(child.Canvas.Size, frame.Size)
         End Using

@@ -16,14 +16,15 @@ Public Class ImageViewerTests
     ''' <summary>
     ''' Clicks the button and, when stopAfter is given, clicks it again after that many
     ''' milliseconds as a user stops the run; the first click returns once its loop has ended. The
-    ''' modal windows met on the way are answered with their accept button.
+    ''' modal windows met on the way are closed with the given answer, or else accepted.
     ''' </summary>
-    Private Shared Sub ClickThrough(ByVal button As Button, Optional ByVal stopAfter As Integer = -1)
+    Private Shared Sub ClickThrough(ByVal button As Button, Optional ByVal stopAfter As Integer = -1, Optional ByVal answer As DialogResult = DialogResult.None)
         Dim timer As New Timer With {.Interval = 100}
         Dim elapsed As Integer = 0
         AddHandler timer.Tick, Sub()
                                    elapsed += timer.Interval
                                    For Each dialog As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                       If dialog.Modal And answer <> DialogResult.None Then dialog.DialogResult = answer : Return
                                        If dialog.Modal Then dialog.AcceptButton.PerformClick() : Return
                                    Next
                                    If elapsed = stopAfter Then button.PerformClick()
@@ -48,6 +49,9 @@ Public Class ImageViewerTests
         Dim viewer As ImageViewerForm = OpenAnimations()
         Dim main As MainForm = AppHost.Forms.MainForm
         Try
+            ' A Julia window, whose constant C is not taken from the view on each render.
+            main.menuItem33.PerformClick()
+            Application.DoEvents()
             Dim idle As String = viewer.GetButton11().Text
             ' Tab, bars set to a rate, start/stop button: exponent, zoom, iterations, rotation,
             ' palette, pan, Z0, C, D, R, trap size, trap centre.
@@ -127,6 +131,23 @@ Public Class ImageViewerTests
         Finally
             AppHost.Forms.MainForm.Close()
             IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StoppedJuliaMapCanBeDiscarded()
+        Dim viewer As ImageViewerForm = OpenAnimations()
+        Try
+            viewer.TabAreas.SelectedTab = viewer.TabPage2
+            Application.DoEvents()
+            viewer.GetHScrollBar43().Value = 20
+            ' Stopped partway, the map is offered with a discard choice (Abort), which clears it.
+            ClickThrough(viewer.GetButton45(), 500, DialogResult.Abort)
+            Assert.Null(viewer.PictureBox46.Image)
+            Assert.False(viewer.Button47.Enabled)
+            Assert.Equal(viewer.GetButton11().Text, viewer.GetButton45().Text)
+        Finally
+            AppHost.Forms.MainForm.Close()
         End Try
     End Sub
 

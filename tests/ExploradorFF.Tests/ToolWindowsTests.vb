@@ -63,9 +63,9 @@ Public Class ToolWindowsTests
             Assert.Equal(child.Mask.Length - 1, editor.TBLongitudSecuenciaLyapunov.Value)
             Assert.Equal(child.Mask(1), editor.SecuenciaLyapunovCHK01.Checked)
             Dim before As Bitmap = CType(child.Canvas.Clone(), Bitmap)
-            editor.TBLongitudSecuenciaLyapunov.Value = 3
-            editor.SecuenciaLyapunovCHK02.Checked = True
-            Assert.Equal(New Boolean() {editor.SecuenciaLyapunovCHK00.Checked, editor.SecuenciaLyapunovCHK01.Checked, True, False}, child.Mask)
+            editor.TBLongitudSecuenciaLyapunov.Value = 2
+            editor.SecuenciaLyapunovCHK00.Checked = True
+            Assert.Equal(New Boolean() {True, child.Mask(1), False}, child.Mask)
             editor.BTNAplicarLyapunov.PerformClick()
             Assert.Equal(FractalKind.BIFLYAPUNOVL, child.ActiveTool)
             Assert.True(Differs(before, child.Canvas))
@@ -138,9 +138,9 @@ Public Class ToolWindowsTests
             Dim child As FractalForm = main.ActiveChild
             main.menuItem15.PerformClick()
             Dim options As SettingsForm = AppHost.Forms.StatisticsForm
-            Assert.Equal(child.RefreshWhileRendering, options.CHKRefresco.Checked)
-            options.CHKGuardar.Checked = Not child.SaveSnapshots
-            Assert.Equal(options.CHKGuardar.Checked, child.SaveSnapshots)
+            Assert.Equal(child.SaveSnapshots, options.CHKGuardar.Checked)
+            options.CHKRefresco.Checked = Not child.RefreshWhileRendering
+            Assert.Equal(options.CHKRefresco.Checked, child.RefreshWhileRendering)
             options.ApplyLastIterationColor(Color.Red)
             Assert.Equal(Color.Red.ToArgb(), child.Canvas.GetPixel(child.Canvas.Width \ 2, child.Canvas.Height \ 2).ToArgb())
         Finally
