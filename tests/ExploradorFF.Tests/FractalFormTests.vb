@@ -148,13 +148,16 @@ Public Class FractalFormTests
         Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
         child.Author = "t" & Guid.NewGuid().ToString("N")
         Dim folder As New IO.DirectoryInfo(AppPaths.LibraryDataDirectory & StringDecoder.GetText(-671537927) & child.Author)
+        ' Frame names start with the folder, the separator and Author again, as Render builds them.
+        Dim prefix As String = folder.FullName & StringDecoder.GetText(-671537927) & child.Author
         child.SaveSnapshots = True
         child.Render(False, False, True, False)
-        Dim frames As IO.FileInfo() = folder.GetFiles()
+        Dim frames As String() = IO.Directory.GetFiles(IO.Path.GetDirectoryName(prefix), IO.Path.GetFileName(prefix) & "*")
         Assert.Equal(1, frames.Length)
-        Using frame As New Bitmap(frames(0).FullName)
+        Using frame As New Bitmap(frames(0))
             Assert.Equal(child.Canvas.Size, frame.Size)
         End Using
+        IO.File.Delete(frames(0))
         folder.Delete(True)
         child.Close()
     End Sub
