@@ -106,8 +106,8 @@ Partial Friend NotInheritable Class FractalForm
     Friend MinReal, MaxReal, MinImaginary, MaxImaginary As Double
     Friend StartX, StartY, EndX As Double
     Friend EndY As Double
-    Friend GripTop As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripRight As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripBottom As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripLeft As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripCenter As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), _
-           GripNorth As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30), GripSouth As New FractalRenderer(CType(1, FractalRenderer.ZoomMode), 30)
+    Friend GripTop As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), GripRight As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), GripBottom As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), GripLeft As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), GripCenter As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), _
+           GripNorth As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30), GripSouth As New FractalRenderer(FractalRenderer.ZoomMode.Parameters, 30)
     Friend IsDirty As Boolean
     Friend IsMoving As Boolean
 
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class FractalForm
             ' BackgroundImage, whatever its size.
             Canvas = BackgroundImage
         Else
-            Canvas = New Bitmap(_pictureCanvas.ClientSize.Width, _pictureCanvas.ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Canvas = New Bitmap(_pictureCanvas.ClientSize.Width, _pictureCanvas.ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
         End If
         _pictureCanvas.Image = Canvas
         ' Default palettes load only when empty, so palettes supplied before loading are kept.

@@ -174,6 +174,17 @@ Public Class FractalFormTests
     End Sub
 
     <Fact>
+    Public Sub OrbitTrapColoursMissesWithTheOpaqueFallback()
+        Dim child As FractalForm = Open(FractalKind.MANDELBROT2)
+        child.Mode2 = KindTextConverter.ItemKind.Circulo
+        child.FallbackColor = Color.Lime
+        child.Render(False, False, True, False)
+        ' 1.9+1.9i escapes at once without touching the circle of radius 0.5 round 0.
+        Assert.Equal(Color.Lime.ToArgb(), child.Canvas.GetPixel(158, 1).ToArgb())
+        child.Close()
+    End Sub
+
+    <Fact>
     Public Sub HitCountsWithNoHitsDrawBlack()
         Dim child As FractalForm = Open(FractalKind.BUDDHABROT)
         child.MaxCellHits = 0 : child.MaxGreenHits = 0 : child.MaxBlueHits = 0

@@ -14,11 +14,11 @@ Public Class ImageViewerTests
     End Function
 
     ''' <summary>
-    ''' Clicks the button and, when stopAfter is given, clicks it again after that many
-    ''' milliseconds as a user stops the run; the first click returns once its loop has ended. The
-    ''' modal windows met on the way are closed with the given answer, or else accepted.
+    ''' Clicks the button and, when stopWhen is given, clicks it again as a user stops the run once
+    ''' stopWhen holds (or after half a minute); the first click returns once its loop has ended.
+    ''' The modal windows met on the way are closed with the given answer, or else accepted.
     ''' </summary>
-    Private Shared Sub ClickThrough(ByVal button As Button, Optional ByVal stopAfter As Integer = -1, Optional ByVal answer As DialogResult = DialogResult.None)
+    Private Shared Sub ClickThrough(ByVal button As Button, ByVal stopWhen As Func(Of Boolean), Optional ByVal answer As DialogResult = DialogResult.None)
         Dim timer As New Timer With {.Interval = 100}
         Dim elapsed As Integer = 0
         AddHandler timer.Tick, Sub()
@@ -27,7 +27,7 @@ Public Class ImageViewerTests
                                        If dialog.Modal And answer <> DialogResult.None Then dialog.DialogResult = answer : Return
                                        If dialog.Modal Then dialog.AcceptButton.PerformClick() : Return
                                    Next
-                                   If elapsed = stopAfter Then button.PerformClick()
+                                   If stopWhen IsNot Nothing AndAlso button.CanSelect AndAlso (stopWhen() Or elapsed > 30000) Then stopWhen = Nothing : button.PerformClick()
                                End Sub
         timer.Start()
         button.PerformClick()
@@ -76,7 +76,7 @@ Public Class ImageViewerTests
                     bar.Value = bar.Maximum \ 10
                 Next
                 Dim before As String = State(main.ActiveChild)
-                ClickThrough(button, 600)
+                ClickThrough(button, Function() State(main.ActiveChild) <> before)
                 Assert.True(before <> State(main.ActiveChild), "job " & Array.IndexOf(jobs, job))
                 Assert.Equal(idle, button.Text)
                 Assert.Null(main.EditingView)
@@ -122,7 +122,7 @@ Public Class ImageViewerTests
             viewer.GetHScrollBar43().Value = 2
             viewer.SaveFileDialog7.InitialDirectory = folder
             ' The finished map asks to be saved, and the file dialog saves it under its own name.
-            ClickThrough(viewer.GetButton45())
+            ClickThrough(viewer.GetButton45(), Nothing)
             Dim saved As String = IO.Directory.GetFiles(folder).Single()
             Using image As New Bitmap(saved)
                 Assert.Equal(2 * AppHost.Forms.MainForm.ActiveChild.Canvas.Width, image.Width)
@@ -141,8 +141,9 @@ Public Class ImageViewerTests
             viewer.TabAreas.SelectedTab = viewer.TabPage2
             Application.DoEvents()
             viewer.GetHScrollBar43().Value = 20
-            ' Stopped partway, the map is offered with a discard choice (Abort), which clears it.
-            ClickThrough(viewer.GetButton45(), 500, DialogResult.Abort)
+            ' Stopped after its first tile, the map is offered with a discard choice (Abort), which
+            ' clears it.
+            ClickThrough(viewer.GetButton45(), Function() viewer.PictureBox46.Image IsNot Nothing, DialogResult.Abort)
             Assert.Null(viewer.PictureBox46.Image)
             Assert.False(viewer.Button47.Enabled)
             Assert.Equal(viewer.GetButton11().Text, viewer.GetButton45().Text)
