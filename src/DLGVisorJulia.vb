@@ -232,6 +232,15 @@ Public Class DLGVisorJulia
     End Sub
 
     ''' <summary>
+    ''' The main window restarts the viewer's timer when another window becomes active.
+    ''' </summary>
+    Friend ReadOnly Property RestoreTimer As Timer
+        Get
+            Return Temporizador
+        End Get
+    End Property
+
+    ''' <summary>
     ''' The main window's name for OnRenderEvent.
     ''' </summary>
     Friend Sub LoadData(ByVal Mens As GridState)

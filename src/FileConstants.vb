@@ -25,7 +25,7 @@ Friend Module Constantes
     ''' <summary>
     ''' Format of the whole numbers of a parameter record.
     ''' </summary>
-    Friend Const NumeroEntero As String = "0"
+    Friend Const NumeroEntero As String = "G17"
 
     ''' <summary>
     ''' GetFiles patterns for an unpacked package: its parameters file, every file it carries, and

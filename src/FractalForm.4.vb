@@ -433,6 +433,22 @@ Partial Friend NotInheritable Class FractalForm
 
     End Sub
 
+    ''' <summary>
+    ''' The point under the pointer, through the rotation chain as the renderers take it, is what
+    ''' the Julia viewer and the properties window show; while a button is held the drag end
+    ''' follows the pointer.
+    ''' </summary>
+    Private Sub HandlePointerMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _pictureCanvas.MouseMove
+
+        If IsBusy Then
+            DragEndX = e.X
+            DragEndY = e.Y
+        End If
+        CenterPoint = RootLocator.Transform(Roots, New Complex(MinReal + e.X * (MaxReal - MinReal) / Canvas.Width, MaxImaginary - e.Y * (MaxImaginary - MinImaginary) / Canvas.Height))
+        If GetPictureBox().Enabled Then SetDetailLevel(True)
+
+    End Sub
+
     Private Sub HandleIdleTick(ByVal sender As Object, ByVal e As EventArgs) Handles _pictureCanvas.MouseLeave
 
         CenterPoint = Complex.Origin()

@@ -27,21 +27,6 @@ Partial Friend NotInheritable Class SplashForm
         End Set
     End Property
 
-    ' The timer that restores the window's visibility from IsHidden.
-    Friend ReadOnly Property RestoreTimer As Timer
-        Get
-            Return Temporizador
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' The main window asks its visible windows to reload with LoadData while a fractal renders.
-    ''' The splash runs on its own thread and its timer already polls the fields above, so there is
-    ''' nothing more to load here.
-    ''' </summary>
-    Friend Sub LoadData(ByVal state As GridState)
-    End Sub
-
     Private ci As CultureInfo
 
     Private Sub cargarInformacion(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

@@ -4,9 +4,11 @@
 ''' returns a stable placeholder made from the key (the same for the same key, different for
 ''' different keys), made of letters and digits only, so that it is safe as a resource key or
 ''' base name, a control name, a path segment, a format or replace template and a separator.
+''' It holds no "E" and ends in a digit placeholder, so a number formatted with it stays in the
+''' text.
 ''' </summary>
 Friend Module StringDecoder
     Friend Function GetText(ByVal key As Integer) As String
-        Return "s" & key.ToString("X8")
+        Return "s" & key.ToString("X8").Replace("E"c, "G"c) & "0"
     End Function
 End Module

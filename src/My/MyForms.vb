@@ -68,9 +68,9 @@ Namespace My
                 End Get
             End Property
 
-            Friend ReadOnly Property PreviewForm As SplashForm
+            Friend ReadOnly Property PreviewForm As Propiedades
                 Get
-                    Return SplashForm
+                    Return Propiedades
                 End Get
             End Property
 
@@ -80,9 +80,9 @@ Namespace My
                 End Get
             End Property
 
-            Friend ReadOnly Property OverviewForm As SplashForm
+            Friend ReadOnly Property OverviewForm As DLGVisorJulia
                 Get
-                    Return SplashForm
+                    Return DLGVisorJulia
                 End Get
             End Property
         End Class

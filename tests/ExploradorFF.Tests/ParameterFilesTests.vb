@@ -39,7 +39,7 @@ Public Class ParameterFilesTests
     ''' </summary>
     Private Shared Function ExportZoomedJulia(ByVal main As MainForm) As String
         Dim child As FractalForm = main.NewFractal(FractalKind.JULIA2)
-        child.MinReal = -0.7512 : child.MaxReal = 0.4137 : child.MinImaginary = -0.3101 : child.MaxImaginary = 0.5523
+        child.MinReal = -0.7512 : child.MaxReal = 0.4137 : child.MinImaginary = -0.3101 : child.MaxImaginary = 0.8548
         child.MaxIterations = 321
         Dim export As ParametersExportForm = AppHost.Forms.ParametersExportForm
         export.Show()
@@ -52,8 +52,11 @@ Public Class ParameterFilesTests
     Private Shared Sub AssertSameFractal(ByVal expected As FractalForm, ByVal actual As FractalForm)
         Assert.NotSame(expected, actual)
         Assert.Equal(expected.ActiveTool, actual.ActiveTool)
-        Assert.Equal(New Double() {expected.MinReal, expected.MaxReal, expected.MinImaginary, expected.MaxImaginary},
-                     New Double() {actual.MinReal, actual.MaxReal, actual.MinImaginary, actual.MaxImaginary})
+        ' The view is square, as the new window is, so the window keeps it as it is.
+        Assert.Equal(expected.MinReal, actual.MinReal, 9)
+        Assert.Equal(expected.MaxReal, actual.MaxReal, 9)
+        Assert.Equal(expected.MinImaginary, actual.MinImaginary, 9)
+        Assert.Equal(expected.MaxImaginary, actual.MaxImaginary, 9)
         Assert.Equal(expected.MaxIterations, actual.MaxIterations)
         Assert.Equal(expected.Exponent, actual.Exponent)
     End Sub

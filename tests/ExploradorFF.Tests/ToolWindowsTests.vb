@@ -74,6 +74,10 @@ Public Class ToolWindowsTests
         End Try
     End Sub
 
+    Private Shared Function Pixel(ByVal value As Double, ByVal first As Double, ByVal last As Double, ByVal count As Integer) As Integer
+        Return CInt((value - first) / (last - first) * count)
+    End Function
+
     <Fact>
     Public Sub JuliaViewerDrawsThePointUnderTheCursorAndClears()
         Dim main As MainForm = StartMainWindow()
@@ -81,8 +85,9 @@ Public Class ToolWindowsTests
             main.menuItem343.PerformClick()
             Dim viewer As DLGVisorJulia = AppHost.Forms.OrbitForm
             Assert.True(viewer.Visible And main.menuItem343.Checked)
-            main.ActiveChild.CursorPoint = New Complex(-0.75, 0.1)
-            viewer.LoadData(GridState.PointerMoved)
+            ' The pointer moves over the fractal window, whose mouse-move handler refreshes the viewer.
+            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.ActiveChild.GetPictureBox(), New Object() {New MouseEventArgs(MouseButtons.None, 0, Pixel(-0.75, main.ActiveChild.MinReal, main.ActiveChild.MaxReal, main.ActiveChild.Canvas.Width), Pixel(0.1, main.ActiveChild.MaxImaginary, main.ActiveChild.MinImaginary, main.ActiveChild.Canvas.Height), 0)})
+            Assert.NotEqual(Complex.Zero, main.ActiveChild.CursorPoint)
             Dim waited As Integer = 0
             Do While IsNothing(viewer.PBVisor.Image) And waited < 5000
                 Application.DoEvents()
