@@ -146,6 +146,7 @@ Partial Friend NotInheritable Class MainForm
                     If Me.Equals(ActiveMdiChild, AppHost.Forms.AnalysisForm) Then AppHost.Forms.AnalysisForm.LoadData(GridState.COMPLETO)
                     If Me.Equals(ActiveMdiChild, AppHost.Forms.ZoomForm) Then AppHost.Forms.ZoomForm.LoadData(GridState.COMPLETO)
                 End If
+                If Me.Equals(ActiveMdiChild, AppHost.Forms.ImageViewerForm) AndAlso IsNothing(EditingView) Then AppHost.Forms.ImageViewerForm.ApplyModeState(IIf(ActiveChild.CloseLocked, GridState.Busy, GridState.Ready))
             Case LoadLevel.COMPLETO
                 ' A locked document reloads at SELECTIVO when the document has changed and at
                 ' SELECTIVO_NOCLEAR_DATA when it is still the same one.
@@ -179,6 +180,8 @@ Partial Friend NotInheritable Class MainForm
                     If AppHost.Forms.AnalysisForm.Visible Then AppHost.Forms.AnalysisForm.LoadData(GridState.COMPLETO)
                     If AppHost.Forms.ZoomForm.Visible Then AppHost.Forms.ZoomForm.LoadData(GridState.COMPLETO)
                 End If
+                ' The animations window follows the document while no animation is editing it.
+                If AppHost.Forms.ImageViewerForm.Visible AndAlso IsNothing(EditingView) Then AppHost.Forms.ImageViewerForm.ApplyModeState(IIf(ActiveChild.CloseLocked, GridState.Busy, GridState.Ready))
                 If AppHost.Forms.ImageLibraryForm.Visible Then AppHost.Forms.ImageLibraryForm.RefreshItems()
                 If AppHost.Forms.BookmarksForm.Visible Then AppHost.Forms.BookmarksForm.RefreshList()
                 If AppHost.Forms.HistoryForm.Visible Then AppHost.Forms.HistoryForm.RefreshHistory()

@@ -678,6 +678,13 @@ Partial Friend NotInheritable Class MainForm
         If AppHost.Forms.HistoryForm.Visible Then AppHost.Forms.HistoryForm.RefreshHistory()
     End Sub
 
+    ''' <summary>
+    ''' Unfinished renders are hibernated when the program closes, to be resumed from the View menu.
+    ''' </summary>
+    Private Sub OnMainFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If Not e.Cancel Then My.Forms.FRMHibernacion.SubRecuperarHibernaciones()
+    End Sub
+
     Private Sub OnExitClick(ByVal sender As Object, ByVal e As EventArgs)
         Close()
     End Sub
