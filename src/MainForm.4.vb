@@ -234,9 +234,9 @@ Partial Friend NotInheritable Class MainForm
                 Select Case True
                     ' Each match grows its array by one with ReDim Preserve, so the arrays keep
                     ' the order in which the files were dropped.
-                    Case UCase(Item).EndsWith(StringDecoder.GetText(-671545314)) : ReDim Preserve VentaFiles(VentaFiles.Length) : VentaFiles(VentaFiles.Length - 1) = Item
-                    Case UCase(Item).EndsWith(StringDecoder.GetText(-671537293)), UCase(Item).EndsWith(StringDecoder.GetText(-671537306)), UCase(Item).EndsWith(StringDecoder.GetText(-671533494)) : ReDim Preserve DeclinadosFiles(DeclinadosFiles.Length) : DeclinadosFiles(DeclinadosFiles.Length - 1) = Item
-                    Case UCase(Item).EndsWith(StringDecoder.GetText(-671533365)), UCase(Item).EndsWith(StringDecoder.GetText(-671533514)), UCase(Item).EndsWith(StringDecoder.GetText(-671530321)) : ReDim Preserve NovetudFiles(NovetudFiles.Length) : NovetudFiles(NovetudFiles.Length - 1) = Item
+                    Case UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671545314))) : ReDim Preserve VentaFiles(VentaFiles.Length) : VentaFiles(VentaFiles.Length - 1) = Item
+                    Case UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671537293))), UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671537306))), UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671533494))) : ReDim Preserve DeclinadosFiles(DeclinadosFiles.Length) : DeclinadosFiles(DeclinadosFiles.Length - 1) = Item
+                    Case UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671533365))), UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671533514))), UCase(Item).EndsWith(UCase(StringDecoder.GetText(-671530321))) : ReDim Preserve NovetudFiles(NovetudFiles.Length) : NovetudFiles(NovetudFiles.Length - 1) = Item
                 End Select
             Next
             If VentaFiles.Length > 0 Then AppHost.Forms.ImportForm.OnImportRequested(VentaFiles, Nothing)

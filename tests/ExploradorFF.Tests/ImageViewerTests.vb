@@ -49,7 +49,8 @@ Public Class ImageViewerTests
         Dim viewer As ImageViewerForm = OpenAnimations()
         Dim main As MainForm = AppHost.Forms.MainForm
         Try
-            ' A Julia window, whose constant C is not taken from the view on each render.
+            ' A Julia window, whose constant C is not taken from the view on each render; Z0, D, R and
+            ' the trap take a Mandelbrot, Phoenix, Nova and trapped Julia window.
             main.menuItem33.PerformClick()
             Application.DoEvents()
             Dim idle As String = viewer.GetButton11().Text
@@ -62,14 +63,21 @@ Public Class ImageViewerTests
                 New Object() {viewer.TabGeneral, New HScrollBar() {viewer.GetHScrollBar53()}, viewer.GetButton55()},
                 New Object() {viewer.TabGeneral, New HScrollBar() {viewer.GetHScrollBar73()}, viewer.GetButton75()},
                 New Object() {viewer.CentroTab, New HScrollBar() {viewer.GetIncrementXBar(), viewer.GetIncrementYBar()}, viewer.GetIncrementButton()},
-                New Object() {viewer.TabInitial, New HScrollBar() {viewer.GetHScrollBar20(), viewer.GetHScrollBar22()}, viewer.GetButton23()},
-                New Object() {viewer.TabConstantC, New HScrollBar() {viewer.GetHScrollBar26(), viewer.GetHScrollBar28()}, viewer.GetButton29()},
-                New Object() {viewer.TabConstantD, New HScrollBar() {viewer.GetHScrollBar35(), viewer.GetHScrollBar34()}, viewer.GetButton32()},
-                New Object() {viewer.TabConstantR, New HScrollBar() {viewer.GetHScrollBar41(), viewer.GetHScrollBar40()}, viewer.GetButton38()},
-                New Object() {viewer.TabPage56, New HScrollBar() {viewer.GetHScrollBar60()}, viewer.GetButton58()},
+                New Object() {viewer.TabInitial, New HScrollBar() {viewer.GetHScrollBar20(), viewer.GetHScrollBar22()}, viewer.GetButton23(), New ToolStripMenuItem() {main.menuItem71}},
+                New Object() {viewer.TabConstantC, New HScrollBar() {viewer.GetHScrollBar26(), viewer.GetHScrollBar28()}, viewer.GetButton29(), New ToolStripMenuItem() {main.menuItem33}},
+                New Object() {viewer.TabConstantD, New HScrollBar() {viewer.GetHScrollBar35(), viewer.GetHScrollBar34()}, viewer.GetButton32(), New ToolStripMenuItem() {main.menuItem7}},
+                New Object() {viewer.TabConstantR, New HScrollBar() {viewer.GetHScrollBar41(), viewer.GetHScrollBar40()}, viewer.GetButton38(), New ToolStripMenuItem() {main.menuItem222}},
+                New Object() {viewer.TabPage56, New HScrollBar() {viewer.GetHScrollBar60()}, viewer.GetButton58(), New ToolStripMenuItem() {main.menuItem33, main.menuItem273}},
                 New Object() {viewer.TabPage56, New HScrollBar() {viewer.GetHScrollBar69(), viewer.GetHScrollBar71()}, viewer.GetButton72()}}
             For Each job As Object() In jobs
                 Dim button As Button = job(2)
+                ' The groups follow the kind: a window of a kind that has the parameter comes first.
+                If job.Length > 3 Then
+                    For Each item As ToolStripMenuItem In job(3)
+                        item.PerformClick()
+                        Application.DoEvents()
+                    Next
+                End If
                 viewer.TabAreas.SelectedTab = job(0)
                 Application.DoEvents()
                 For Each bar As HScrollBar In job(1)

@@ -30,6 +30,28 @@ Public Class MainFormTests
         Return sum
     End Function
 
+    ''' <summary>
+    ''' Runs a job while a timer answers its modal questions: the text box gets the answer and the
+    ''' accept button (OK, Yes) is pressed.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal answer As String, ByVal job As Action)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                       For Each field As TextBox In box.Controls.OfType(Of TextBox)()
+                                           field.Text = answer
+                                       Next
+                                       box.AcceptButton.PerformClick()
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub StartShowsARenderedMandelbrot()
         Dim main As MainForm = StartMainWindow()
@@ -133,6 +155,122 @@ Public Class MainFormTests
             Assert.Equal(0, turned.Real(), 6)
             Assert.Equal(1, Math.Abs(turned.Imaginary()), 6)
             Assert.NotEqual(before.GetPixel(1, before.Height \ 2).ToArgb(), child.Canvas.GetPixel(1, before.Height \ 2).ToArgb())
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditBackAndForwardStepThroughTheFamilyHistory()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim child As FractalForm = main.ActiveChild
+            child.MaxIterations = 100 : child.Render(False, True, True, False)
+            child.MaxIterations = 300 : child.Render(False, True, True, False)
+            main.menuItem36.PerformClick()
+            Assert.Equal(100, child.MaxIterations)
+            main.menuItem37.PerformClick()
+            Assert.Equal(300, child.MaxIterations)
+            main.menuDropDown13.ShowDropDown()
+            Assert.False(main.menuItem37.Enabled)
+            main.menuItem37.PerformClick()
+            Assert.Equal(300, child.MaxIterations)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyPutsThePictureOnTheClipboard()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            ' Mono's clipboard tells that it holds a picture but does not give it back.
+            Clipboard.SetText("texto")
+            main.menuItem28.PerformClick()
+            Assert.True(Clipboard.ContainsImage())
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFileDroppedOnTheWindowReachesItsImporter()
+        ' A file named on the command line is taken as dropped: a sample image lands in the examples folder.
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "muestra" & StringDecoder.GetText(-671533365))
+        IO.File.WriteAllText(file, String.Empty)
+        IO.File.Delete(IO.Path.Combine(AppPaths.ExampleDirectory, IO.Path.GetFileName(file)))
+        AppHost.Forms.MainForm._commandLine = file
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Assert.True(IO.File.Exists(IO.Path.Combine(AppPaths.ExampleDirectory, IO.Path.GetFileName(file))))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecordAddsTheActiveFractalToThePointLibrary()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Answering("punto", Sub() main.menuItem11.PerformClick())
+            Assert.Equal("punto", main.ChildTags.Last()(0))
+            Assert.Equal("punto", main.menuItem10.DropDownItems(main.ChildTags.Length - 1).Text)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoadOpensARecordedPoint()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            main.NewFractal(FractalKind.NEWTON)
+            Answering("raices", Sub() main.menuItem11.PerformClick())
+            main.menuItem10.DropDownItems(main.ChildTags.Length - 1).PerformClick()
+            Assert.Equal(3, main.MdiChildren.Length)
+            Assert.Equal(FractalKind.NEWTON, main.ActiveChild.ActiveTool)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RenameChangesAPointsName()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Answering("antes", Sub() main.menuItem11.PerformClick())
+            Dim last As Integer = main.ChildTags.Length - 1
+            Answering("despues", Sub() main.menuItem552.DropDownItems(last).PerformClick())
+            Assert.Equal("despues", main.ChildTags(last)(0))
+            Assert.Equal("despues", main.menuItem25.DropDownItems(last).Text)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesAPointOnceConfirmed()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Answering("borrar", Sub() main.menuItem11.PerformClick())
+            Dim count As Integer = main.ChildTags.Length
+            Answering(Nothing, Sub() main.menuItem25.DropDownItems(count - 1).PerformClick())
+            Assert.Equal(count - 1, main.ChildTags.Length)
+            Assert.Equal(count - 1, main.menuItem10.DropDownItems.Count)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecoverReopensTheLastClosedWindow()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            main.NewFractal(FractalKind.HALLEY).Close()
+            Application.DoEvents()
+            main.menuItem42.PerformClick()
+            Assert.Equal(FractalKind.HALLEY, main.ActiveChild.ActiveTool)
+            Assert.Equal(2, main.MdiChildren.Length)
         Finally
             main.Close()
         End Try

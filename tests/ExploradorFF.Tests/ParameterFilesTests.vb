@@ -105,4 +105,89 @@ Public Class ParameterFilesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ImportFromAnotherInstallationCopiesTheChosenFiles()
+        ' Its listing never passes under the stand-in (the chosen file's extension is compared with a
+        ' hidden string), so the list is filled as the listing fills it: folder, then file name.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(Path.Combine(folder, "data"))
+        File.WriteAllText(Path.Combine(folder, "data", "a.txt"), "x")
+        ' The destination folder is made first: the dialog cuts its path at a hidden separator.
+        Dim target As String = Directory.CreateDirectory(Application.StartupPath & StringDecoder.GetText(-671537927) & "data").FullName
+        Dim dialog As DLGImportarArchivos = AppHost.Forms.DLGImportarArchivos
+        dialog.Show()
+        dialog.PDatos.Visible = True : dialog.BTNImportar.Visible = True
+        dialog.TXTRuta.Text = folder & Path.DirectorySeparatorChar
+        dialog.LVDatosAplicacion.Items.Add("data" & Path.DirectorySeparatorChar).SubItems.Add("a.txt")
+        dialog.LVDatosAplicacion.Items(0).Selected = True
+        ClosingMessages(Sub() dialog.BTNImportar.PerformClick())
+        Assert.Equal("x", File.ReadAllText(Path.Combine(target, "a.txt")))
+        Directory.Delete(target, True)
+    End Sub
+
+    <Fact>
+    Public Sub UnfinishedRenderIsHibernatedOnClosingAndResumes()
+        Dim main As MainForm = StartMainWindow()
+        Dim child As FractalForm = main.NewFractal(FractalKind.JULIA2)
+        child.MaxIterations = 77
+        child.BatchMode = True
+        child.CurrentColumn = 12
+        Dim author As String = child.Author
+        Dim sep As String = StringDecoder.GetText(-671537927)
+        Dim package As String = AppPaths.ReportDirectory & sep & author & StringDecoder.GetText(-671537347)
+        File.Delete(package)
+        ClosingMessages(Sub() main.Close())
+        ' The package holds the image and the record that ends in its control code.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Call New ImportSession(package).ExtractTo(folder)
+        Dim files As String() = Directory.GetFiles(folder)
+        Using image As New Bitmap(files.Single(Function(f) f.EndsWith(StringDecoder.GetText(-671537379)))) : End Using
+        Dim line As String = File.ReadAllLines(files.Single(Function(f) f.EndsWith(StringDecoder.GetText(-671537325))))(0)
+        Dim text As String = Strings.Left(line, line.Length - 28)
+        Assert.Equal(StaticDefaults.CalcularCodigoControlTexto(text), Strings.Right(line, 28))
+        ' Its listing finds no package under the stand-in (the file pattern is a hidden string), so the
+        ' entry is given as the listing gives it: package name, then the record.
+        main = StartMainWindow()
+        Try
+            main._filters = {author & StringDecoder.GetText(-671537347) & sep & StaticDefaults.DescomprimirInformacion(CStr(StaticDefaults.CodificarTexto(text, False)), String.Empty, String.Empty)}
+            Dim resumed As FractalForm = ImportService.AbrirFichero(0, ImportService.ImportKind.ABRFICHAHIBERNADA)
+            Assert.Equal(77, resumed.MaxIterations)
+            Assert.Equal(FractalKind.JULIA2, resumed.ActiveTool)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartupLineIsSavedAndReadBack()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim editor As PointsEditorForm = AppHost.Forms.PointsEditorForm
+            editor.Show()
+            editor.LanguageBox.SelectedIndex = 2
+            editor.ImportWizardCheck.Checked = True
+            ClosingMessages(Sub() editor.SaveButton.PerformClick())
+            Assert.Contains("EN-UK", File.ReadAllText(AppPaths.ExportDirectory))
+            editor = AppHost.Forms.PointsEditorForm
+            editor.Show()
+            Assert.Equal(2, editor.LanguageBox.SelectedIndex)
+            Assert.True(editor.ImportWizardCheck.Checked)
+            editor.Close()
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramsTitleAndVersion()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Assert.Equal(1, ClosingMessages(Sub() main.menuItem58.PerformClick()))
+            Assert.Equal("ExploradorFF", AppHost.Forms.AboutForm.Text)
+            Assert.Equal(GetType(MainForm).Assembly.GetName().Version.ToString(), AppHost.Forms.AboutForm.LBLMasDatos.Text)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
 End Class
