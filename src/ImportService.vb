@@ -102,7 +102,7 @@ Friend NotInheritable Class ImportService
                     Case FlagsHelper.IsNorth(Hijo.ActiveTool) : Historia = Hijo.GripNorth
                     Case FlagsHelper.IsSouth(Hijo.ActiveTool) : Historia = Hijo.GripSouth
                 End Select
-                Return AbrirRegistro(Historia.Items(Indice), Hijo)
+                Return AbrirRegistro(Historia.Items(Indice), Hijo, False)
             Case Else
                 Return AbrirRegistro(Principal.ChildTags(Indice), Nothing)
         End Select
@@ -117,13 +117,13 @@ Friend NotInheritable Class ImportService
 
     ''' <summary>
     ''' Sets up a window of the record's kind (a new one when Hijo is Nothing), writes the record
-    ''' into it and renders it.
+    ''' into it and renders it; a step through the history renders without adding a record.
     ''' </summary>
-    Friend Shared Function AbrirRegistro(ByVal Registro As String(), ByVal Hijo As FractalForm) As FractalForm
+    Friend Shared Function AbrirRegistro(ByVal Registro As String(), ByVal Hijo As FractalForm, Optional ByVal Registrar As Boolean = True) As FractalForm
         Dim Tipo As FractalKind = ParseKind(Registro(7))
         Hijo = AppHost.Forms.MainForm.NewFractal(Tipo, Hijo)
         AplicarRegistro(Hijo, Registro)
-        Hijo.Render(False, True, True, False)
+        Hijo.Render(False, Registrar, True, False)
         Return Hijo
     End Function
 

@@ -23,6 +23,8 @@ Friend NotInheritable Class Propiedades
                 ' The 1x1 bitmap is created only so its HorizontalResolution can be read as the
                 ' DPI used by both widths.
                 Dim milimetro As System.Drawing.Bitmap = New System.Drawing.Bitmap(1, 1, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                ' Under Mono a new bitmap reports 0 DPI: it is given the usual screen resolution of 96 DPI.
+                If milimetro.HorizontalResolution = 0 Then milimetro.SetResolution(96, 96)
                 ' Width of the view in kilometres: pixels divided by the DPI give inches, divided
                 ' by 0.3937 (inches per centimetre) give centimetres, and divided by 100000 give
                 ' kilometres. For example, ScaleFactor 2, width 800 px, span 4 and 96 DPI give
