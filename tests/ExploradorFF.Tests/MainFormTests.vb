@@ -173,6 +173,7 @@ Public Class MainFormTests
             Assert.Equal(300, child.MaxIterations)
             main.menuDropDown13.ShowDropDown()
             Assert.False(main.menuItem37.Enabled)
+            main.menuDropDown13.HideDropDown()
             main.menuItem37.PerformClick()
             Assert.Equal(300, child.MaxIterations)
         Finally
