@@ -3,13 +3,6 @@
 ''' </summary>
 Public Class MainFormTests
 
-    Private Shared Function StartMainWindow() As MainForm
-        Dim main As MainForm = AppHost.Forms.MainForm
-        main.Show()
-        Application.DoEvents()
-        Return main
-    End Function
-
     Private Shared Function CountColors(ByVal image As Bitmap) As Integer
         Dim colors As New HashSet(Of Integer)
         For x As Integer = 0 To image.Width - 1 Step 3

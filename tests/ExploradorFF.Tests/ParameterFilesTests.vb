@@ -6,13 +6,6 @@ Imports System.IO
 ''' </summary>
 Public Class ParameterFilesTests
 
-    Private Shared Function StartMainWindow() As MainForm
-        Dim main As MainForm = AppHost.Forms.MainForm
-        main.Show()
-        Application.DoEvents()
-        Return main
-    End Function
-
     ''' <summary>
     ''' Runs the action while closing every message box it shows; returns how many it showed.
     ''' </summary>

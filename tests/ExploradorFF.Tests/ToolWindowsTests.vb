@@ -6,13 +6,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class ToolWindowsTests
 
-    Private Shared Function StartMainWindow() As MainForm
-        Dim main As MainForm = AppHost.Forms.MainForm
-        main.Show()
-        Application.DoEvents()
-        Return main
-    End Function
-
     ''' <summary>
     ''' Raises a key press on a box, as typing does, so the window's own handler runs.
     ''' </summary>
