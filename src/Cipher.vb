@@ -14,6 +14,9 @@ Friend NotInheritable Class Cipher
     End Enum
 
     Friend Shared Function Encode(ByVal imagen As Image, ByVal comprimir As Boolean, ByVal codificacion As ImageEncoding) As String
+        ' A window caught between two canvases (its picture box is emptied while a new canvas is
+        ' made) has no image: the record's image field then stays empty, as when none is asked for.
+        If IsNothing(imagen) Then Return String.Empty
         Dim datos() As Byte
         Using png As New MemoryStream()
             imagen.Save(png, ImageFormat.Png)
