@@ -172,19 +172,20 @@ FinishExport:
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)
             Me.ApplyTabState(DisplayMode.Export)
             GetButton6.Enabled = True
+            ' The copy window closes and the first fractal window is activated, for a stopped map
+            ' and for a finished one.
+            Me.SwitchEditing(False)
+            AppHost.cig.cpq.aqd.Close()
+            For Each child In AppHost.cig.cpq.MdiChildren
+                If child.GetType.Name = AppHost.cig.cpj.GetType.Name Then
+                    child.Activate()
+                    Exit For
+                End If
+            Next child
             ' CancelRequested is True only after the stop branch ran. In that case the preview is
             ' framed and offered through the dialog. Otherwise a save prompt appears if _image is
             ' set.
             If Me.CancelRequested Then
-                Me.SwitchEditing(False)
-                AppHost.cig.cpq.aqd.Close()
-                For Each child In AppHost.cig.cpq.MdiChildren
-                    If child.GetType.Name = AppHost.cig.cpj.GetType.Name Then
-                        child.Activate()
-                        Exit For
-                    End If
-                Next child
-
                 ' The framed copy is one pixel larger than the picture box. A 100-pixel client
                 ' width gives a 101-wide bitmap. The 100-wide outline covers pixels 0–100, and the
                 ' image is drawn inside at 1–99.
@@ -217,8 +218,6 @@ FinishExport:
                 End Select
 
             Else
-                Me.SwitchEditing(False)
-                AppHost.cig.cpq.aqd.Close()
                 If Not IsNothing(_image) _
                 Then
                     Select Case MsgBox(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671514746), LocalizationSettings._primaryCulture), MsgBoxStyle.Information Or MsgBoxStyle.OkCancel, LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671537113), LocalizationSettings._primaryCulture))

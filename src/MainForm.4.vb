@@ -207,9 +207,8 @@ Partial Friend NotInheritable Class MainForm
         Next
         Me.LayoutMdi(e)
         For Each VentanaHija In Me.MdiChildren
-            ' ActiveChild ends up as the last FractalForm in MdiChildren order, and each one's
-            ' title is refreshed on the way.
-            If VentanaHija.GetType().Name = AppHost.Forms.FractalForm.GetType().Name Then VentanaHija.FormBorderStyle = FormBorderStyle.Sizable : ActiveChild = CType(VentanaHija, FractalForm) : ActiveChild.UpdateTitle()
+            ' Each FractalForm's title is refreshed on the way; ActiveChild stays the active one.
+            If VentanaHija.GetType().Name = AppHost.Forms.FractalForm.GetType().Name Then VentanaHija.FormBorderStyle = FormBorderStyle.Sizable : CType(VentanaHija, FractalForm).UpdateTitle()
         Next
     End Sub
     Friend Function IsActiveDocumentUnchanged() As Boolean

@@ -588,6 +588,10 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Friend Function NewFractal(ByVal kind As FractalKind, Optional ByVal child As FractalForm = Nothing) As FractalForm
         If IsNothing(child) OrElse child.IsDisposed Then child = New FractalForm
+        ' Under Mono a click on the window, a pick from the Window list and the close of the active
+        ' window raise the window's Activated but not MdiChildActivate.
+        RemoveHandler child.Activated, AddressOf OnMdiChildActivate
+        AddHandler child.Activated, AddressOf OnMdiChildActivate
         With child
             .ActiveTool = kind
             If String.IsNullOrEmpty(.Author) Then _childNumber += 1 : .Author = CStr(_childNumber)
