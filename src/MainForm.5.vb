@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class MainForm
         Else
             If ActiveChild.WindowState = FormWindowState.Maximized And Not ActiveChild.CloseLocked Then
                 For Each item As Object In GetMenuDropDown1().DropDownItems
-                    If item.GetType.Name = GetType(ToolStripMenuItem).Name Then item.Checked = IIf(Not item.Image, True, False)
+                    If item.GetType.Name = GetType(ToolStripMenuItem).Name Then item.Checked = IIf(IsNothing(item.Image), True, False)
                 Next
             Else
                 For Each item As Object In GetMenuDropDown1().DropDownItems
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class MainForm
         Dim menuItem As ToolStripMenuItem
         For Each item As Object In GetMenuDropDown1().DropDownItems
             ' Only items that have an image are relabelled here.
-            If item.GetType.Name = GetType(ToolStripMenuItem).Name AndAlso item.Image Then
+            If item.GetType.Name = GetType(ToolStripMenuItem).Name AndAlso Not IsNothing(item.Image) Then
                 menuItem = CType(item, ToolStripMenuItem)
                 If (CBool(InStr(menuItem.Text, "CapituloActivo", CompareMethod.Text)) And InStr(menuItem.Text, LocalizationSettings.Resources.GetString("Consola", LocalizationSettings._primaryCulture), CompareMethod.Text) = 0) Then
 
