@@ -684,9 +684,26 @@ Partial Friend NotInheritable Class MainForm
 
     ''' <summary>
     ''' Unfinished renders are hibernated when the program closes, to be resumed from the View menu.
+    ''' A render that still runs (its loop pumps the messages that close this window) is then
+    ''' stopped, and the window closes once the render has returned rather than under it.
     ''' </summary>
     Private Sub OnMainFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         If Not e.Cancel Then My.Forms.FRMHibernacion.SubRecuperarHibernaciones()
+        For Each child As FractalForm In RenderingChildren()
+            child.CancelRequested = True
+            e.Cancel = True
+            _closeTimer.Start()
+        Next
+    End Sub
+
+    Private WithEvents _closeTimer As New Timer With {.Interval = 100}
+
+    Private Function RenderingChildren() As FractalForm()
+        Return MdiChildren.OfType(Of FractalForm)().Where(Function(child) child.CloseLocked And Not child.BatchMode).ToArray()
+    End Function
+
+    Private Sub OnCloseTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles _closeTimer.Tick
+        If RenderingChildren().Length = 0 Then _closeTimer.Stop() : Close()
     End Sub
 
     Private Sub OnExitClick(ByVal sender As Object, ByVal e As EventArgs)

@@ -111,18 +111,28 @@ Public Class ActiveWindowTests
     Public Sub ClosingTheMainWindowDuringARenderHibernatesItAndEnds()
         Dim main As MainForm = StartMainWindow()
         Dim child As FractalForm = main.ActiveChild
-        ' The main window is closed once the render has drawn some columns.
+        Dim folder As String = AppPaths.ResourceReportDirectory & StringDecoder.GetText(-671537927) & child.Author
+        Dim package As String = AppPaths.ReportDirectory & StringDecoder.GetText(-671537927) & child.Author & StringDecoder.GetText(-671537347)
+        ' File > Exit is chosen once the render has drawn some columns.
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   If child.CurrentColumn > 3 Then timer.Stop() : main.Close()
+                                   If child.CurrentColumn > 3 Then timer.Stop() : main.menuItem6.PerformClick()
                                End Sub
         timer.Start()
         Try
             main.menuItem51.PerformClick()
+            For waited As Integer = 0 To 100
+                If main.IsDisposed Then Exit For
+                Threading.Thread.Sleep(50)
+                Application.DoEvents()
+            Next
+            Assert.True(main.IsDisposed)
+            Assert.True(IO.File.Exists(package))
         Finally
             timer.Dispose()
+            If IO.File.Exists(package) Then IO.File.Delete(package)
+            If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         End Try
-        Assert.True(main.IsDisposed)
     End Sub
 
 End Class
