@@ -424,6 +424,8 @@ Partial Friend NotInheritable Class FractalForm
         ' Places the marker 2 pixels up and left of the press point.
         _clipRect.X = CursorX - 2
         _clipRect.Y = CursorY - 2
+        ' The Julia viewer stays on the pressed point while the button is held.
+        Footer = RootLocator.Transform(Roots, New Complex(MinReal + CursorX * (MaxReal - MinReal) / Canvas.Width, MaxImaginary - CursorY * (MaxImaginary - MinImaginary) / Canvas.Height))
 
         'copiamos la imagen original
         OverlayBitmap = New Bitmap(Canvas)
@@ -436,13 +438,25 @@ Partial Friend NotInheritable Class FractalForm
     ''' <summary>
     ''' The point under the pointer, through the rotation chain as the renderers take it, is what
     ''' the Julia viewer and the properties window show; while a button is held the drag end
-    ''' follows the pointer.
+    ''' follows the pointer and the drag is previewed: with Ctrl or Shift as the key handler draws
+    ''' it, otherwise as the box on the overlay.
     ''' </summary>
     Private Sub HandlePointerMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _pictureCanvas.MouseMove
 
         If IsBusy Then
             DragEndX = e.X
             DragEndY = e.Y
+            If AppHost.GetComputer().Keyboard.CtrlKeyDown Then
+                HandleKeyDown(sender, New KeyEventArgs(Keys.ControlKey))
+            ElseIf AppHost.GetComputer().Keyboard.ShiftKeyDown Then
+                HandleKeyDown(sender, New KeyEventArgs(Keys.ShiftKey))
+            Else
+                Dim recuadro As New Rectangle(Math.Min(CursorX, DragEndX), Math.Min(CursorY, DragEndY), Math.Abs(DragEndX - CursorX), Math.Abs(DragEndY - CursorY))
+                DrawingSurface.DrawImage(Canvas, 0, 0)
+                DrawingSurface.DrawRectangle(Pens.White, recuadro)
+                DrawingSurface.DrawRectangle(_borderPen, recuadro)
+                GetPictureBox().Image = OverlayBitmap
+            End If
         End If
         CenterPoint = RootLocator.Transform(Roots, New Complex(MinReal + e.X * (MaxReal - MinReal) / Canvas.Width, MaxImaginary - e.Y * (MaxImaginary - MinImaginary) / Canvas.Height))
         If GetPictureBox().Enabled Then SetDetailLevel(True)

@@ -580,11 +580,13 @@ Partial Class FractalForm2
     End Sub
 
     ''' <summary>
-    ''' Each tab passes its own stored ahb value to cpc().bjc with ImportKind.TODAS. The handler is
-    ''' skipped while ActualizarInterfaz switches tabs.
+    ''' The window takes the tab's family, then each tab passes its own stored ahb value to
+    ''' cpc().bjc with ImportKind.TODAS, which applies that family's record. The handler is skipped
+    ''' while ActualizarInterfaz switches tabs.
     ''' </summary>
     Private Sub TCFractales_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TCFractales.SelectedIndexChanged
         If LocalizationSettings._showTerms = False Then
+            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
             Select Case Me.TCFractales.SelectedTab.Name
                 Case Me.TPMandelbrot.Name
                     AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byu.ahb), ImportService.ImportKind.TODAS)

@@ -145,7 +145,7 @@ Friend NotInheritable Class ImportService
             ' Palette name, offset [SepB interior colour] [SepC trap, radius, colour, bitmap, map, centre].
             Dim Paleta As String() = Split(Registro(6), SepA)
             .Palette = PaletaPorNombre(Hijo, Paleta(0))
-            Dim Desplazamiento As String = Paleta(1)
+            Dim Desplazamiento As String = If(Paleta.Length > 1, Paleta(1), String.Empty)
             If InStr(Desplazamiento, SepC) > 0 Then
                 .Mode2 = CType(CInt(Numero(Mid(Desplazamiento, InStr(Desplazamiento, SepC) + SepC.Length), 0)), KindTextConverter.ItemKind)
                 Desplazamiento = Strings.Left(Desplazamiento, InStr(Desplazamiento, SepC) - 1)

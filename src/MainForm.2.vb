@@ -189,19 +189,19 @@ Partial Friend NotInheritable Class MainForm
     Friend Function GetThumbnailMenuItem() As ToolStripMenuItem
         Return menuItem16
     End Function
-    ' The New menu's family items (Mandelbrot and Julia, Phoenix, Burning Ship, Nova), checked when
-    ' the constant of such a kind is animated.
-    Friend Function GetFirstKindItem() As ToolStripMenuItem
-        Return menuItem70
+    ' The parameter window's Julia boxes (Mandelbrot and Julia, Phoenix, Burning Ship, Nova),
+    ' checked when the constant of such a kind is animated.
+    Friend Function GetFirstKindItem() As CheckBox
+        Return AppHost.GetForms().GetMenuForm().GetFormulaMenuItem1
     End Function
-    Friend Function GetSecondKindItem() As ToolStripMenuItem
-        Return menuItem4
+    Friend Function GetSecondKindItem() As CheckBox
+        Return AppHost.GetForms().GetMenuForm().GetFormulaMenuItem2
     End Function
-    Friend Function GetThirdKindItem() As ToolStripMenuItem
-        Return menuItem82
+    Friend Function GetThirdKindItem() As CheckBox
+        Return AppHost.GetForms().GetMenuForm().GetFormulaMenuItem4
     End Function
-    Friend Function GetFourthKindItem() As ToolStripMenuItem
-        Return menuItem192
+    Friend Function GetFourthKindItem() As CheckBox
+        Return AppHost.GetForms().GetMenuForm().GetFormulaMenuItem3
     End Function
 
     ' Other names of ActiveChild, PreviousDocument, ChildTags, IsActiveDocumentUnchanged and

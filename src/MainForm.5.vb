@@ -623,7 +623,8 @@ Partial Friend NotInheritable Class MainForm
                     Select Case kind
                         Case FractalKind.BIFMANDELBROT : .MaxIterations = 5000
                         Case FractalKind.BIFLOGISTICA : bounds = New Double() {-2, 4, -2, 2} : .MaxIterations = 5000
-                        Case FractalKind.BIFLYAPUNOVL : bounds = New Double() {2, 4, 2, 4} : .MaxIterations = 40
+                        ' The logistic map starts from 0.5: from 0, its fixed point, it draws only a gradient.
+                        Case FractalKind.BIFLYAPUNOVL : bounds = New Double() {2, 4, 2, 4} : .MaxIterations = 40 : .InitialValue = New Complex(0.5, 0)
                         Case FractalKind.BIFLYAPUNOVM : bounds = New Double() {-1, 3, -1, 3} : .MaxIterations = 40
                     End Select
             End Select

@@ -18,7 +18,7 @@ Public Class ImageViewerTests
     ''' stopWhen holds (or after half a minute); the first click returns once its loop has ended.
     ''' The modal windows met on the way are closed with the given answer, or else accepted.
     ''' </summary>
-    Private Shared Sub ClickThrough(ByVal button As Button, ByVal stopWhen As Func(Of Boolean), Optional ByVal answer As DialogResult = DialogResult.None)
+    Friend Shared Sub ClickThrough(ByVal button As Button, ByVal stopWhen As Func(Of Boolean), Optional ByVal answer As DialogResult = DialogResult.None)
         Dim timer As New Timer With {.Interval = 100}
         Dim elapsed As Integer = 0
         AddHandler timer.Tick, Sub()
