@@ -112,13 +112,17 @@ Public Class PreviewsAndTabsTests
             Application.DoEvents()
             viewer.GetHScrollBar26().Value = viewer.GetHScrollBar26().Maximum \ 10
             viewer.GetHScrollBar28().Value = viewer.GetHScrollBar28().Maximum \ 10
-            ' The distinct pictures the window shows between frames: the Mandelbrot first.
+            ' The distinct pictures the window shows as each frame is done (its last column sets the
+            ' title to 100 %, so no frame is missed): the Mandelbrot, the Julia map that checking the
+            ' Julia box draws, then two frames of the animation.
             Dim pictures As New List(Of Bitmap) From {CType(child.Canvas.Clone(), Bitmap)}
-            ImageViewerTests.ClickThrough(viewer.GetButton29(), Function()
-                                                                    If child.CurrentColumn = 0 AndAlso Differs(pictures.Last(), child.Canvas) Then pictures.Add(CType(child.Canvas.Clone(), Bitmap))
-                                                                    Return pictures.Count >= 3
-                                                                End Function)
-            Assert.True(pictures.Count >= 3, pictures.Count & " pictures")
+            Dim frameDone As EventHandler = Sub()
+                                                If child.CurrentColumn = child.Canvas.Width AndAlso Differs(pictures.Last(), child.Canvas) Then pictures.Add(CType(child.Canvas.Clone(), Bitmap))
+                                            End Sub
+            AddHandler child.TextChanged, frameDone
+            ImageViewerTests.ClickThrough(viewer.GetButton29(), Function() pictures.Count >= 4)
+            RemoveHandler child.TextChanged, frameDone
+            Assert.True(pictures.Count >= 4, pictures.Count & " pictures")
         Finally
             main.Close()
         End Try
