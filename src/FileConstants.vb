@@ -8,7 +8,7 @@ Friend Module Constantes
     Friend Const TipoEnter As String = vbCrLf
     ''' <summary>
     ''' A preset name holding this character names no file (no Windows file name can hold it), so
-    ''' no file is packed for it.
+    ''' no file is packed for it: the built-in palettes' names hold it.
     ''' </summary>
     Friend Const TipoArchivoArma As Char = "*"c
     ''' <summary>
@@ -20,7 +20,7 @@ Friend Module Constantes
     ''' that failed.
     ''' </summary>
     Friend Const Carac_Nulo As String = ""
-    Friend Const Comprimido As String = mEngine.Constantes.Comprimido
+    Friend ReadOnly Comprimido As String = mEngine.Constantes.Comprimido
 
     ''' <summary>
     ''' Format of the whole numbers of a parameter record.
@@ -49,9 +49,10 @@ Namespace mEngine
         Friend Const JPG As String = ".jpg"
         Friend Const TXT As String = ".txt"
         ''' <summary>
-        ''' A package (ImportSession), as the import dialog asks for it.
+        ''' A package (ImportSession): the ending the main window takes as a package when a file is
+        ''' dropped on it or named on the command line.
         ''' </summary>
-        Friend Const Comprimido As String = ".ff5"
+        Friend ReadOnly Comprimido As String = StringDecoder.GetText(-671545314)
     End Module
 End Namespace
 

@@ -144,10 +144,11 @@ Friend NotInheritable Class ImageLibraryForm
 
     ''' <summary>
     ''' Sample images (a String() sender, or those chosen in the data dialog) are copied into the
-    ''' example folder, where the trap's pattern menu finds them.
+    ''' example folder, where the trap's pattern menu lists them at once.
     ''' </summary>
     Friend Sub ImportExtraFiles(ByVal sender As Object, ByVal e As EventArgs)
         CopiarArchivos(sender, OpenDataDialog, AppPaths.ExampleDirectory)
+        AppHost.Forms.MainForm.FillPatternMenu()
     End Sub
 
     Private Sub CopiarArchivos(ByVal sender As Object, ByVal Dialogo As OpenFileDialog, ByVal Carpeta As String)

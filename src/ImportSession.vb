@@ -52,12 +52,18 @@ Friend Class ImportSession
     End Sub
 
     ''' <summary>
-    ''' Writes every entry into the folder, creating it when missing. ExtractTo is another name
-    ''' for it.
+    ''' Writes every entry into the folder, creating it when missing. A damaged package (not one
+    ''' this class wrote) writes nothing. ExtractTo is another name for it.
     ''' </summary>
     Friend Sub VolcarInformacion(ByVal carpeta As String)
         Directory.CreateDirectory(carpeta)
-        For Each entrada As KeyValuePair(Of String, Byte()) In LeerEntradas()
+        Dim entradas As List(Of KeyValuePair(Of String, Byte()))
+        Try
+            entradas = LeerEntradas()
+        Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is InvalidDataException
+            Exit Sub
+        End Try
+        For Each entrada As KeyValuePair(Of String, Byte()) In entradas
             File.WriteAllBytes(Path.Combine(carpeta, entrada.Key), entrada.Value)
         Next
     End Sub

@@ -463,16 +463,36 @@ Partial Friend NotInheritable Class MainForm
         FillSizeMenu(menuItem492, Sizes16x9)
         FillPaletteMenu()
         FillPatternMenu()
+        ' The point library of the last run, one record a line.
+        If IO.File.Exists(PointLibraryFile) Then ChildTags = IO.File.ReadAllLines(PointLibraryFile).Select(Function(line) Split(line, StringDecoder.GetText(-671535671))).ToArray()
         RefreshPointMenus()
         splash.ProgressValue = 30
         ' The first window is the FractalForm ActiveChild starts with.
         NewFractal(FractalKind.MANDELBROT2, ActiveChild)
-        ' A file named on the command line is taken as if it had been dropped on the window.
-        If Trim(_commandLine) <> String.Empty Then
-            OnFormDragDrop(Me, New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Trim(Replace(_commandLine, Chr(34), String.Empty))}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
-        End If
+        ' The points the startup line names are drawn too; the line is written as ''name''''name'.
+        Dim startupLine As String = AppHost.Forms.StartupOptions.StartupLine
+        For index As Integer = 0 To ChildTags.Length - 1
+            If InStr(startupLine, "''" & ChildTags(index)(0) & "'", CompareMethod.Text) > 0 Then ImportService.AbrirFichero(index, ImportService.ImportKind.Normal)
+        Next
+        OpenCommandLine(_commandLine)
         splash.ProgressValue = 100
     End Sub
+
+    ''' <summary>
+    ''' A file named on the command line is taken as if it had been dropped on the window. A second
+    ''' start hands its command line here too (MyApplication.OnNextInstance).
+    ''' </summary>
+    Friend Sub OpenCommandLine(ByVal commandLine As String)
+        If Trim(commandLine) <> String.Empty Then
+            OnFormDragDrop(Me, New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Trim(Replace(commandLine, Chr(34), String.Empty))}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The file that keeps the point library between runs: each record as the program writes it
+    ''' (ExportParameters, its image through Cipher), its fields joined as in a hibernation record.
+    ''' </summary>
+    Private ReadOnly PointLibraryFile As String = IO.Path.Combine(AppPaths.LibraryDataDirectory, "points" & mEngine.Constantes.TXT)
 
     Private Sub WireMenus()
         ' Menu drop-downs refresh their items as they open.
@@ -910,9 +930,10 @@ Partial Friend NotInheritable Class MainForm
 
     ''' <summary>
     ''' The sample bitmaps an orbit trap can take: the built-in one and the files of the examples
-    ''' folder.
+    ''' folder. Filled again when sample images are imported.
     ''' </summary>
-    Private Sub FillPatternMenu()
+    Friend Sub FillPatternMenu()
+        menuItem03.DropDownItems.Clear()
         menuItem03.DropDownItems.Add(New ToolStripMenuItem(LocalizedResources.GetString06(), Nothing, AddressOf OnPatternClick) With {.Tag = LocalizedResources.GetString06()})
         If IO.Directory.Exists(AppPaths.ExampleDirectory) Then
             For Each file As String In IO.Directory.GetFiles(AppPaths.ExampleDirectory)
@@ -923,9 +944,11 @@ Partial Friend NotInheritable Class MainForm
 
     ''' <summary>
     ''' The load and delete submenus list the point library, one item per ChildTags entry under
-    ''' its name.
+    ''' its name. Every change of the library comes here, and the library is kept on disk.
     ''' </summary>
     Friend Sub RefreshPointMenus()
+        IO.Directory.CreateDirectory(AppPaths.LibraryDataDirectory)
+        IO.File.WriteAllLines(PointLibraryFile, ChildTags.Select(Function(point) Join(point, StringDecoder.GetText(-671535671))))
         menuItem10.DropDownItems.Clear()
         menuItem552.DropDownItems.Clear()
         menuItem25.DropDownItems.Clear()

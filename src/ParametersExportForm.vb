@@ -215,9 +215,10 @@ Friend NotInheritable Class ParametersExportForm
                     SaveExportPackage(Exportar.DirectoryName, Exportar.FullName)
                 Catch When Err.Number <> 0
                     MsgBox(Err.Description, MsgBoxStyle.Exclamation, LocalizationSettings.Resources.GetString(CCaptions.TituloExportarParametros, LocalizationSettings._primaryCulture))
-                    ' Removes the partly written package so a failed export leaves no file at the
-                    ' chosen path.
+                    ' Removes the partly written package and the scratch folder so a failed export
+                    ' leaves no file behind.
                     Exportar.Delete()
+                    If Directory.Exists(AppPaths.ResourceIconDirectory) Then Directory.Delete(AppPaths.ResourceIconDirectory, True)
                 End Try
                 Me.SFDExportarParametros.InitialDirectory = Me.SFDExportarParametros.FileName
             End If
@@ -406,8 +407,9 @@ Friend NotInheritable Class ParametersExportForm
             SaveExportPackage = Comprimir2.AñadirEntrada()
         Catch When Err.Number <> 0
             MsgBox(Err.Description, MsgBoxStyle.Exclamation, LocalizationSettings.Resources.GetString(CCaptions.TituloExportarParametros, LocalizationSettings._primaryCulture))
-            ' Every failure in this block ends here. Callers get Carac_Nulo instead of a package
-            ' value.
+            ' Every failure in this block ends here, leaving no scratch folder. Callers get
+            ' Carac_Nulo instead of a package value.
+            If Directory.Exists(AppPaths.ResourceIconDirectory) Then Directory.Delete(AppPaths.ResourceIconDirectory, True)
             SaveExportPackage = Constantes.Carac_Nulo
         End Try
     End Function
