@@ -9,17 +9,18 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Public Class PackagesAndStartTests
 
     ''' <summary>
-    ''' Runs a job while a timer answers its modal windows: a file dialog gets the file name and is
-    ''' accepted, any other modal window (a message) is closed. Returns how many messages closed.
+    ''' Runs a job while a timer answers its modal windows: a file dialog or a question box gets
+    ''' the answer and is accepted, any other modal window (a message) is closed. Returns how many
+    ''' messages closed.
     ''' </summary>
-    Private Shared Function Answering(ByVal fileName As String, ByVal job As Action) As Integer
+    Private Shared Function Answering(ByVal answer As String, ByVal job As Action) As Integer
         Dim messages As Integer = 0
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
-                                       Dim names As ComboBox() = Descendants(box).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).ToArray()
-                                       If names.Length > 0 AndAlso Not IsNothing(box.AcceptButton) Then
-                                           names(0).Text = fileName
+                                       Dim fields As Control() = Descendants(box).Where(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)).ToArray()
+                                       If fields.Length > 0 AndAlso Not IsNothing(box.AcceptButton) Then
+                                           fields(0).Text = answer
                                            box.AcceptButton.PerformClick()
                                        Else
                                            messages += 1
@@ -64,6 +65,86 @@ Public Class PackagesAndStartTests
             Assert.Equal(FractalKind.JULIA2, main.ActiveChild.ActiveTool)
             Assert.Equal(123, main.ActiveChild.MaxIterations)
         Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DamagedPackageIsRefusedWithTheMessage()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim damaged As String = Path.Combine(NewFolder(), "damaged.ff5")
+            File.WriteAllText(damaged, "not a package")
+            Dim windows As Integer = main.MdiChildren.Length
+            Assert.Equal(1, Answering(damaged, Sub() AppHost.Forms.ImportForm.OnImportRequested(New String() {damaged}, Nothing)))
+            Assert.Equal(windows, main.MdiChildren.Length)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PackageNamedByASecondStartOpensItsWindow()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            ' The package as the full export packs it: the signed parameter text in its parameters file.
+            main.NewFractal(FractalKind.PHOENIXM).MaxIterations = 77
+            Dim export As ParametersExportForm = AppHost.Forms.ParametersExportForm
+            export.Show()
+            export.RBSencillo.Checked = True
+            Answering(Nothing, Sub() export.BTNExportar.PerformClick())
+            export.Close()
+            Dim folder As String = NewFolder()
+            File.WriteAllText(Path.Combine(folder, "1" & mEngine.Constantes.Extension), Clipboard.GetText() & vbCrLf)
+            Dim package As String = Path.Combine(NewFolder(), "second start" & mEngine.Constantes.Comprimido)
+            Call New ImportSession(package).AñadirEntradas(Directory.GetFiles(folder))
+            Dim windows As Integer = main.MdiChildren.Length
+            Dim arguments As New ReadOnlyCollection(Of String)(New String() {package})
+            Call New Global.ExploradorFF.My.MyApplication().OnNextInstance(Nothing, New StartupNextInstanceEventArgs(arguments, False))
+            Assert.Equal(windows + 1, main.MdiChildren.Length)
+            Assert.Equal(FractalKind.PHOENIXM, main.ActiveChild.ActiveTool)
+            Assert.Equal(77, main.ActiveChild.MaxIterations)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartupLineOpensARecordedPointAfterARestart()
+        Dim options As StartupOptions = AppHost.Forms.StartupOptions
+        Dim line As String = options.StartupLine
+        Dim main As MainForm = StartMainWindow()
+        Try
+            main.NewFractal(FractalKind.HALLEY)
+            Answering("al arrancar", Sub() main.menuItem11.PerformClick())
+            Dim editor As PointsEditorForm = AppHost.Forms.PointsEditorForm
+            editor.Show()
+            editor.PointsList.Items.Cast(Of ListViewItem)().Single(Function(item) item.Text = "al arrancar").Selected = True
+            Answering(Nothing, Sub() editor.SaveButton.PerformClick())
+            main.Close()
+            main = StartMainWindow()
+            Assert.Equal(2, main.MdiChildren.Length)
+            Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.HALLEY)
+            Assert.Equal("al arrancar", main.menuItem10.DropDownItems(main.ChildTags.Length - 1).Text)
+        Finally
+            options.StartupLine = line
+            File.WriteAllText(AppPaths.ExportDirectory, line & vbCrLf)
+            main.ChildTags = main.ChildTags.Where(Function(point) point(0) <> "al arrancar").ToArray()
+            main.RefreshPointMenus()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportedSampleImageIsListedAtOnce()
+        Dim main As MainForm = StartMainWindow()
+        Dim sample As String = Path.Combine(NewFolder(), "listed" & StringDecoder.GetText(-671533365))
+        File.WriteAllText(sample, String.Empty)
+        Try
+            Answering(sample, Sub() main.menuItem32.PerformClick())
+            Assert.Contains(main.menuItem03.DropDownItems.Cast(Of ToolStripItem)(), Function(item) item.Text = Path.GetFileName(sample))
+        Finally
+            File.Delete(Path.Combine(AppPaths.ExampleDirectory, Path.GetFileName(sample)))
             main.Close()
         End Try
     End Sub
