@@ -55,6 +55,8 @@ Public Class PackagesAndStartTests
             Dim export As ParametersExportForm = AppHost.Forms.ParametersExportForm
             export.Show()
             export.RBCompleto.Checked = True
+            ' The dialog opens in the package's folder, not in one it may not find.
+            export.SavePresetDialog.InitialDirectory = Path.GetDirectoryName(package)
             Assert.Equal(0, Answering(package, Sub() export.BTNExportar.PerformClick()))
             export.Close()
             Assert.True(File.Exists(package))
@@ -140,6 +142,7 @@ Public Class PackagesAndStartTests
         Dim main As MainForm = StartMainWindow()
         Dim sample As String = Path.Combine(NewFolder(), "listed" & StringDecoder.GetText(-671533365))
         File.WriteAllText(sample, String.Empty)
+        AppHost.Forms.ImageLibraryForm.OpenDataDialog.InitialDirectory = Path.GetDirectoryName(sample)
         Try
             Answering(sample, Sub() main.menuItem32.PerformClick())
             Assert.Contains(main.menuItem03.DropDownItems.Cast(Of ToolStripItem)(), Function(item) item.Text = Path.GetFileName(sample))
