@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The fractal window, created as the New menu creates it (MainForm.NewFractal) at a small fixed
 ''' size, rendered by its Load and driven through its own mouse events.
@@ -15,9 +13,8 @@ Public Class FractalFormTests
     End Function
 
     Private Shared Sub Drag(ByVal child As FractalForm, ByVal button As MouseButtons, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
-        Dim raise = Sub(name As String, x As Integer, y As Integer) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(child.GetPictureBox(), New Object() {New MouseEventArgs(button, 1, x, y, 0)})
-        raise("OnMouseDown", x1, y1)
-        raise("OnMouseUp", x2, y2)
+        Raise(child.GetPictureBox(), "OnMouseDown", button, x1, y1)
+        Raise(child.GetPictureBox(), "OnMouseUp", button, x2, y2)
     End Sub
 
     Private Shared Function Pixels(ByVal child As FractalForm) As Integer()

@@ -7,25 +7,12 @@ Imports System.Reflection
 ''' </summary>
 Public Class PreviewsAndTabsTests
 
-    Private Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {New MouseEventArgs(button, 1, x, y, 0)})
-    End Sub
-
     ''' <summary>
     ''' The buttons Mono's X11 driver takes as held (Control.MouseButtons), as a real press sets them.
     ''' </summary>
     Private Shared Sub HoldButtons(ByVal buttons As MouseButtons)
         GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MouseState", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, buttons)
     End Sub
-
-    Private Shared Function Differs(ByVal before As Bitmap, ByVal after As Bitmap) As Boolean
-        For x As Integer = 0 To before.Width - 1 Step 2
-            For y As Integer = 0 To before.Height - 1 Step 2
-                If before.GetPixel(x, y) <> after.GetPixel(x, y) Then Return True
-            Next
-        Next
-        Return False
-    End Function
 
     <Fact>
     Public Sub LeftDragDrawsTheZoomBoxOnTheOverlayBeforeRelease()

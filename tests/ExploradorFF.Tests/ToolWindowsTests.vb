@@ -13,15 +13,6 @@ Public Class ToolWindowsTests
         GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {New KeyPressEventArgs(key)})
     End Sub
 
-    Private Shared Function Differs(ByVal before As Bitmap, ByVal after As Bitmap) As Boolean
-        For x As Integer = 0 To before.Width - 1 Step 2
-            For y As Integer = 0 To before.Height - 1 Step 2
-                If before.GetPixel(x, y) <> after.GetPixel(x, y) Then Return True
-            Next
-        Next
-        Return False
-    End Function
-
     <Fact>
     Public Sub ParameterEditorShowsTheFractalAndEnterRendersTheTypedValue()
         Dim main As MainForm = StartMainWindow()
@@ -79,7 +70,7 @@ Public Class ToolWindowsTests
             Dim viewer As DLGVisorJulia = AppHost.Forms.OrbitForm
             Assert.True(viewer.Visible And main.menuItem343.Checked)
             ' The pointer moves over the fractal window, whose mouse-move handler refreshes the viewer.
-            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.ActiveChild.GetPictureBox(), New Object() {New MouseEventArgs(MouseButtons.None, 0, Pixel(-0.75, main.ActiveChild.MinReal, main.ActiveChild.MaxReal, main.ActiveChild.Canvas.Width), Pixel(0.1, main.ActiveChild.MaxImaginary, main.ActiveChild.MinImaginary, main.ActiveChild.Canvas.Height), 0)})
+            Raise(main.ActiveChild.GetPictureBox(), "OnMouseMove", MouseButtons.None, Pixel(-0.75, main.ActiveChild.MinReal, main.ActiveChild.MaxReal, main.ActiveChild.Canvas.Width), Pixel(0.1, main.ActiveChild.MaxImaginary, main.ActiveChild.MinImaginary, main.ActiveChild.Canvas.Height))
             Assert.NotEqual(Complex.Zero, main.ActiveChild.CursorPoint)
             Dim waited As Integer = 0
             Do While IsNothing(viewer.PBVisor.Image) And waited < 5000
