@@ -122,7 +122,9 @@ Partial Friend NotInheritable Class FractalForm
     Private _gridPen As New Pen(Color.Black), _borderPen As New Pen(Color.Black), _selectionPen As New Pen(Color.Black), _guidePen As New Pen(Color.Black), _handlePen As New Pen(Color.Black), _dashPen As New Pen(Color.Black)
 
     'Rectangles
-    Private _sourceRect, _targetRect, _clipRect, _previewRect As Rectangle
+    Private _sourceRect, _targetRect As Rectangle
+    ' The drag markers: 4 pixels a side, placed 2 pixels up and left of their point.
+    Private _clipRect, _previewRect As New Rectangle(0, 0, 4, 4)
 
     'Points
     Private _anchorPoint, _startPoint, _endPoint, _cursorPoint As Point

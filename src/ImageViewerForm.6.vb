@@ -170,6 +170,9 @@ Partial Friend NotInheritable Class ImageViewerForm
 FinishExport:
             GetLabel44.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515570), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671535314) & GetHScrollBar43.Value.ToString(CultureInfo.CurrentCulture)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)
+            ' A finished map leaves the tabs as a stopped one does; stopped keeps which prompt follows.
+            Dim stopped As Boolean = Me.CancelRequested
+            Me.CancelRequested = True
             Me.ApplyTabState(DisplayMode.Export)
             GetButton6.Enabled = True
             ' The copy window closes and the first fractal window is activated, for a stopped map
@@ -182,10 +185,10 @@ FinishExport:
                     Exit For
                 End If
             Next child
-            ' CancelRequested is True only after the stop branch ran. In that case the preview is
+            ' stopped is True only after the stop branch ran. In that case the preview is
             ' framed and offered through the dialog. Otherwise a save prompt appears if _image is
             ' set.
-            If Me.CancelRequested Then
+            If stopped Then
                 ' The framed copy is one pixel larger than the picture box. A 100-pixel client
                 ' width gives a 101-wide bitmap. The 100-wide outline covers pixels 0–100, and the
                 ' image is drawn inside at 1–99.

@@ -179,7 +179,7 @@ Friend Class PointsEditorForm
         If STRCadena.EndsWith("''", StringComparison.Ordinal) Then
 
             ' Suprimimos la última ocurrencia:
-            STRCadena = Microsoft.VisualBasic.Left(STRCadena, STRCadena.Length - 1)
+            STRCadena = Microsoft.VisualBasic.Left(STRCadena, STRCadena.Length - 2)
 
         End If
 

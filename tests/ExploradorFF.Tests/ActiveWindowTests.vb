@@ -102,6 +102,9 @@ Public Class ActiveWindowTests
             Answering(DialogResult.Cancel, Sub() viewer.GetButton45().PerformClick())
             Assert.True(viewer.GetButton45().Enabled)
             Assert.True(viewer.GetHScrollBar43().Enabled)
+            ' The other tabs are usable again and the title names no closed window.
+            Assert.True(viewer.GetHScrollBar26().Enabled)
+            Assert.Equal(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515261), LocalizationSettings._primaryCulture), viewer.Text)
         Finally
             main.Close()
         End Try

@@ -112,26 +112,37 @@ Public Class PackagesAndStartTests
     End Sub
 
     <Fact>
-    Public Sub StartupLineOpensARecordedPointAfterARestart()
+    Public Sub StartupLineOpensTwoRecordedPointsAfterARestart()
         Dim options As StartupOptions = AppHost.Forms.StartupOptions
         Dim line As String = options.StartupLine
+        Dim names As String() = {"al arrancar", "y otro"}
         Dim main As MainForm = StartMainWindow()
         Try
             main.NewFractal(FractalKind.HALLEY)
-            Answering("al arrancar", Sub() main.menuItem11.PerformClick())
+            Answering(names(0), Sub() main.menuItem11.PerformClick())
+            main.NewFractal(FractalKind.PHOENIXM)
+            Answering(names(1), Sub() main.menuItem11.PerformClick())
             Dim editor As PointsEditorForm = AppHost.Forms.PointsEditorForm
             editor.Show()
-            editor.PointsList.Items.Cast(Of ListViewItem)().Single(Function(item) item.Text = "al arrancar").Selected = True
+            For Each item As ListViewItem In editor.PointsList.Items
+                item.Selected = names.Contains(item.Text)
+            Next
             Answering(Nothing, Sub() editor.SaveButton.PerformClick())
+            ' Reopened, the editor shows both saved points selected.
+            editor = AppHost.Forms.PointsEditorForm
+            editor.Show()
+            Assert.Equal(names, editor.PointsList.SelectedItems.Cast(Of ListViewItem)().Select(Function(item) item.Text).ToArray())
+            editor.Close()
             main.Close()
             main = StartMainWindow()
-            Assert.Equal(2, main.MdiChildren.Length)
+            Assert.Equal(3, main.MdiChildren.Length)
             Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.HALLEY)
-            Assert.Equal("al arrancar", main.menuItem10.DropDownItems(main.ChildTags.Length - 1).Text)
+            Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.PHOENIXM)
+            Assert.Equal(names(1), main.menuItem10.DropDownItems(main.ChildTags.Length - 1).Text)
         Finally
             options.StartupLine = line
             File.WriteAllText(AppPaths.ExportDirectory, line & vbCrLf)
-            main.ChildTags = main.ChildTags.Where(Function(point) point(0) <> "al arrancar").ToArray()
+            main.ChildTags = main.ChildTags.Where(Function(point) Not names.Contains(point(0))).ToArray()
             main.RefreshPointMenus()
             main.Close()
         End Try

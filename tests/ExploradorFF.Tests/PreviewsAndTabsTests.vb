@@ -70,6 +70,28 @@ Public Class PreviewsAndTabsTests
     End Sub
 
     <Fact>
+    Public Sub ShiftDragDrawsTheBlueAnchorMarker()
+        Dim main As MainForm = StartMainWindow()
+        Try
+            Dim child As FractalForm = main.ActiveChild
+            Dim picture As PictureBox = child.GetPictureBox()
+            HoldButtons(MouseButtons.Left)
+            Try
+                Raise(picture, "OnMouseDown", MouseButtons.Left, 60, 70)
+                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(picture, New Object() {New KeyEventArgs(Keys.ShiftKey)})
+                Dim blue As Integer = (From x In Enumerable.Range(55, 10) From y In Enumerable.Range(65, 10)
+                                       Where child.OverlayBitmap.GetPixel(x, y).ToArgb() = Color.Blue.ToArgb()).Count()
+                Assert.True(blue > 0, "no blue marker at the press point")
+            Finally
+                HoldButtons(MouseButtons.None)
+                Raise(picture, "OnMouseUp", MouseButtons.Left, 60, 70)
+            End Try
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FamilyTabAppliesItsRecordAndRenders()
         Dim main As MainForm = StartMainWindow()
         Try
