@@ -469,13 +469,8 @@ Partial Friend NotInheritable Class MainForm
         splash.ProgressValue = 30
         ' The first window is the FractalForm ActiveChild starts with.
         NewFractal(FractalKind.MANDELBROT2, ActiveChild)
-        ' The points the startup line names are drawn too, found as the points editor reads them:
-        ' the options taken out, the rest split on '' and each piece matched without case.
-        Dim startupLine As String = UCase(AppHost.Forms.StartupOptions.StartupLine)
-        For Each token As String In AppHost.Forms.StartupOptions.IgnoredTokens
-            startupLine = Replace(startupLine, UCase(token), String.Empty)
-        Next
-        Dim startupNames As String() = Split(startupLine, "''").Select(Function(piece) Trim(piece)).ToArray()
+        ' The points the startup line names are drawn too, found as the points editor reads them.
+        Dim startupNames As String() = AppHost.Forms.StartupOptions.PointNames()
         For index As Integer = 0 To ChildTags.Length - 1
             If startupNames.Contains(UCase(ChildTags(index)(0))) Then ImportService.AbrirFichero(index, ImportService.ImportKind.Normal)
         Next

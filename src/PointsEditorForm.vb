@@ -70,30 +70,16 @@ Friend Class PointsEditorForm
 
                 End If
 
-                ' Sobreescribimos la línea por defecto:
-                Dim STRLinea As String = AppHost.Forms.StartupOptions.StartupLine
-
-                ' Recorremos las cadenas que nos son innecesarias:
-                For Each STRCadenaBase As String In AppHost.Forms.StartupOptions.IgnoredTokens
-
-                    ' Y suprimimos las cadenas innecesarias:
-                    STRLinea = Replace(UCase(STRLinea), UCase(STRCadenaBase), String.Empty)
-
-                Next
-
-                ' Realizamos el último truqueo para mostrar los puntos:
-                Dim STRIinstruccion As String() = Split(STRLinea, "''", -1, CompareMethod.Binary)
-                ' The line was uppercased while the ignored tokens were stripped, so each trimmed
-                ' piece is compared case-insensitively. Pieces that match no item, such as option
-                ' text or empty pieces between adjacent delimiters, select nothing.
-                For Each STRCadenaBase As String In STRIinstruccion
+                ' Realizamos el último truqueo para mostrar los puntos: each piece is upper-cased,
+                ' so it is compared with the upper-cased name. Pieces that match no item, such as
+                ' option text or empty pieces between adjacent delimiters, select nothing.
+                For Each STRCadenaBase As String In AppHost.Forms.StartupOptions.PointNames()
 
                     ' Recorremos los puntos registrados:
                     For Each ELVINext As ListViewItem In PointsList.Items
 
                         ' Si este punto coincide con el captado, lo seleccionamos y cortamos el ciclo:
-                        If UCase(ELVINext.Text) = _
-                            UCase(Trim(STRCadenaBase)) Then
+                        If UCase(ELVINext.Text) = STRCadenaBase Then
 
                             ' Only the first item whose text matches is selected. Exit For leaves
                             ' just the inner loop, so a later item with the same name stays

@@ -30,6 +30,18 @@ Friend NotInheritable Class StartupOptions
     End Sub
 
     ''' <summary>
+    ''' The pieces of the line that may name points, upper-cased and trimmed: the tokens taken out,
+    ''' the rest split on ''. The editor selects and the start opens the points they name.
+    ''' </summary>
+    Friend Function PointNames() As String()
+        Dim line As String = UCase(StartupLine)
+        For Each token As String In IgnoredTokens
+            line = Replace(line, UCase(token), String.Empty)
+        Next
+        Return Split(line, "''").Select(Function(piece) Trim(piece)).ToArray()
+    End Function
+
+    ''' <summary>
     ''' The recorded points (the main window's point records; column 0 the name, 7 the kind).
     ''' </summary>
     Friend ReadOnly Property PointsData As String()()
