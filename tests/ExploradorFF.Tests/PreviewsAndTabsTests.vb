@@ -14,6 +14,20 @@ Public Class PreviewsAndTabsTests
         GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MouseState", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, buttons)
     End Sub
 
+    ''' <summary>
+    ''' Holds the left button pressed at (60, 70) on the picture while check runs, then releases it.
+    ''' </summary>
+    Private Shared Sub WhilePressed(ByVal picture As PictureBox, ByVal check As Action)
+        HoldButtons(MouseButtons.Left)
+        Try
+            Raise(picture, "OnMouseDown", MouseButtons.Left, 60, 70)
+            check()
+        Finally
+            HoldButtons(MouseButtons.None)
+            Raise(picture, "OnMouseUp", MouseButtons.Left, 60, 70)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub LeftDragDrawsTheZoomBoxOnTheOverlayBeforeRelease()
         Dim main As MainForm = StartMainWindow()
@@ -53,17 +67,12 @@ Public Class PreviewsAndTabsTests
             Raise(picture, "OnMouseMove", MouseButtons.None, 60, 70)
             Dim hovered As Bitmap = CType(shown().Clone(), Bitmap)
             viewer.LoadData(GridState.Limpiar)
-            HoldButtons(MouseButtons.Left)
-            Try
-                Raise(picture, "OnMouseDown", MouseButtons.Left, 60, 70)
-                Raise(picture, "OnMouseMove", MouseButtons.Left, 100, 30)
-                Dim dragged As Bitmap = shown()
-                Assert.NotNull(dragged)
-                Assert.False(Differs(hovered, dragged))
-            Finally
-                HoldButtons(MouseButtons.None)
-                Raise(picture, "OnMouseUp", MouseButtons.Left, 60, 70)
-            End Try
+            WhilePressed(picture, Sub()
+                                      Raise(picture, "OnMouseMove", MouseButtons.Left, 100, 30)
+                                      Dim dragged As Bitmap = shown()
+                                      Assert.NotNull(dragged)
+                                      Assert.False(Differs(hovered, dragged))
+                                  End Sub)
         Finally
             main.Close()
         End Try
@@ -75,17 +84,12 @@ Public Class PreviewsAndTabsTests
         Try
             Dim child As FractalForm = main.ActiveChild
             Dim picture As PictureBox = child.GetPictureBox()
-            HoldButtons(MouseButtons.Left)
-            Try
-                Raise(picture, "OnMouseDown", MouseButtons.Left, 60, 70)
-                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(picture, New Object() {New KeyEventArgs(Keys.ShiftKey)})
-                Dim blue As Integer = (From x In Enumerable.Range(55, 10) From y In Enumerable.Range(65, 10)
-                                       Where child.OverlayBitmap.GetPixel(x, y).ToArgb() = Color.Blue.ToArgb()).Count()
-                Assert.True(blue > 0, "no blue marker at the press point")
-            Finally
-                HoldButtons(MouseButtons.None)
-                Raise(picture, "OnMouseUp", MouseButtons.Left, 60, 70)
-            End Try
+            WhilePressed(picture, Sub()
+                                      GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(picture, New Object() {New KeyEventArgs(Keys.ShiftKey)})
+                                      Dim blue As Integer = (From x In Enumerable.Range(55, 10) From y In Enumerable.Range(65, 10)
+                                                             Where child.OverlayBitmap.GetPixel(x, y).ToArgb() = Color.Blue.ToArgb()).Count()
+                                      Assert.True(blue > 0, "no blue marker at the press point")
+                                  End Sub)
         Finally
             main.Close()
         End Try
