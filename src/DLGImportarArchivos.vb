@@ -486,7 +486,7 @@ directorioConFicherosErroneos:
                                 ' Each Replace swaps only the first placeholder. The resource text
                                 ' must therefore hold them in this order: file name, list of
                                 ' entries, count.
-                                If MsgBox(Replace(Replace(Replace(ME_Resources.GetString(StringDecoder.GetText(-671537437), LocalizationSettings._primaryCulture), StringDecoder.GetText(-671536593), UCase(Mid(str_IMP_fileDestination, InStrRev(str_IMP_fileDestination, StringDecoder.GetText(-671537927)) + 1)), 1, 1), StringDecoder.GetText(-671536593), Join(array_IMP_fullFilenames, StringDecoder.GetText(-671536583)), 1, 1), StringDecoder.GetText(-671536593), CStr(integer_elementos), 1, 1), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, ME_Resources.GetString(StringDecoder.GetText(-671537113), LocalizationSettings._primaryCulture)) = MsgBoxResult.No Then
+                                If MsgBox(Replace(Replace(Replace(ME_Resources.GetString(StringDecoder.GetText(-671537437), LocalizationSettings._primaryCulture), StringDecoder.GetText(-671536593), UCase(Mid(str_IMP_fileDestination, InStrRev(str_IMP_fileDestination, StringDecoder.GetText(-671537927)) + 1)), 1, 1), StringDecoder.GetText(-671536593), Join(array_IMP_fullFilenames, StringDecoder.GetText(-671536583)), 1, 1), StringDecoder.GetText(-671536593), CStr(integer_elementos), 1, 1), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, ME_Resources.GetString(StringDecoder.GetText(-671537113), LocalizationSettings._primaryCulture)) = MsgBoxResult.No Then
                                     ArchivoOrigen_sobreeescrito_IMP = False
                                 End If
                             End If
