@@ -92,7 +92,10 @@ Public Class DLGVisorFormulas
                 compImagenG.Clear(Color.White)
                 compImagenG.DrawImage(img1, 0, 0)
                 compImagenG.DrawImage(img2, 0, img1.Height)
+                compImagenG.Dispose()
+                Dim imagenAnterior As Image = PBVisor.Image
                 PBVisor.Image = compImagen
+                If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
 
                 ToolTipGrafica.InitialDelay = 1000
                 ToolTipGrafica.AutoPopDelay = 10000
@@ -102,7 +105,9 @@ Public Class DLGVisorFormulas
                 ToolTipGrafica.SetToolTip(Me.PBVisor, AppHost.cig.cpq.ActiveChild.caw(opc, False))
             Case 4
                 Icon = LocalizedResources.GetIcon05()
+                Dim imagenPrevia As Image = PBVisor.Image
                 PBVisor.Image = Nothing
+                If imagenPrevia IsNot Nothing Then imagenPrevia.Dispose()
                 ' Removes the old description so it does not show over the empty picture.
                 ToolTipGrafica.RemoveAll()
         End Select
