@@ -1966,7 +1966,7 @@ tgl:
                             ' Dz = RCons·z^(RCons−1) is the derivative of Fz; Fz, Dz and D2z are
                             ' recomputed from the current z on every step.
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Halley-form step 2·Fz·Dz / (2·Dz² − Fz·D2z), scaled by Desp and then
                             ' shifted by Centro. Because Centro is added on every step, the loop
                             ' stops where the scaled step cancels Centro, which is a root of Fz
@@ -2074,7 +2074,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Halley-form step scaled by Desp and shifted by Centro, as in CalcNm.
                             Paso = Fz * Dz * New Complex(2, 0) / (Complex.Pow(Dz, 2.0) * New Complex(2, 0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
@@ -2178,7 +2178,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             Paso = Fz * Dz * New Complex(2, 0) / (Complex.Pow(Dz, 2.0) * New Complex(2, 0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
                             ' Tested on the new z, after the step.
@@ -2282,7 +2282,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             Paso = Fz * Dz * New Complex(2, 0) / (Complex.Pow(Dz, 2.0) * New Complex(2, 0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
                             ' Only iterates are tested, never the start value.
@@ -2384,7 +2384,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' The loop stops once this step, Centro included, is below the
                             ' threshold in the loop test.
                             Paso = Fz / Dz * (New Complex(1, 0) + Fz * D2z / (New Complex(2, 0) * Complex.Pow(Dz, 2.0))) * Desp + Centro
@@ -2486,7 +2486,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmO.
                             Paso = Fz / Dz * (New Complex(1, 0) + Fz * D2z / (New Complex(2, 0) * Complex.Pow(Dz, 2.0))) * Desp + Centro
                             PforF -= Paso
@@ -2587,7 +2587,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmO; convergence is measured on Paso, not on Fz.
                             Paso = Fz / Dz * (New Complex(1, 0) + Fz * D2z / (New Complex(2, 0) * Complex.Pow(Dz, 2.0))) * Desp + Centro
                             PforF -= Paso
@@ -2688,7 +2688,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmO.
                             Paso = Fz / Dz * (New Complex(1, 0) + Fz * D2z / (New Complex(2, 0) * Complex.Pow(Dz, 2.0))) * Desp + Centro
                             PforF -= Paso
@@ -3194,7 +3194,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Differs from the Halley form only in dropping both factors of 2.
                             Paso = Fz * Dz / (Complex.Pow(Dz, 2.0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
@@ -3295,7 +3295,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmSC.
                             Paso = Fz * Dz / (Complex.Pow(Dz, 2.0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
@@ -3396,7 +3396,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmSC.
                             Paso = Fz * Dz / (Complex.Pow(Dz, 2.0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
@@ -3497,7 +3497,7 @@ tgl:
                             End If
                             Fz = Complex.Pow(PforF, RCons) - Complex.One
                             Dz = Complex.Pow(PforF, RCons - 1) * New Complex(RCons, 0)
-                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * RCons - 1, 0)
+                            D2z = Complex.Pow(PforF, RCons - 2) * New Complex(RCons * (RCons - 1), 0)
                             ' Same step as CalcNmSC.
                             Paso = Fz * Dz / (Complex.Pow(Dz, 2.0) - Fz * D2z) * Desp + Centro
                             PforF -= Paso
