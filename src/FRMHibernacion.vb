@@ -246,9 +246,9 @@ Public Class FRMHibernacion
             ' Each package is unpacked into its own folder, named by the package file name cut at
             ' the last occurrence of the separator.
             Dim infoSQLite As DirectoryInfo = New DirectoryInfo(AppPaths.ResourceReportDirectory & StringDecoder.GetText(-671537927) & Strings.Left(objci.Name, InStrRev(objci.Name, StringDecoder.GetText(-671538056)) - 1))
-            Dim ArchivoSQLite As ImportSession = New ImportSession(objci.FullName)
-            ArchivoSQLite.VolcarInformacion(infoSQLite.FullName)
             Try
+                Dim ArchivoSQLite As ImportSession = New ImportSession(objci.FullName)
+                ArchivoSQLite.VolcarInformacion(infoSQLite.FullName)
                 Dim objficherosimagenhibernada As FileInfo() = infoSQLite.GetFiles(StringDecoder.GetText(-671546057))
                 If objficherosimagenhibernada.Length > 0 Then
                     Dim strrecuperarinformacion As String = Nothing
@@ -434,6 +434,8 @@ Public Class FRMHibernacion
                     StringDecoder.GetText(-671536583) & LCase(LVCalculosHibernados.Columns(3).Text) & StringDecoder.GetText(-671535314) & LVCalculosHibernados.Items(LVCalculosHibernados.Items.IndexOfKey(indexCalcular(0))).SubItems(3).Text &
                     StringDecoder.GetText(-671538056), bmpIcono, String.Empty, 0)
                 resultado = cartel.DialogResult
+                grfIcono.Dispose()
+                bmpIcono.Dispose()
                 Select Case resultado
                     ' Yes deletes only this item. Retry acts as "yes to all": it deletes this item
                     ' and then the rest without asking. No, Cancel and Ignore keep this item and
