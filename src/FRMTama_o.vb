@@ -228,7 +228,11 @@ Public Class FRMTamaño
 
         G.DrawImage(LocalizedResources.GetBitmap13(), New Rectangle(New Point(((Me.PBVistaPrevia.ClientSize.Width - notWV) / 2), (alto - notWV) / 2), New Size(notWV, notWV)))
 
+        G.Dispose()
+
+        Dim anterior As Image = Me.PBVistaPrevia.Image
         Me.PBVistaPrevia.Image = BMP
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 
     ''' <summary>
