@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             fz = Complex.Pow(z, Exponent) - Complex.One
                             dfz = Complex.Pow(z, Exponent - 1.0) * New Complex(Exponent, 0.0)
-                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * Exponent - 1.0, 0.0) ' Segunda derivada
+                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0.0) ' Segunda derivada
 
                             ' This is the step 2·f·f' / (2·f'² - f·f''), which is then scaled by
                             ' Relaxation and shifted by the per-sample constant.
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             fz = Complex.Pow(z, Exponent) - Complex.One
                             dfz = Complex.Pow(z, Exponent - 1.0) * New Complex(Exponent, 0.0)
-                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * Exponent - 1.0, 0.0) ' Segunda derivada
+                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0.0) ' Segunda derivada
 
                             delta = fz * dfz / (Complex.Pow(dfz, 2.0) - (fz * d2fz)) * Relaxation + constant
 
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             fz = Complex.Pow(z, Exponent) - Complex.One
                             dfz = Complex.Pow(z, Exponent - 1.0) * New Complex(Exponent, 0.0)
-                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * Exponent - 1.0, 0.0) ' Segunda derivada
+                            d2fz = Complex.Pow(z, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0.0) ' Segunda derivada
 
                             delta = fz * dfz / (Complex.Pow(dfz, 2.0) - (fz * d2fz)) * Relaxation + constant
 
