@@ -142,6 +142,7 @@ Partial Friend NotInheritable Class FractalForm
         If CurrentColumn = 0 Then
             Dim Graphic As Graphics = Graphics.FromImage(Canvas)
             Graphic.Clear(Color.Black)
+            Graphic.Dispose()
         End If
 
         F = 0
@@ -218,6 +219,7 @@ Partial Friend NotInheritable Class FractalForm
         If CurrentColumn = 0 Then
             Dim Graphic As Graphics = Graphics.FromImage(Canvas)
             Graphic.Clear(Color.Black)
+            Graphic.Dispose()
         End If
 
         F = 0
@@ -382,7 +384,7 @@ Partial Friend NotInheritable Class FractalForm
                     coef = t
                 Case FractalKind.BIFMANDELBROT
                     Z = (Z ^ 2) + x
-                    Dim t As Double = (2 * Z) + 1
+                    Dim t As Double = 2 * Z
                     coef = t
             End Select
 
@@ -577,6 +579,7 @@ Partial Friend NotInheritable Class FractalForm
 
         Dim Graphic As Graphics = Graphics.FromImage(Canvas)
         Graphic.Clear(Color.Black)
+        Graphic.Dispose()
 
         Dim X, Y As Integer
         Dim K1, K2, K3 As Double
