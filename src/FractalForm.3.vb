@@ -165,6 +165,7 @@ Partial Friend NotInheritable Class FractalForm
             ' The control is detached from the old canvas before a new one is created at the
             ' current client size.
             GetPictureBox().Image = Nothing
+            If Not IsNothing(Canvas) Then Canvas.Dispose()
             ' The 32 bpp RGB format has no alpha channel, so every pixel drawn on the canvas is
             ' opaque. (Mono does not show a 24 bpp image that fills the picture box.)
             Canvas = New Bitmap(GetPictureBox().ClientSize.Width, GetPictureBox().ClientSize.Height, Imaging.PixelFormat.Format32bppRgb)
@@ -172,6 +173,7 @@ Partial Friend NotInheritable Class FractalForm
             ' Reseteamos el bitmap y sus atributos de edición
             Dim grfx As Graphics = Graphics.FromImage(Canvas)
             grfx.Clear(Color.Black)
+            grfx.Dispose()
 
             ' Forzamos la visibilidad del control para hacerlo aparecer inmediatamente
             GetPictureBox().Refresh()
