@@ -218,6 +218,9 @@ Partial Friend NotInheritable Class FractalForm
             puntos(2) = New Point(CInt(e3.Real()), CInt(e3.Imaginary()))
             puntos(3) = New Point(CInt(e4.Real()), CInt(e4.Imaginary()))
 
+            Dim anteriorImagen As Image = OverlayBitmap
+            Dim anteriorGrafico As Graphics = DrawingSurface
+
             If AppHost.GetComputer().Keyboard.ShiftKeyDown Then
                 'rotamos alrededor del punto donde se ha pulsado inicialmente
                 OverlayBitmap = LocalizationSettings.RotateImage(Canvas, grados, New Point(CursorX, CursorY))
@@ -237,6 +240,7 @@ Partial Friend NotInheritable Class FractalForm
 
             'mostramos la imagen rotada
             GetPictureBox().Image = OverlayBitmap
+            ReleaseOverlay(anteriorImagen, anteriorGrafico)
 
         End If
     End Sub
@@ -427,12 +431,23 @@ Partial Friend NotInheritable Class FractalForm
         ' The Julia viewer stays on the pressed point while the button is held.
         Footer = RootLocator.Transform(Roots, New Complex(MinReal + CursorX * (MaxReal - MinReal) / Canvas.Width, MaxImaginary - CursorY * (MaxImaginary - MinImaginary) / Canvas.Height))
 
+        Dim anteriorImagen As Image = OverlayBitmap
+        Dim anteriorGrafico As Graphics = DrawingSurface
+
         'copiamos la imagen original
         OverlayBitmap = New Bitmap(Canvas)
 
         'creamos el gráfico
         DrawingSurface = Graphics.FromImage(OverlayBitmap)
 
+        ReleaseOverlay(anteriorImagen, anteriorGrafico)
+
+    End Sub
+
+    Private Sub ReleaseOverlay(ByVal imagen As Image, ByVal grafico As Graphics)
+        If grafico IsNot Nothing AndAlso grafico IsNot DrawingSurface Then grafico.Dispose()
+        If imagen IsNot Nothing AndAlso imagen IsNot OverlayBitmap AndAlso imagen IsNot Canvas AndAlso
+           imagen IsNot GetPictureBox().Image Then imagen.Dispose()
     End Sub
 
     ''' <summary>
@@ -462,6 +477,8 @@ Partial Friend NotInheritable Class FractalForm
         If GetPictureBox().Enabled Then SetDetailLevel(True)
 
     End Sub
+
+    Private ReadOnly _precisionTip As New ToolTip()
 
     Private Sub HandleIdleTick(ByVal sender As Object, ByVal e As EventArgs) Handles _pictureCanvas.MouseLeave
 
@@ -616,6 +633,7 @@ Partial Friend NotInheritable Class FractalForm
                     'refrescamos la imagen
                     GetPictureBox().Image = Canvas
                 Else
+                    If DrawingSurface IsNot Nothing Then DrawingSurface.Dispose()
                     DrawingSurface = Nothing
                 End If
 
@@ -628,7 +646,7 @@ Partial Friend NotInheritable Class FractalForm
                 ' both width and height.
                 Icon = LocalizedResources.GetIcon03()
 
-                Dim tol As New ToolTip()
+                Dim tol As ToolTip = _precisionTip
                 tol.Show(Resources.GetString(StringDecoder.GetText(-671540621), LocalizationSettings._primaryCulture),
                         GetPictureBox(), 0, 0, 2000)
             End If
