@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class FractalForm
                             derivative = Complex.cb(z, Exponent - 1) * New Complex(Exponent, 0)
                             Dim secondDerivative As Complex
                             secondDerivative = Complex.cb(z, Exponent - 2)
-                            secondDerivative *= New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative *= New Complex(Exponent * (Exponent - 1), 0)
                             delta = (numerator * derivative * New Complex(2, 0)) / (Complex.cb(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
                             delta *= Relaxation
                             ' Offset is added after Relaxation, so the convergence test sees the
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class FractalForm
                             derivative = Complex.cb(z, Exponent - 1) * New Complex(Exponent, 0)
                             Dim secondDerivative As Complex
                             secondDerivative = Complex.cb(z, Exponent - 2)
-                            secondDerivative *= New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative *= New Complex(Exponent * (Exponent - 1), 0)
                             delta = (numerator * derivative * New Complex(2, 0)) / (Complex.cb(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
                             delta *= Relaxation
                             delta += Offset
