@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
                             ' Used only in the Halley denominator, 2f'² − f·f''.
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             'Fórmula de Halley
                             delta = value * derivative * New Complex(2, 0) / (Complex.Power(derivative, 2) * New Complex(2, 0) - value * secondDerivative) * Relaxation + Offset
                             'Nueva iteración
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class FractalForm
                             value = Complex.Power(z, Exponent) - Complex.One()
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' Chebyshev-type step f/f' · (1 + f·f''/(2f'²)), then scaled by
                             ' Relaxation and shifted by Offset. Relaxation 1 and Offset 0 give the
                             ' plain step.
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class FractalForm
                             value = Complex.Power(z, Exponent) - Complex.One()
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             delta = value / derivative * (New Complex(1, 0) + value * secondDerivative / (New Complex(2, 0) * Complex.Power(derivative, 2))) * Relaxation + Offset
                             'Nueva iteración
                             z -= delta
@@ -578,7 +578,7 @@ Partial Friend NotInheritable Class FractalForm
                             value = Complex.Power(z, Exponent) - Complex.One()
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' Same Chebyshev-type step as the colour-map renderers, but colouring
                             ' is by the pixel z reaches.
                             delta = value / derivative * (New Complex(1, 0) + value * secondDerivative / (New Complex(2, 0) * Complex.Power(derivative, 2))) * Relaxation + Offset
@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class FractalForm
                             value = Complex.Power(z, Exponent) - Complex.One()
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             delta = value / derivative * (New Complex(1, 0) + value * secondDerivative / (New Complex(2, 0) * Complex.Power(derivative, 2))) * Relaxation + Offset
                             'Nueva iteración
                             z -= delta
@@ -880,7 +880,7 @@ Partial Friend NotInheritable Class FractalForm
                             value = Complex.Power(z, Exponent) - Complex.One()
 
                             derivative = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0)
-                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            secondDerivative = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             'Fórmula de Halley
                             delta = value * derivative * New Complex(2, 0) / (Complex.Power(derivative, 2) * New Complex(2, 0) - value * secondDerivative) * Relaxation + Offset
                             'Nueva iteración
