@@ -165,11 +165,13 @@ Partial Friend NotInheritable Class FractalForm
             values = Mask
         End If
         Dim result As String = Nothing
-        ' The counter is a Byte, so the array must hold 1 to 256 entries. An empty or longer array
-        ' makes CByte throw OverflowException.
-        For index As Byte = 0 To CByte(values.Length - 1)
-            result &= CStr(Math.Abs(CInt(values(index))))
-        Next
+        ' The counter is a Byte, so the array may hold at most 256 entries. A longer array
+        ' makes CByte throw OverflowException; an empty one writes nothing.
+        If values.Length > 0 Then
+            For index As Byte = 0 To CByte(values.Length - 1)
+                result &= CStr(Math.Abs(CInt(values(index))))
+            Next
+        End If
         Return result
     End Function
 
@@ -179,14 +181,16 @@ Partial Friend NotInheritable Class FractalForm
     ''' </summary>
     Friend Function StringToMask(ByVal text As String) As Boolean()
         Dim result As Boolean() = New Boolean(-1) {}
-        ' The Byte counter means the text must hold 1 to 256 characters, or CByte throws.
-        For index As Byte = 0 To CByte(text.Length - 1)
-            If CStr(text(index)) = StringDecoder.GetText(-671533280) Or CStr(text(index)) = StringDecoder.GetText(-671544875) Then
-                ' The array grows by one element for each accepted character.
-                ReDim Preserve result(result.Length)
-                result(result.Length - 1) = CBool(Byte.Parse(CStr(text(index)), System.Globalization.CultureInfo.InvariantCulture))
-            End If
-        Next
+        ' The Byte counter means the text may hold at most 256 characters, or CByte throws.
+        If text.Length > 0 Then
+            For index As Byte = 0 To CByte(text.Length - 1)
+                If CStr(text(index)) = StringDecoder.GetText(-671533280) Or CStr(text(index)) = StringDecoder.GetText(-671544875) Then
+                    ' The array grows by one element for each accepted character.
+                    ReDim Preserve result(result.Length)
+                    result(result.Length - 1) = CBool(Byte.Parse(CStr(text(index)), System.Globalization.CultureInfo.InvariantCulture))
+                End If
+            Next
+        End If
         Return result
     End Function
 
@@ -225,6 +229,7 @@ Partial Friend NotInheritable Class FractalForm
         End If
         ResizeClientArea(width, height)
         _pictureCanvas.Size = ClientSize
+        Canvas.Dispose()
         If Not IsNothing(BackgroundImage) Then
             ' Canvas shares the user's bitmap rather than a copy, so rendering draws into
             ' BackgroundImage, whatever its size.
