@@ -365,6 +365,7 @@ Partial Class FractalForm2
                             ' slider at its Maximum of 15. Setting Value here does not resize byf,
                             ' because ValueChanged resizes only while the loading flag is False.
                             Me.TBLongitudSecuenciaLyapunov.Value = AppHost.cig().cpq().ActiveChild.byf.Length - 1
+                            Me.TBLongitudSecuenciaLyapunov_ValueChanged(Me.TBLongitudSecuenciaLyapunov, EventArgs.Empty)
                             ' CargarSecuencia reads SecuenciaLyapunovCHK, which only the slider's
                             ' ValueChanged fills, so the slider is set before this call.
                             Me.CargarSecuencia(False)
@@ -976,7 +977,7 @@ Partial Class FractalForm2
                 If Me.CHKLyapunov.Checked Then
                     AppHost.cig().cpq().ActiveChild.bxl = -1
                     AppHost.cig().cpq().ActiveChild.bxm = 3
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
+                    AppHost.cig().cpq().ActiveChild.bxn = -1
                     AppHost.cig().cpq().ActiveChild.bxo = 2
                     AppHost.cig().cpq().ActiveChild.bxp = 40
                 Else
@@ -1002,7 +1003,7 @@ Partial Class FractalForm2
                 If Me.CHKLyapunov.Checked Then
                     AppHost.cig().cpq().ActiveChild.bxl = 2
                     AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
+                    AppHost.cig().cpq().ActiveChild.bxn = 2
                     AppHost.cig().cpq().ActiveChild.bxo = 4
                     AppHost.cig().cpq().ActiveChild.bxp = 40
                 Else
@@ -1029,7 +1030,7 @@ Partial Class FractalForm2
                 If Me.CHKLyapunov.Checked Then
                     AppHost.cig().cpq().ActiveChild.bxl = 2
                     AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
+                    AppHost.cig().cpq().ActiveChild.bxn = 2
                     AppHost.cig().cpq().ActiveChild.bxo = 4
                     AppHost.cig().cpq().ActiveChild.bxp = 40
                 Else
@@ -1046,7 +1047,7 @@ Partial Class FractalForm2
                 If Me.CHKLyapunov.Checked Then
                     AppHost.cig().cpq().ActiveChild.bxl = -1
                     AppHost.cig().cpq().ActiveChild.bxm = 3
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
+                    AppHost.cig().cpq().ActiveChild.bxn = -1
                     AppHost.cig().cpq().ActiveChild.bxo = 2
                     AppHost.cig().cpq().ActiveChild.bxp = 40
                 Else
