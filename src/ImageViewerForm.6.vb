@@ -145,7 +145,9 @@ Partial Friend NotInheritable Class ImageViewerForm
                     ' _image was sized from cax, but positions advance by bze's size. The two must
                     ' agree for the tiles to fill _image without gaps or overlap.
                     bigGraphics.DrawImage(AppHost.cig.cpq.aqe.bze, bigPos)
-                    previewGraphics.DrawImage(New Bitmap(AppHost.cig.cpq.aqe.bze, New Size(cellSize, cellSize)), previewPos)
+                    Using scaled As New Bitmap(AppHost.cig.cpq.aqe.bze, New Size(cellSize, cellSize))
+                        previewGraphics.DrawImage(scaled, previewPos)
+                    End Using
 
                     GetPictureBox46.Image = preview
                     bigPos.X = bigPos.X + AppHost.cig.cpq.aqe.bze.Width
@@ -168,6 +170,10 @@ Partial Friend NotInheritable Class ImageViewerForm
             Next row
 
 FinishExport:
+            previewGraphics.Dispose()
+            If Not IsNothing(bigGraphics) Then
+                bigGraphics.Dispose()
+            End If
             GetLabel44.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515570), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671535314) & GetHScrollBar43.Value.ToString(CultureInfo.CurrentCulture)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)
             ' A finished map leaves the tabs as a stopped one does; stopped keeps which prompt follows.
@@ -203,6 +209,7 @@ FinishExport:
 
                 frameGraphics.DrawRectangle(Pens.Black, outerRect)
                 frameGraphics.DrawImage(Me.GetPictureBox46.Image, innerRect)
+                frameGraphics.Dispose()
 
                 ' The result is read straight after construction, and no ShowDialog call is made
                 ' here.
@@ -310,8 +317,8 @@ FinishExport:
                     source = Me.LoadSourceImage
                     ' The image aspect decides which axis is stepped. Non-image kinds keep ratio
                     ' 1.
-                    ratio = source.Size.Width / source.Size.Height
                     If Not IsNothing(source) Then
+                        ratio = source.Size.Width / source.Size.Height
                         source.Dispose()
                     End If
             End Select
