@@ -45,6 +45,8 @@ Partial Friend NotInheritable Class ImageViewerForm
 				' The outline is drawn on a fresh copy of SourceImage each time, so earlier
 				' outlines do not pile up and the source stays untouched. The Graphics must come
 				' from this new bitmap, not the previous one.
+				If AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics IsNot Nothing Then AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.Dispose()
+				If AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot Nothing AndAlso AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot AppHost.GetForms().GetMainForm().PreviewState.SourceImage Then AppHost.GetForms().GetMainForm().PreviewState.OverlayImage.Dispose()
 				AppHost.GetForms().GetMainForm().PreviewState.OverlayImage = New Bitmap(AppHost.GetForms().GetMainForm().PreviewState.SourceImage)
 				AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics = Graphics.FromImage(AppHost.GetForms().GetMainForm().PreviewState.OverlayImage)
 
@@ -63,6 +65,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 					End If
 
 				End If
+				GreenDotted.Dispose()
 
 				AppHost.GetForms().GetMainForm().PreviewState.GetPreviewBox().Image = AppHost.GetForms().GetMainForm().PreviewState.OverlayImage
 
@@ -74,6 +77,8 @@ Partial Friend NotInheritable Class ImageViewerForm
 				GetLabel14().Text = StringDecoder.GetText(-671514838) & IIf(CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width) - GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width = 0, Math.Abs(CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width)), LocalizationSettings.Redondear(Math.Abs(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width), 2, False)) & StringDecoder.GetText(-671514845)
 				Dim RedDotted As Pen = New Pen(Color.Red)
 				RedDotted.DashStyle = Drawing2D.DashStyle.Dash
+				If AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics IsNot Nothing Then AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.Dispose()
+				If AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot Nothing AndAlso AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot AppHost.GetForms().GetMainForm().PreviewState.SourceImage Then AppHost.GetForms().GetMainForm().PreviewState.OverlayImage.Dispose()
 				AppHost.GetForms().GetMainForm().PreviewState.OverlayImage = New Bitmap(AppHost.GetForms().GetMainForm().PreviewState.SourceImage)
 				AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics = Graphics.FromImage(AppHost.GetForms().GetMainForm().PreviewState.OverlayImage)
 
@@ -83,6 +88,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 				Else
 					AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.DrawLine(Pens.Red, CenterLeft, CenterRight)
 				End If
+				RedDotted.Dispose()
 
 				AppHost.GetForms().GetMainForm().PreviewState.GetPreviewBox().Image = AppHost.GetForms().GetMainForm().PreviewState.OverlayImage
 
