@@ -346,11 +346,15 @@ Partial Friend NotInheritable Class ImageViewerForm
             canvas.DrawRectangle(Pens.Black, outerRectangle)
             ' PictureBox46.Image must be set here; DrawImage throws on Nothing.
             canvas.DrawImage(PictureBox46.Image, innerRectangle)
+            canvas.Dispose()
             Dim dialog As New MessageDialog2(MessageDialog2.MessageKind.SI_NO, LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671514895), LocalizationSettings._primaryCulture), preview, String.Empty, 0)
+            Dim result As DialogResult = dialog.DialogResult
+            dialog.Dispose()
+            preview.Dispose()
 
             ' Only Yes falls through to clearing; every other result, listed or not, leaves the
             ' preview as it is.
-            Select Case dialog.DialogResult
+            Select Case result
                 Case DialogResult.Yes
                 Case DialogResult.Cancel, _
                      DialogResult.Abort, _
