@@ -29,57 +29,60 @@ Partial Class ImportForm
         Dim SP As New ImportSession(String_Parametros)
 
         Dim DI As New System.IO.DirectoryInfo(AppPaths.ResourceIconDirectory & "\" & Now.Ticks)
-        SP.ExtractTo(DI.FullName)
+        Try
+            SP.ExtractTo(DI.FullName)
 
-        Dim FI As System.IO.FileInfo() = New System.IO.FileInfo() {}
+            Dim FI As System.IO.FileInfo() = New System.IO.FileInfo() {}
 
-        'Buscar el archivo de parámetros
-        FI = DI.GetFiles(Archivo_Parámetros)
+            'Buscar el archivo de parámetros
+            FI = DI.GetFiles(Archivo_Parámetros)
 
-        If FI.Length > 0 Then
-            Using SR As New System.IO.StreamReader(FI(0).FullName)
-                Parametros = SR.ReadLine
-            End Using
-        End If
+            If FI.Length > 0 Then
+                Using SR As New System.IO.StreamReader(FI(0).FullName)
+                    Parametros = SR.ReadLine
+                End Using
+            End If
 
-        'Buscar archivos de imagen
-        FI = DI.GetFiles(Archivo_Imágenes)
-
-        If FI.Length > 0 Then
-
-            Dim _Lista_Archivos_Temporales As String() = {}
-
-            For Each Elemento As System.IO.FileInfo In FI
-
-                ReDim Preserve _Lista_Archivos_Temporales(_Lista_Archivos_Temporales.Length)
-                _Lista_Archivos_Temporales(_Lista_Archivos_Temporales.Length - 1) = Elemento.FullName
-
-            Next
-
-            ' The queue entry is named after the package file: the text after the last backslash,
-            ' or the whole path when there is no backslash.
-            ImportService.DUWF_Agregar_Archivos_A_La_Lista(_Lista_Archivos_Temporales, Mid(String_Parametros, InStrRev(String_Parametros, "\") + 1))
-
-        End If
-
-        ' The order sets the priority. The first extension that matches supplies the only icon.
-        Dim EXTS As String() = {"PNG", "JPG", "GIF"}
-
-        For Each Ext As String In EXTS
-
-            FI = DI.GetFiles(Archivo_Importar & Ext)
+            'Buscar archivos de imagen
+            FI = DI.GetFiles(Archivo_Imágenes)
 
             If FI.Length > 0 Then
 
-                ImportService.AgregarArchivoIcono(New String() {FI(0).FullName}, Mid(String_Parametros, InStrRev(String_Parametros, "\") + 1))
+                Dim _Lista_Archivos_Temporales As String() = {}
 
-                Exit For
+                For Each Elemento As System.IO.FileInfo In FI
+
+                    ReDim Preserve _Lista_Archivos_Temporales(_Lista_Archivos_Temporales.Length)
+                    _Lista_Archivos_Temporales(_Lista_Archivos_Temporales.Length - 1) = Elemento.FullName
+
+                Next
+
+                ' The queue entry is named after the package file: the text after the last backslash,
+                ' or the whole path when there is no backslash.
+                ImportService.DUWF_Agregar_Archivos_A_La_Lista(_Lista_Archivos_Temporales, Mid(String_Parametros, InStrRev(String_Parametros, "\") + 1))
 
             End If
 
-        Next
+            ' The order sets the priority. The first extension that matches supplies the only icon.
+            Dim EXTS As String() = {"PNG", "JPG", "GIF"}
 
-        DI.Delete(True)
+            For Each Ext As String In EXTS
+
+                FI = DI.GetFiles(Archivo_Importar & Ext)
+
+                If FI.Length > 0 Then
+
+                    ImportService.AgregarArchivoIcono(New String() {FI(0).FullName}, Mid(String_Parametros, InStrRev(String_Parametros, "\") + 1))
+
+                    Exit For
+
+                End If
+
+            Next
+
+        Finally
+            If System.IO.Directory.Exists(DI.FullName) Then DI.Delete(True)
+        End Try
 
         Return Parametros
 
@@ -144,74 +147,79 @@ Partial Class ImportForm
     Friend Sub OnImportRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNImportar.Click
 
         GBDatos.Enabled = False
-        TXTDatos.Text = Trim(TXTDatos.Text)
-        TXTDatos.Text = Replace(TXTDatos.Text, Chr(34), String.Empty)
+        Try
+            TXTDatos.Text = Trim(TXTDatos.Text)
+            TXTDatos.Text = Replace(TXTDatos.Text, Chr(34), String.Empty)
 
-        If sender.GetType().Name = GetType(String()).Name Then
+            If sender.GetType().Name = GetType(String()).Name Then
 
-            For Each Sp As String In sender
+                For Each Sp As String In sender
 
-                TXTDatos.Text = ImportFile(Sp)
+                    TXTDatos.Text = ImportFile(Sp)
 
-                If ProcessImportedFile(TXTDatos.Text, Sp) = True Then
-                    TXTDatos.Clear()
-                    TXTDatos.Focus()
-                Else
-                    TXTDatos.Focus()
-                End If
+                    If ProcessImportedFile(TXTDatos.Text, Sp) = True Then
+                        TXTDatos.Clear()
+                        TXTDatos.Focus()
+                    Else
+                        TXTDatos.Focus()
+                    End If
 
-            Next
-
-        Else
-
-            If TXTDatos.Text = Nothing Then
-                OFDImportarParametros.Filter = LocalizationSettings.Resources.GetString("Ventana_Dos_Importar_Mensaje_4", LocalizationSettings._primaryCulture)
-                OFDImportarParametros.Multiselect = True
-                OFDImportarParametros.FileName = Nothing
-
-                ' Only FileName, the first selection, is checked for the .FF5 extension, in any
-                ' case.
-                If OFDImportarParametros.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso UCase(New System.IO.FileInfo(OFDImportarParametros.FileName).Extension) = ".FF5" Then
-
-                    For Each Sp As String In OFDImportarParametros.FileNames
-
-                        TXTDatos.Text = ImportFile(Sp)
-
-                        If ProcessImportedFile(TXTDatos.Text, Sp) = True Then
-                            TXTDatos.Clear()
-                            TXTDatos.Focus()
-                        Else
-                            TXTDatos.Focus()
-                        End If
-
-                    Next
-
-                    OFDImportarParametros.InitialDirectory = OFDImportarParametros.FileName
-
-                End If
-
-                ' A single file's text stays in the box only when it failed, so registration is
-                ' skipped in that case. With several files, registration runs whatever their
-                ' results.
-                If CHKRegistrar.CheckState = CheckState.Checked And Not (OFDImportarParametros.FileNames.Length = 1 And Not TXTDatos.Text = Nothing) Then
-                    MainForm.Entrada(Nothing, Nothing)
-                End If
+                Next
 
             Else
 
-                If ProcessImportedFile(TXTDatos.Text, Nothing) = True Then
-                    TXTDatos.Clear()
-                End If
-                ' The text is cleared only on success, so empty text means the entry was accepted.
-                If CHKRegistrar.CheckState = CheckState.Checked And TXTDatos.Text = Nothing Then
-                    MainForm.Entrada(Nothing, Nothing)
+                If TXTDatos.Text = Nothing Then
+                    OFDImportarParametros.Filter = LocalizationSettings.Resources.GetString("Ventana_Dos_Importar_Mensaje_4", LocalizationSettings._primaryCulture)
+                    OFDImportarParametros.Multiselect = True
+                    OFDImportarParametros.FileName = Nothing
+                    Dim Importado As Boolean = False
+
+                    ' Only FileName, the first selection, is checked for the .FF5 extension, in any
+                    ' case.
+                    If OFDImportarParametros.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso UCase(New System.IO.FileInfo(OFDImportarParametros.FileName).Extension) = ".FF5" Then
+
+                        For Each Sp As String In OFDImportarParametros.FileNames
+
+                            TXTDatos.Text = ImportFile(Sp)
+
+                            If ProcessImportedFile(TXTDatos.Text, Sp) = True Then
+                                TXTDatos.Clear()
+                                TXTDatos.Focus()
+                            Else
+                                TXTDatos.Focus()
+                            End If
+
+                        Next
+
+                        OFDImportarParametros.InitialDirectory = System.IO.Path.GetDirectoryName(OFDImportarParametros.FileName)
+                        Importado = True
+
+                    End If
+
+                    ' A single file's text stays in the box only when it failed, so registration is
+                    ' skipped in that case. With several files, registration runs whatever their
+                    ' results.
+                    If Importado And CHKRegistrar.CheckState = CheckState.Checked And Not (OFDImportarParametros.FileNames.Length = 1 And Not TXTDatos.Text = Nothing) Then
+                        MainForm.Entrada(Nothing, Nothing)
+                    End If
+
+                Else
+
+                    If ProcessImportedFile(TXTDatos.Text, Nothing) = True Then
+                        TXTDatos.Clear()
+                    End If
+                    ' The text is cleared only on success, so empty text means the entry was accepted.
+                    If CHKRegistrar.CheckState = CheckState.Checked And TXTDatos.Text = Nothing Then
+                        MainForm.Entrada(Nothing, Nothing)
+                    End If
+
                 End If
 
             End If
 
-        End If
-
-        GBDatos.Enabled = True
+        Finally
+            GBDatos.Enabled = True
+        End Try
         TXTDatos.Focus()
 
     End Sub
@@ -226,7 +234,7 @@ Partial Class ImportForm
     Private Sub TXTDatos_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TXTDatos.TextChanged
 
         BTNLimpiar.Enabled = IIf(TXTDatos.Text <> String.Empty, True, False)
-        BTNImportar.Text = IIf(Trim(TXTDatos.Text <> String.Empty), LocalizationSettings.Resources.GetString("Importar_Parametros_Corte", LocalizationSettings._primaryCulture), LocalizationSettings.Resources.GetString("Importar_Archivos_FF5", LocalizationSettings._primaryCulture))
+        BTNImportar.Text = IIf(Trim(TXTDatos.Text) <> String.Empty, LocalizationSettings.Resources.GetString("Importar_Parametros_Corte", LocalizationSettings._primaryCulture), LocalizationSettings.Resources.GetString("Importar_Archivos_FF5", LocalizationSettings._primaryCulture))
 
     End Sub
 
