@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class MainForm
     ''' 112.
     ''' </summary>
     Friend Sizes3x2 As Size() = New Size() {New Size(168, 112), New Size(336, 224), New Size(504, 336), New Size(672, 448), New Size(840, 560), New Size(1008, 672), New Size(1176, 784), New Size(1344, 896), New Size(1512, 1008), New Size(1680, 1120), New Size(1848, 1232), New Size(2016, 1344), New Size(2184, 1456)}
-    Friend Sizes16x10 As Size() = New Size() {New Size(160, 100), New Size(320, 200), New Size(480, 300), New Size(640, 400), New Size(800, 500), New Size(960, 600), New Size(1120, 700), New Size(1280, 800), New Size(1440, 900), New Size(1600, 1000), New Size(1760, 1100), New Size(1920, 1200), New Size(2048, 1300)}
+    Friend Sizes16x10 As Size() = New Size() {New Size(160, 100), New Size(320, 200), New Size(480, 300), New Size(640, 400), New Size(800, 500), New Size(960, 600), New Size(1120, 700), New Size(1280, 800), New Size(1440, 900), New Size(1600, 1000), New Size(1760, 1100), New Size(1920, 1200), New Size(2048, 1280)}
     Friend Sizes16x9 As Size() = New Size() {New Size(160, 90), New Size(320, 180), New Size(480, 270), New Size(640, 360), New Size(800, 450), New Size(960, 540), New Size(1120, 630), New Size(1280, 720), New Size(1440, 810), New Size(1600, 900), New Size(1760, 990), New Size(1920, 1080), New Size(2048, 1152)}
     Friend _resourceNames() As String = {StringDecoder.GetText(-671536400), StringDecoder.GetText(-671536389), StringDecoder.GetText(-671536443), StringDecoder.GetText(-671536407), StringDecoder.GetText(-671536489), StringDecoder.GetText(-671536499)}
 
