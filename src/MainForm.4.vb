@@ -95,9 +95,13 @@ Partial Friend NotInheritable Class MainForm
         ' The image is looked up by the menu item's text, so the text must match a key in
         ' ItemImages.
         Grafico.DrawImage(AppHost.Forms.ImageLibraryForm.ItemImages.Images(sender.Text), RectanguloItem)
-        Grafico.DrawImage(SystemIcons.Question.ToBitmap(), RectanguloPregunta)
+        Dim Pregunta As Bitmap = SystemIcons.Question.ToBitmap()
+        Grafico.DrawImage(Pregunta, RectanguloPregunta)
+        Pregunta.Dispose()
+        Grafico.Dispose()
         ' The placeholder in the localized message is replaced with the page name in upper case.
         Dim reply As DialogResult = New MessageDialog2(MessageDialog2.MessageKind.Yes_No, Replace(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671534836), LocalizationSettings._primaryCulture), StringDecoder.GetText(-671536593), UCase(sender.Text)), Icono, String.Empty, 0).DialogResult
+        Icono.Dispose()
         Select Case reply
             Case System.Windows.Forms.DialogResult.Yes
                 ' The index comes from menuItem25's drop-down. Afterwards the exclude option stays
@@ -198,9 +202,9 @@ Partial Friend NotInheritable Class MainForm
         End Select
     End Sub
     Private Sub ArrangeMdiChildren(ByVal e As MdiLayout)
-        ' A maximized child is minimized before the layout. Borders become fixed for the layout
+        ' A maximized child is restored before the layout. Borders become fixed for the layout
         ' and sizable again afterwards.
-        If ActiveChild.WindowState = FormWindowState.Maximized Then ActiveChild.WindowState = FormWindowState.Minimized
+        If ActiveChild.WindowState = FormWindowState.Maximized Then ActiveChild.WindowState = FormWindowState.Normal
         Dim VentanaHija As Form
         For Each VentanaHija In Me.MdiChildren
             If VentanaHija.GetType().Name = AppHost.Forms.FractalForm.GetType().Name Then VentanaHija.FormBorderStyle = FormBorderStyle.FixedSingle
