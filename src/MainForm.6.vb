@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class MainForm
                         For Each other In Me.MdiChildren
                             Application.DoEvents()
                             If other.Visible Then
-                                If child.WindowState <> FormWindowState.Maximized Then
+                                If other.WindowState = FormWindowState.Normal Then
                                     If Not Object.Equals(other, child) Then
                                         ' The two windows share some vertical span, so the child
                                         ' may snap sideways against the other. A margin of 0 never
