@@ -24,6 +24,7 @@ Friend NotInheritable Class MessageDialog
         ' Centres the icon. CType rounds the Double half to even, so a 48 box and a 31 icon give
         ' 8.5, which becomes 8. A larger icon gets a negative offset and is clipped.
         grafico.DrawIcon(icono, CType(((PBIcono.Width - icono.Width) / 2), Integer), CType(((PBIcono.Height - icono.Height) / 2), Integer))
+        grafico.Dispose()
         PBIcono.Image = imagen
 
         TLPBotones.Location = New Point(TLPBotones.Location.X, ClientSize.Height - TLPBotones.Height - 10)
