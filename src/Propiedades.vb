@@ -33,6 +33,7 @@ Friend NotInheritable Class Propiedades
                 ' The same chain with the scale inverted (span * width / (ScaleFactor*2)), ending
                 ' in millimetres. With the numbers above: 800, 8.33 in, 21.17 cm, 211.7 mm.
                 Dim Anchoimagenmm As Double = (Math.Abs(My.Forms.MainForm.ActiveChild.XMax - My.Forms.MainForm.ActiveChild.XMin) * My.Forms.MainForm.ActiveChild.ImageSize.Width / (My.Forms.MainForm.ActiveChild.ScaleFactor * 2)) / (milimetro.HorizontalResolution) / 0.39370078740157477 * 10 'Ancho en milímetros
+                milimetro.Dispose()
                 Dim AnchoRango, AnchoimagenmRango As Double
                 ' Thresholds run from largest to smallest and the first match wins, so the order
                 ' must be kept. A bound itself falls to the next branch: exactly 1.0 km goes to
