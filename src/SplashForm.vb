@@ -31,16 +31,19 @@ Partial Friend NotInheritable Class SplashForm
 
     Private Sub cargarInformacion(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' DriveInfo accepts only a drive letter or root. A network (UNC) startup path raises
-        ' ArgumentException here, before the timer starts.
-        Dim Infodis = New DriveInfo(Application.StartupPath)
+        ' ArgumentException here; it is caught so the timer still starts.
+        Try
+            Dim Infodis = New DriveInfo(Application.StartupPath)
 
-        If Infodis.DriveType = System.IO.DriveType.Removable Then
-            Dim s As New MessageDialog2(MessageDialog2.MessageKind.INFORMACION, LocalizationSettings.Resources.GetString("Info 4", ci), _
-                                   SystemIcons.Information.ToBitmap, String.Empty, 3)
-        ElseIf Infodis.DriveType = System.IO.DriveType.CDRom Then
-            Dim s As New MessageDialog2(MessageDialog2.MessageKind.INFORMACION, LocalizationSettings.Resources.GetString("Info 3", ci), _
-                                   SystemIcons.Information.ToBitmap, String.Empty, 3)
-        End If
+            If Infodis.DriveType = System.IO.DriveType.Removable Then
+                Dim s As New MessageDialog2(MessageDialog2.MessageKind.INFORMACION, LocalizationSettings.Resources.GetString("Info 4", ci), _
+                                       SystemIcons.Information.ToBitmap, String.Empty, 3)
+            ElseIf Infodis.DriveType = System.IO.DriveType.CDRom Then
+                Dim s As New MessageDialog2(MessageDialog2.MessageKind.INFORMACION, LocalizationSettings.Resources.GetString("Info 3", ci), _
+                                       SystemIcons.Information.ToBitmap, String.Empty, 3)
+            End If
+        Catch ex As ArgumentException
+        End Try
         Temporizador.Start()
     End Sub
 
