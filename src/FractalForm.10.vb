@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class FractalForm
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
                             ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
                             auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' The Halley step puts the auxPex2In term in the denominator.
                             ' Relaxation and Offset are applied as in the Newton step.
                             fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class FractalForm
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
                             ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
                             auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
                         Loop While fncOptC.ch ^ 2 > 1.0E-7F
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class FractalForm
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
                             ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
                             auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class FractalForm
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
                             ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
                             auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)

@@ -65,7 +65,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' Halley form 2·f·fz / (2·fz² − f·fp), computed before relaxation and
                             ' offset are applied.
                             p = f * fz * New Complex(2, 0) / (Complex.Power(fz, 2) * New Complex(2, 0) - f * fp)
@@ -179,7 +179,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             p = f * fz * New Complex(2, 0) / (Complex.Power(fz, 2) * New Complex(2, 0) - f * fp)
                             p = p * Relaxation + s
                             z1 -= p
@@ -265,7 +265,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             p = f * fz * New Complex(2, 0) / (Complex.Power(fz, 2) * New Complex(2, 0) - f * fp)
                             p = p * Relaxation + s
                             z1 -= p
@@ -352,7 +352,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' The step is f/fz · (1 + f·fp / (2·fz²)), then scaled by Relaxation,
                             ' and then s is added, all in one expression.
                             p = f / fz * (New Complex(1, 0) + f * fp / (New Complex(2, 0) * Complex.Power(fz, 2))) * Relaxation + s
@@ -435,7 +435,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             p = f / fz * (New Complex(1, 0) + f * fp / (New Complex(2, 0) * Complex.Power(fz, 2))) * Relaxation + s
                             z1 -= p
 
@@ -519,7 +519,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             p = f / fz * (New Complex(1, 0) + f * fp / (New Complex(2, 0) * Complex.Power(fz, 2))) * Relaxation + s
                             z1 -= p
                             clc = MapToPixel(z1)
@@ -603,7 +603,7 @@ Partial Class FractalForm
                             End If
                             f = Complex.Power(z1, Exponent) - Complex.One()
                             fz = Complex.Power(z1, Exponent - 1) * New Complex(Exponent, 0)
-                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            fp = Complex.Power(z1, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             p = f / fz * (New Complex(1, 0) + f * fp / (New Complex(2, 0) * Complex.Power(fz, 2))) * Relaxation + s
                             z1 -= p
                             clc = MapToPixel(z1)

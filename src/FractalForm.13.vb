@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             f = Complex.Power(z, Exponent) - Complex.One()
                             fPrime = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0.0)
-                            fSecond = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0.0)
+                            fSecond = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0.0)
                             ' The step is built from f, fPrime and fSecond, scaled by Relaxation
                             ' and shifted by the per-sample cValue.
                             newtonStep = f * fPrime / (Complex.Power(fPrime, 2.0) - f * fSecond) * Relaxation + cValue
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             f = Complex.Power(z, Exponent) - Complex.One()
                             fPrime = Complex.Power(z, Exponent - 1) * New Complex(Exponent, 0.0)
-                            fSecond = Complex.Power(z, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0.0)
+                            fSecond = Complex.Power(z, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0.0)
                             newtonStep = f * fPrime / (Complex.Power(fPrime, 2.0) - f * fSecond) * Relaxation + cValue
                             z -= newtonStep
                             pixel = MapToPixel(z) ' check escape status of current Z value

@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class FractalForm
                             ' zw·zw1 / (zw1² − zw·zw2), scaled by Relaxation.
                             zw = Complex.cb(origen, Me.Exponent) - Complex.ce
                             zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex((Me.Exponent * Me.Exponent) - 1, 0)
+                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
                             signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             ' The loop repeats while signo.ch squared exceeds 1.0E-7F, that is
                             ' while signo.ch is above about 3.2e-4. The literal is a Single, so
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             zw = Complex.cb(origen, Me.Exponent) - Complex.ce
                             zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex((Me.Exponent * Me.Exponent) - 1, 0)
+                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
                             signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
                         Loop While signo.ch ^ 2 > 1.0E-7F
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             zw = Complex.cb(origen, Me.Exponent) - Complex.ce
                             zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex((Me.Exponent * Me.Exponent) - 1, 0)
+                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
                             signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
                             ' Checked after every step. The loop stops at the first X other than
@@ -638,7 +638,7 @@ Partial Friend NotInheritable Class FractalForm
 
                             zw = Complex.cb(origen, Me.Exponent) - Complex.ce
                             zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex((Me.Exponent * Me.Exponent) - 1, 0)
+                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
                             signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
                             xt = Me.MapToPixel(origen)

@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class FractalForm
                             ' z1 is z^Exponent - 1 and z2 is Exponent*z^(Exponent-1).
                             z1 = Complex.Pow(z0, Exponent) - Complex.One()
                             z2 = Complex.Pow(z0, Exponent - 1) * New Complex(Exponent, 0)
-                            z3 = Complex.Pow(z0, Exponent - 2) * New Complex(Exponent * Exponent - 1, 0)
+                            z3 = Complex.Pow(z0, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             'Formula de interacion
                             zin = z1 * z2 * New Complex(2, 0) / (Complex.Pow(z2, 2) * New Complex(2, 0) - z1 * z3) * Relaxation
                             ' The step taken is 2*z1*z2 / (2*z2^2 - z1*z3), times Relaxation.
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             z1 = Complex.Pow(zn, Exponent) - Complex.One()
                             z2 = Complex.Pow(zn, Exponent - 1) * New Complex(Exponent, 0)
-                            zz = Complex.Pow(zn, Exponent - 2) * New Complex((Exponent * Exponent) - 1, 0)
+                            zz = Complex.Pow(zn, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' The step taken is 2*z1*z2 / (2*z2^2 - z1*zz), times Relaxation.
                             zr = ((z1 * z2 * New Complex(2 * 1, 0)) / ((Complex.Pow(z2, 2) * New Complex(2 * 1, 0)) - (z1 * zz))) * Relaxation
                             zn -= zr

@@ -66,10 +66,10 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             z = Complex.Pow(T, Exponent) - Complex.One
                             c = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             ' The step is 2·z·c / (2·c² − z·Momentum), scaled by the complex
                             ' Relaxation; a Relaxation of 1 leaves it unscaled. Momentum carries
-                            ' the factor Exponent² − 1, for example 8 when Exponent is 3.
+                            ' the factor Exponent·(Exponent − 1), for example 6 when Exponent is 3.
                             Dom = z * c * New Complex(2, 0) / (Complex.Pow(c, 2) * New Complex(2, 0) - (z * Momentum)) * Relaxation
                             T -= Dom
                             ultimo = MapToPixel(T)
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             z = Complex.Pow(T, Exponent) - Complex.One
                             c = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             Dom = z * c * New Complex(2.0, 0) / (Complex.Pow(c, 2) * New Complex(2.0, 0) - (z * Momentum)) * Relaxation
                             T -= Dom
                             ultimo = MapToPixel(T)
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             zq = Complex.Pow(T, Exponent) - Complex.One
                             Z = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             Dom = zq / Z * (New Complex(1.0, 0) + (zq * Momentum) / (New Complex(2.0, 0) * Complex.Pow(Z, 2))) * Relaxation
                             T -= Dom
                         Loop While Math.Pow(Dom.Magnitude(), 2.0#) > 1.0000000116860974E-07
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             zq = Complex.Pow(T, Exponent) - Complex.One
                             Z = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             Dom = zq / Z * (New Complex(1.0, 0) + (zq * Momentum) / (New Complex(2.0, 0) * Complex.Pow(Z, 2))) * Relaxation
                             T -= Dom
                         Loop While Math.Pow(Dom.Magnitude(), 2.0#) > 1.0000000116860974E-07
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             z = Complex.Pow(T, Exponent) - Complex.One
                             c = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             Dom = z / c * (New Complex(1.0, 0) + z * Momentum / (New Complex(2.0, 0) * Complex.Pow(c, 2))) * Relaxation
                             T -= Dom
                             ultimo = MapToPixel(T)
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class FractalForm
                             End If
                             z = Complex.Pow(T, Exponent) - Complex.One
                             c = Complex.Pow(T, Exponent - 1.0) * New Complex(Exponent, 0)
-                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex((Exponent * Exponent) - 1.0, 0)
+                            Momentum = Complex.Pow(T, Exponent - 2.0) * New Complex(Exponent * (Exponent - 1.0), 0)
                             Dom = z / c * (New Complex(1.0, 0) + z * Momentum / (New Complex(2.0, 0) * Complex.Pow(c, 2))) * Relaxation
                             T -= Dom
                             ultimo = MapToPixel(T)
