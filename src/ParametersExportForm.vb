@@ -220,7 +220,7 @@ Friend NotInheritable Class ParametersExportForm
                     Exportar.Delete()
                     If Directory.Exists(AppPaths.ResourceIconDirectory) Then Directory.Delete(AppPaths.ResourceIconDirectory, True)
                 End Try
-                Me.SFDExportarParametros.InitialDirectory = Me.SFDExportarParametros.FileName
+                Me.SFDExportarParametros.InitialDirectory = Path.GetDirectoryName(Me.SFDExportarParametros.FileName)
             End If
 
             ' Cleared after a full export whether it succeeded, failed or was cancelled.

@@ -235,7 +235,7 @@ Friend Class PointsEditorForm
             If MsgBox(Replace( _
             LocalizationSettings.Resources.GetString("MsgHorizonteSucesos", LocalizationSettings._primaryCulture), _
             "{3}", Join(PuntosHorizonteSucesos, ", ")), _
-            MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, _
+            MsgBoxStyle.YesNo Or MsgBoxStyle.Question, _
             LocalizationSettings.Resources.GetString("MsgCajaTituloError", _
             LocalizationSettings._primaryCulture)) = MsgBoxResult.No Then _
             Exit Sub
