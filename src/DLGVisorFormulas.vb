@@ -15,7 +15,7 @@ Public Class DLGVisorFormulas
                 Dim opc As FractalKind
                 Dim img1 As Image = Nothing
                 Dim img2 As Image = Nothing
-                opc = AppHost.cig.cpq.ActiveChild.bxr
+                opc = AppHost.cig.cpq.ActiveChild.ActiveTool
                 ' Select Case True runs the first case that is True, so cm, co and cn win over the
                 ' cp and cq pairs below. The kind must match some case, because img1 and img2 are
                 ' read after the block.
@@ -102,7 +102,7 @@ Public Class DLGVisorFormulas
                 ToolTipGrafica.ReshowDelay = 0
                 ToolTipGrafica.IsBalloon = True
                 ToolTipGrafica.BackColor = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(249, Byte), Integer))
-                ToolTipGrafica.SetToolTip(Me.PBVisor, AppHost.cig.cpq.ActiveChild.caw(opc, False))
+                ToolTipGrafica.SetToolTip(Me.PBVisor, AppHost.cig.cpq.ActiveChild.GetFractalName(opc, False))
             Case 4
                 Icon = LocalizedResources.GetIcon05()
                 Dim imagenPrevia As Image = PBVisor.Image

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The names other windows use for this window's members. Each one reads and writes the member it
-''' stands for; the short names follow the order of the declarations in FractalForm.vb.
+''' stands for.
 ''' </summary>
 Partial Friend NotInheritable Class FractalForm
     Inherits Form
@@ -11,22 +11,6 @@ Partial Friend NotInheritable Class FractalForm
 
     Friend Function GetPreviewBox() As PictureBox
         Return _pictureCanvas
-    End Function
-
-    Friend Function cax() As PictureBox
-        Return _pictureCanvas
-    End Function
-
-    Friend Sub caw(ByVal e As Boolean, ByVal [as] As Boolean, ByVal by As Boolean, ByVal [do] As Boolean)
-        Render(e, [as], by, [do])
-    End Sub
-
-    Friend Function caw(ByVal e As Double, ByVal [as] As Double, ByVal by As Double, ByVal [do] As Double) As Boolean
-        Return IsPrecisionLimit(e, [as], by, [do])
-    End Function
-
-    Friend Function caw(ByVal e As FractalKind, ByVal [as] As Boolean) As String
-        Return GetFractalName(e, [as])
     End Function
 
     Friend Sub Redraw(ByVal e As Boolean, ByVal [as] As Boolean, ByVal by As Boolean, ByVal [do] As Boolean)
@@ -90,158 +74,15 @@ Partial Friend NotInheritable Class FractalForm
         End Set
     End Property
 
-    Friend Property bym As Double
-        Get
-            Return MinReal
-        End Get
-        Set(ByVal value As Double)
-            MinReal = value
-        End Set
-    End Property
-
-    Friend Property byn As Double
-        Get
-            Return MaxReal
-        End Get
-        Set(ByVal value As Double)
-            MaxReal = value
-        End Set
-    End Property
-
-    Friend Property byo As Double
-        Get
-            Return MinImaginary
-        End Get
-        Set(ByVal value As Double)
-            MinImaginary = value
-        End Set
-    End Property
-
-    Friend Property byp As Double
-        Get
-            Return MaxImaginary
-        End Get
-        Set(ByVal value As Double)
-            MaxImaginary = value
-        End Set
-    End Property
-
-    Friend Property byq As Double
-        Get
-            Return StartX
-        End Get
-        Set(ByVal value As Double)
-            StartX = value
-        End Set
-    End Property
-
-    Friend Property byr As Double
-        Get
-            Return StartY
-        End Get
-        Set(ByVal value As Double)
-            StartY = value
-        End Set
-    End Property
-
-    Friend Property bys As Double
-        Get
-            Return EndX
-        End Get
-        Set(ByVal value As Double)
-            EndX = value
-        End Set
-    End Property
-
-    Friend Property byt As Double
-        Get
-            Return EndY
-        End Get
-        Set(ByVal value As Double)
-            EndY = value
-        End Set
-    End Property
-
-    Friend Property bxl As Double
-        Get
-            Return OffsetX
-        End Get
-        Set(ByVal value As Double)
-            OffsetX = value
-        End Set
-    End Property
-
-    Friend Property bxm As Double
-        Get
-            Return OffsetY
-        End Get
-        Set(ByVal value As Double)
-            OffsetY = value
-        End Set
-    End Property
-
-    Friend Property bxn As Double
-        Get
-            Return ImagMin
-        End Get
-        Set(ByVal value As Double)
-            ImagMin = value
-        End Set
-    End Property
-
-    Friend Property bxo As Double
-        Get
-            Return ImagMax
-        End Get
-        Set(ByVal value As Double)
-            ImagMax = value
-        End Set
-    End Property
 #End Region
 
 #Region "Formula"
-    Friend Property bxk As Integer
-        Get
-            Return EscapeRadius
-        End Get
-        Set(ByVal value As Integer)
-            EscapeRadius = value
-        End Set
-    End Property
-
     Friend Property ScaleFactor As Integer
         Get
             Return EscapeRadius
         End Get
         Set(ByVal value As Integer)
             EscapeRadius = value
-        End Set
-    End Property
-
-    Friend Property bxp As Integer
-        Get
-            Return MaxIterations
-        End Get
-        Set(ByVal value As Integer)
-            MaxIterations = value
-        End Set
-    End Property
-
-    Friend Property bxq As Double
-        Get
-            Return Exponent
-        End Get
-        Set(ByVal value As Double)
-            Exponent = value
-        End Set
-    End Property
-
-    Friend Property bxr As FractalKind
-        Get
-            Return ActiveTool
-        End Get
-        Set(ByVal value As FractalKind)
-            ActiveTool = value
         End Set
     End Property
 
@@ -272,33 +113,6 @@ Partial Friend NotInheritable Class FractalForm
         End Set
     End Property
 
-    Friend Property bxw As Complex
-        Get
-            Return InitialValue
-        End Get
-        Set(ByVal value As Complex)
-            InitialValue = value
-        End Set
-    End Property
-
-    Friend Property bxx As Complex
-        Get
-            Return Relaxation
-        End Get
-        Set(ByVal value As Complex)
-            Relaxation = value
-        End Set
-    End Property
-
-    Friend Property bxy As Complex
-        Get
-            Return Momentum
-        End Get
-        Set(ByVal value As Complex)
-            Momentum = value
-        End Set
-    End Property
-
     Friend Property PhoenixParam As Complex
         Get
             Return Momentum
@@ -308,44 +122,9 @@ Partial Friend NotInheritable Class FractalForm
         End Set
     End Property
 
-    Friend Property bxz As Complex
-        Get
-            Return Offset
-        End Get
-        Set(ByVal value As Complex)
-            Offset = value
-        End Set
-    End Property
-
-    Friend Property bya As RootLocator.Root()
-        Get
-            Return Roots
-        End Get
-        Set(ByVal value As RootLocator.Root())
-            Roots = value
-        End Set
-    End Property
-
-    Friend Property byf As Boolean()
-        Get
-            Return Mask
-        End Get
-        Set(ByVal value As Boolean())
-            Mask = value
-        End Set
-    End Property
 #End Region
 
 #Region "Options"
-    Friend Property bxv As Boolean
-        Get
-            Return SaveSnapshots
-        End Get
-        Set(ByVal value As Boolean)
-            SaveSnapshots = value
-        End Set
-    End Property
-
     Friend Property AutoSave As Boolean
         Get
             Return SaveSnapshots
@@ -364,15 +143,6 @@ Partial Friend NotInheritable Class FractalForm
         End Set
     End Property
 
-    Friend Property byb As RepeatChoice
-        Get
-            Return Mode
-        End Get
-        Set(ByVal value As RepeatChoice)
-            Mode = value
-        End Set
-    End Property
-
     Friend Property AntiAlias As RepeatChoice
         Get
             Return Mode
@@ -388,15 +158,6 @@ Partial Friend NotInheritable Class FractalForm
         End Get
         Set(ByVal value As RepeatChoice)
             Mode = value
-        End Set
-    End Property
-
-    Friend Property byc As ColorizeMode
-        Get
-            Return Quality
-        End Get
-        Set(ByVal value As ColorizeMode)
-            Quality = value
         End Set
     End Property
 
@@ -495,30 +256,12 @@ Partial Friend NotInheritable Class FractalForm
 #End Region
 
 #Region "Colouring"
-    Friend Property cab As ColorPalettes.Palette
-        Get
-            Return Palette
-        End Get
-        Set(ByVal value As ColorPalettes.Palette)
-            Palette = value
-        End Set
-    End Property
-
     Friend Property ColorPalette As ColorPalettes.Palette
         Get
             Return Palette
         End Get
         Set(ByVal value As ColorPalettes.Palette)
             Palette = value
-        End Set
-    End Property
-
-    Friend Property cac As ColorPalettes.Palette
-        Get
-            Return ColorMap
-        End Get
-        Set(ByVal value As ColorPalettes.Palette)
-            ColorMap = value
         End Set
     End Property
 
@@ -537,15 +280,6 @@ Partial Friend NotInheritable Class FractalForm
         End Get
         Set(ByVal value As Integer)
             PaletteOffset = value
-        End Set
-    End Property
-
-    Friend Property cae As KindTextConverter.ItemKind
-        Get
-            Return Mode2
-        End Get
-        Set(ByVal value As KindTextConverter.ItemKind)
-            Mode2 = value
         End Set
     End Property
 
@@ -576,15 +310,6 @@ Partial Friend NotInheritable Class FractalForm
         End Set
     End Property
 
-    Friend Property caf As Complex
-        Get
-            Return Preview
-        End Get
-        Set(ByVal value As Complex)
-            Preview = value
-        End Set
-    End Property
-
     Friend Property BoxCenter As Complex
         Get
             Return Preview
@@ -600,15 +325,6 @@ Partial Friend NotInheritable Class FractalForm
         End Get
         Set(ByVal value As Complex)
             Preview = value
-        End Set
-    End Property
-
-    Friend Property cag As Double
-        Get
-            Return SelectionRadius
-        End Get
-        Set(ByVal value As Double)
-            SelectionRadius = value
         End Set
     End Property
 
@@ -668,15 +384,6 @@ Partial Friend NotInheritable Class FractalForm
 #End Region
 
 #Region "Picture, history and identity"
-    Friend Property bze As Bitmap
-        Get
-            Return Canvas
-        End Get
-        Set(ByVal value As Bitmap)
-            Canvas = value
-        End Set
-    End Property
-
     Friend ReadOnly Property RenderedImage As Bitmap
         Get
             Return Canvas
@@ -723,48 +430,6 @@ Partial Friend NotInheritable Class FractalForm
         Set(ByVal value As Graphics)
             DrawingSurface = value
         End Set
-    End Property
-
-    Friend ReadOnly Property byu As FractalRenderer
-        Get
-            Return GripTop
-        End Get
-    End Property
-
-    Friend ReadOnly Property byv As FractalRenderer
-        Get
-            Return GripRight
-        End Get
-    End Property
-
-    Friend ReadOnly Property byw As FractalRenderer
-        Get
-            Return GripBottom
-        End Get
-    End Property
-
-    Friend ReadOnly Property byx As FractalRenderer
-        Get
-            Return GripLeft
-        End Get
-    End Property
-
-    Friend ReadOnly Property byy As FractalRenderer
-        Get
-            Return GripCenter
-        End Get
-    End Property
-
-    Friend ReadOnly Property byz As FractalRenderer
-        Get
-            Return GripNorth
-        End Get
-    End Property
-
-    Friend ReadOnly Property bza As FractalRenderer
-        Get
-            Return GripSouth
-        End Get
     End Property
 
     Friend Property Title As String

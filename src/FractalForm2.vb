@@ -50,13 +50,13 @@ Partial Class FractalForm2
                     Return FractalKind.MANDELBROTI
                 ElseIf Me.CHKInvertirMandelbrot.Checked And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIAI
-                ElseIf AppHost.cig().cpq().ActiveChild.bxq = 2 And Not Me.CHKJuliaSet.Checked Then
+                ElseIf AppHost.cig().cpq().ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
                     Return FractalKind.MANDELBROT2
-                ElseIf AppHost.cig().cpq().ActiveChild.bxq = 2 And Me.CHKJuliaSet.Checked Then
+                ElseIf AppHost.cig().cpq().ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIA2
-                ElseIf Not AppHost.cig().cpq().ActiveChild.bxq = 2 And Not Me.CHKJuliaSet.Checked Then
+                ElseIf Not AppHost.cig().cpq().ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
                     Return FractalKind.MANDELBROT
-                ElseIf Not AppHost.cig().cpq().ActiveChild.bxq = 2 And Me.CHKJuliaSet.Checked Then
+                ElseIf Not AppHost.cig().cpq().ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIA
                 End If
             Case Me.TPPhoenix.Name 'Phoenix M & J
@@ -168,33 +168,33 @@ Partial Class FractalForm2
     End Function
 
     ''' <summary>
-    ''' Shared by the four Julia check boxes. Checking one saves bym..byp into byq..byt, and
+    ''' Shared by the four Julia check boxes. Checking one saves MinReal..MaxImaginary into StartX..EndY, and
     ''' unchecking copies them back, so leaving Julia mode restores the ranges held when it was
     ''' entered.
     ''' </summary>
     Private Sub CambiarModoJulia(ByVal sender As Object, ByVal e As EventArgs)
         If LocalizationSettings._showTerms = False Then
             If sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.byq = AppHost.cig().cpq().ActiveChild.bym
-                AppHost.cig().cpq().ActiveChild.byr = AppHost.cig().cpq().ActiveChild.byn
-                AppHost.cig().cpq().ActiveChild.bys = AppHost.cig().cpq().ActiveChild.byo
-                AppHost.cig().cpq().ActiveChild.byt = AppHost.cig().cpq().ActiveChild.byp
+                AppHost.cig().cpq().ActiveChild.StartX = AppHost.cig().cpq().ActiveChild.MinReal
+                AppHost.cig().cpq().ActiveChild.StartY = AppHost.cig().cpq().ActiveChild.MaxReal
+                AppHost.cig().cpq().ActiveChild.EndX = AppHost.cig().cpq().ActiveChild.MinImaginary
+                AppHost.cig().cpq().ActiveChild.EndY = AppHost.cig().cpq().ActiveChild.MaxImaginary
             ElseIf Not sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.bym = AppHost.cig().cpq().ActiveChild.byq
-                AppHost.cig().cpq().ActiveChild.byn = AppHost.cig().cpq().ActiveChild.byr
-                AppHost.cig().cpq().ActiveChild.byo = AppHost.cig().cpq().ActiveChild.bys
-                AppHost.cig().cpq().ActiveChild.byp = AppHost.cig().cpq().ActiveChild.byt
+                AppHost.cig().cpq().ActiveChild.MinReal = AppHost.cig().cpq().ActiveChild.StartX
+                AppHost.cig().cpq().ActiveChild.MaxReal = AppHost.cig().cpq().ActiveChild.StartY
+                AppHost.cig().cpq().ActiveChild.MinImaginary = AppHost.cig().cpq().ActiveChild.EndX
+                AppHost.cig().cpq().ActiveChild.MaxImaginary = AppHost.cig().cpq().ActiveChild.EndY
             End If
             ' The kind is read after the sender's state has changed, because ObtenerTipoFractal
             ' reads the check boxes.
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         ElseIf LocalizationSettings._showTerms = True Then
             If sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.byq = AppHost.cig().cpq().ActiveChild.bym
-                AppHost.cig().cpq().ActiveChild.byr = AppHost.cig().cpq().ActiveChild.byn
-                AppHost.cig().cpq().ActiveChild.bys = AppHost.cig().cpq().ActiveChild.byo
-                AppHost.cig().cpq().ActiveChild.byt = AppHost.cig().cpq().ActiveChild.byp
+                AppHost.cig().cpq().ActiveChild.StartX = AppHost.cig().cpq().ActiveChild.MinReal
+                AppHost.cig().cpq().ActiveChild.StartY = AppHost.cig().cpq().ActiveChild.MaxReal
+                AppHost.cig().cpq().ActiveChild.EndX = AppHost.cig().cpq().ActiveChild.MinImaginary
+                AppHost.cig().cpq().ActiveChild.EndY = AppHost.cig().cpq().ActiveChild.MaxImaginary
                 Return
             Else
                 Return
@@ -209,8 +209,8 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub CambiarInversion(ByVal sender As Object, ByVal e As EventArgs)
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
@@ -230,17 +230,17 @@ Partial Class FractalForm2
                 Me.GBConfiguracion.Enabled = False
                 Me.TCFractales.Enabled = False
             Case GridState.LIBRE, GridState.MUESTRA_VISTA_PREVIA
-                ' The center is the midpoint of the range bym..byn. For bym = -2 and byn = 1, it
+                ' The center is the midpoint of the range MinReal..MaxReal. For MinReal = -2 and MaxReal = 1, it
                 ' is 1 - (1 - (-2)) / 2 = 1 - 1.5 = -0.5.
-                Dim centroX As Double = AppHost.cig().cpq().ActiveChild.byn - ((AppHost.cig().cpq().ActiveChild.byn - AppHost.cig().cpq().ActiveChild.bym) / 2)
-                ' This is the same midpoint for byo..byp; for byo = -1.5 and byp = 1.5 the center
+                Dim centroX As Double = AppHost.cig().cpq().ActiveChild.MaxReal - ((AppHost.cig().cpq().ActiveChild.MaxReal - AppHost.cig().cpq().ActiveChild.MinReal) / 2)
+                ' This is the same midpoint for MinImaginary..MaxImaginary; for MinImaginary = -1.5 and MaxImaginary = 1.5 the center
                 ' is 0.
-                Dim centroY As Double = AppHost.cig().cpq().ActiveChild.byp - ((AppHost.cig().cpq().ActiveChild.byp - AppHost.cig().cpq().ActiveChild.byo) / 2)
+                Dim centroY As Double = AppHost.cig().cpq().ActiveChild.MaxImaginary - ((AppHost.cig().cpq().ActiveChild.MaxImaginary - AppHost.cig().cpq().ActiveChild.MinImaginary) / 2)
                 Me.TXTCoordenadaCentralX.Text = LocalizationSettings.dm(centroX, 17, True)
                 Me.TXTCoordenadaCentralY.Text = LocalizationSettings.dm(centroY, 17, True)
-                Me.TXTIteraciones.Text = CStr(AppHost.cig().cpq().ActiveChild.bxp)
-                Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxq, 17, True)
-                Dim tipo As FractalKind = AppHost.cig().cpq().ActiveChild.bxr 'Modo del fractal
+                Me.TXTIteraciones.Text = CStr(AppHost.cig().cpq().ActiveChild.MaxIterations)
+                Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Exponent, 17, True)
+                Dim tipo As FractalKind = AppHost.cig().cpq().ActiveChild.ActiveTool 'Modo del fractal
                 ' Select Case True runs only the first Case whose test is True, so if a kind
                 ' passes more than one FlagsHelper test, the earlier family wins.
                 Select Case True
@@ -262,10 +262,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaMandelbrot.Enabled = False
                         End If
                         Me.CHKInvertirMandelbrot.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cb(), 17, True)
-                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cc(), 17, True)
-                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cb(), 17, True)
-                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cc(), 17, True)
+                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
                         ' Changing SelectedTab raises SelectedIndexChanged, which is ignored here
                         ' because the loading flag is set.
                         Me.TCFractales.SelectedTab = Me.TPMandelbrot
@@ -284,16 +284,16 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaPhoenix.Enabled = False
                         End If
                         Me.CHKInvertirPhoenix.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cb(), 17, True)
-                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cc(), 17, True)
-                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cc(), 17, True)
-                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cb(), 17, True)
-                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxy.cc(), 17, True)
-                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxy.cb(), 17, True)
+                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Momentum.cc(), 17, True)
+                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Momentum.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPPhoenix
                     Case FlagsHelper.cp(tipo) 'IRF
-                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxx.cc(), 17, True)
-                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxx.cb(), 17, True)
+                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cc(), 17, True)
+                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), 17, True)
                         Me.RBIRFNewton.Checked = FlagsHelper.cx(tipo)
                         Me.RBIRFHalley.Checked = FlagsHelper.cy(tipo)
                         Me.RBIRFSecante.Checked = FlagsHelper.cz(tipo)
@@ -317,12 +317,12 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaNova.Enabled = False
                         End If
                         Me.CHKInvertirNova.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cb(), 17, True)
-                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cc(), 17, True)
-                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cc(), 17, True)
-                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cb(), 17, True)
-                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxx.cc(), 17, True)
-                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxx.cb(), 17, True)
+                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cc(), 17, True)
+                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), 17, True)
                         Select Case True
                             Case FlagsHelper.cx(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519752)
@@ -349,10 +349,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaBShip.Enabled = False
                         End If
                         Me.CHKInvertirBShip.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cb(), 17, True)
-                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxz.cc(), 17, True)
-                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cc(), 17, True)
-                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cb(), 17, True)
+                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPBurningShip
                     Case FlagsHelper.cr(tipo) 'Bifurcaciones y Lyapunov
                         ' The radio buttons and the Lyapunov box are set only from the four BIF
@@ -361,10 +361,10 @@ Partial Class FractalForm2
                         Me.RBBIFLogistica.Checked = IIf(tipo = FractalKind.BIFLOGISTICA Or tipo = FractalKind.BIFLYAPUNOVL, True, False)
                         Me.CHKLyapunov.Checked = IIf(tipo = FractalKind.BIFLYAPUNOVM Or tipo = FractalKind.BIFLYAPUNOVL, True, False)
                         If Me.CHKLyapunov.Checked Then
-                            ' Keeps the rule byf.Length = slider Value + 1, so 16 entries put the
-                            ' slider at its Maximum of 15. Setting Value here does not resize byf,
+                            ' Keeps the rule Mask.Length = slider Value + 1, so 16 entries put the
+                            ' slider at its Maximum of 15. Setting Value here does not resize Mask,
                             ' because ValueChanged resizes only while the loading flag is False.
-                            Me.TBLongitudSecuenciaLyapunov.Value = AppHost.cig().cpq().ActiveChild.byf.Length - 1
+                            Me.TBLongitudSecuenciaLyapunov.Value = AppHost.cig().cpq().ActiveChild.Mask.Length - 1
                             Me.TBLongitudSecuenciaLyapunov_ValueChanged(Me.TBLongitudSecuenciaLyapunov, EventArgs.Empty)
                             ' CargarSecuencia reads SecuenciaLyapunovCHK, which only the slider's
                             ' ValueChanged fills, so the slider is set before this call.
@@ -378,9 +378,9 @@ Partial Class FractalForm2
                             Me.CargarSecuencia(True)
                         End If
                         If Me.CHKLyapunov.Checked Then
-                            ' Shows bxw.cb(), the same value the TXTZReal fields show; without
+                            ' Shows InitialValue.cb(), the same value the TXTZReal fields show; without
                             ' Lyapunov the field is left blank.
-                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.bxw.cb(), 17, True)
+                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
                         Else
                             Me.TXTXInicial.Text = String.Empty
                         End If
@@ -414,7 +414,7 @@ Partial Class FractalForm2
                 Me.TCFractales.Enabled = False
                 Me.GBConfiguracion.Enabled = False
                 ' Unchecking these boxes raises their handlers, which do nothing while the loading
-                ' flag is set. Neither the image nor byq..byt changes.
+                ' flag is set. Neither the image nor StartX..EndY changes.
                 Me.CHKJuliaSet.Checked = False
                 Me.CHKJuliaPhoenix.Checked = False
                 Me.CHKJuliaNova.Checked = False
@@ -465,7 +465,7 @@ Partial Class FractalForm2
                 ' by GetText(-671519752).
                 Me.CBMetodoIRF.SelectedIndex = -1
                 ' Clears the sequence boxes before the slider returns to 15. Neither step writes
-                ' to byf while the flag is set.
+                ' to Mask while the flag is set.
                 Me.CargarSecuencia(True)
                 Me.TBLongitudSecuenciaLyapunov.Value = Me.TBLongitudSecuenciaLyapunov.Maximum
         End Select
@@ -541,8 +541,8 @@ Partial Class FractalForm2
     Private Sub TXTIteraciones_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TXTIteraciones.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
             Me.TXTIteraciones_LostFocus(sender, e)
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(False, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(False, True, True, False)
             ' Leaves the caret at the end, since the text may have been rewritten.
             Me.TXTIteraciones.Select(Me.TXTIteraciones.Text.Length, 0)
         Else
@@ -557,26 +557,26 @@ Partial Class FractalForm2
     End Sub
 
     ''' <summary>
-    ''' Non-numeric text becomes the GetText(-671533280) text and sets bxp to 0. Text that fails the
+    ''' Non-numeric text becomes the GetText(-671533280) text and sets MaxIterations to 0. Text that fails the
     ''' invariant parse or exceeds Integer.MaxValue is clamped, so "3000000000" shows 2147483647 and
-    ''' bxp gets Integer.MaxValue.
+    ''' MaxIterations gets Integer.MaxValue.
     ''' </summary>
     Private Sub TXTIteraciones_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TXTIteraciones.LostFocus
         If IsNumeric(Me.TXTIteraciones.Text) Then
             ' AndAlso keeps the comparison from running on text that did not parse. The comparison
             ' converts Text to a number at run time.
             If Me.EsNumeroInvariante(Me.TXTIteraciones.Text) AndAlso Me.TXTIteraciones.Text <= Integer.MaxValue Then
-                ' Zero or negative counts are replaced before bxp is assigned, so bxp gets the
+                ' Zero or negative counts are replaced before MaxIterations is assigned, so MaxIterations gets the
                 ' replacement text, not the typed value.
                 If Me.TXTIteraciones.Text <= 0 Then Me.TXTIteraciones.Text = StringDecoder.GetText(-671533280)
-                AppHost.cig().cpq().ActiveChild.bxp = Me.TXTIteraciones.Text
+                AppHost.cig().cpq().ActiveChild.MaxIterations = Me.TXTIteraciones.Text
             Else
                 Me.TXTIteraciones.Text = Integer.MaxValue.ToString(CultureInfo.CurrentCulture)
-                AppHost.cig().cpq().ActiveChild.bxp = Integer.MaxValue
+                AppHost.cig().cpq().ActiveChild.MaxIterations = Integer.MaxValue
             End If
         Else
             Me.TXTIteraciones.Text = StringDecoder.GetText(-671533280)
-            AppHost.cig().cpq().ActiveChild.bxp = 0
+            AppHost.cig().cpq().ActiveChild.MaxIterations = 0
         End If
     End Sub
 
@@ -587,22 +587,22 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub TCFractales_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TCFractales.SelectedIndexChanged
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
             Select Case Me.TCFractales.SelectedTab.Name
                 Case Me.TPMandelbrot.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byu.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripTop.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPPhoenix.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byw.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripBottom.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPIRF.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byy.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripCenter.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPNova.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byv.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripRight.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPBurningShip.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byx.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripLeft.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPBifurcacion.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.byz.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripNorth.ahb), ImportService.ImportKind.TODAS)
                 Case Me.TPBuddhabrot.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.bza.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripSouth.ahb), ImportService.ImportKind.TODAS)
 
             End Select
         End If
@@ -626,7 +626,7 @@ Partial Class FractalForm2
 
     ''' <summary>
     ''' Applies the same normalisation as ValidarTexto, clamps the low end to Integer.MinValue + 1,
-    ''' and always ends by parsing into bxq. Every branch must leave text that _tertiaryCulture can
+    ''' and always ends by parsing into Exponent. Every branch must leave text that _tertiaryCulture can
     ''' parse, or the final Double.Parse throws.
     ''' </summary>
     Private Sub TXTExponenteDeZ_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TXTExponenteDeZ.LostFocus
@@ -662,9 +662,9 @@ Partial Class FractalForm2
         Else
             Me.TXTExponenteDeZ.Text = StringDecoder.GetText(-671533280)
         End If
-        ' Runs on every path, so leaving the box always writes bxq, even when the text did not
+        ' Runs on every path, so leaving the box always writes Exponent, even when the text did not
         ' change.
-        AppHost.cig().cpq().ActiveChild.bxq = Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture)
+        AppHost.cig().cpq().ActiveChild.Exponent = Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture)
     End Sub
 
     Private Sub TXTCRealMandelbrot_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TXTCRealMandelbrot.KeyPress
@@ -889,43 +889,43 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub RBIRFNewton_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFNewton.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFNewton.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFHalley_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFHalley.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFHalley.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSecante_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSecante.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSecante.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFHouseholder_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFHouseholder.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFHouseholder.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSchroder_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSchroder.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSchroder.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSteffensen_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSteffensen.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSteffensen.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
@@ -959,61 +959,61 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub CBMetodoIRF_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CBMetodoIRF.SelectedIndexChanged
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     ''' <summary>
     ''' Acts only on the button that becomes checked, because the one being unchecked raises
-    ''' CheckedChanged too. It sets bxq to 2 and loads fixed bxl..bxp presets, bxp = 40 with
+    ''' CheckedChanged too. It sets Exponent to 2 and loads fixed OffsetX..MaxIterations presets, MaxIterations = 40 with
     ''' Lyapunov and 5000 without, overwriting the current values.
     ''' </summary>
     Private Sub RBBIFMandelbrot_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBBIFMandelbrot.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFMandelbrot.Checked Then
-                AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.bxq = 2
+                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.cig().cpq().ActiveChild.Exponent = 2
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.bxl = -1
-                    AppHost.cig().cpq().ActiveChild.bxm = 3
-                    AppHost.cig().cpq().ActiveChild.bxn = -1
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 40
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -1
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 3
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -1
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.bxl = -2
-                    AppHost.cig().cpq().ActiveChild.bxm = 2
-                    AppHost.cig().cpq().ActiveChild.bxn = -2
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 5000
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 2
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
 
     ''' <summary>
-    ''' Works like the Mandelbrot button, but sets bxq to 1 and uses its own presets.
+    ''' Works like the Mandelbrot button, but sets Exponent to 1 and uses its own presets.
     ''' </summary>
     Private Sub RBBIFLogistica_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBBIFLogistica.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFLogistica.Checked Then
-                AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.bxq = 1
+                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.cig().cpq().ActiveChild.Exponent = 1
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.bxl = 2
-                    AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxn = 2
-                    AppHost.cig().cpq().ActiveChild.bxo = 4
-                    AppHost.cig().cpq().ActiveChild.bxp = 40
+                    AppHost.cig().cpq().ActiveChild.OffsetX = 2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
+                    AppHost.cig().cpq().ActiveChild.ImagMin = 2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 4
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.bxl = -2
-                    AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxn = -2
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 5000
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
@@ -1025,39 +1025,39 @@ Partial Class FractalForm2
     Private Sub CHKLyapunov_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKLyapunov.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFLogistica.Checked Then
-                AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.bxq = 1
+                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.cig().cpq().ActiveChild.Exponent = 1
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.bxl = 2
-                    AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxn = 2
-                    AppHost.cig().cpq().ActiveChild.bxo = 4
-                    AppHost.cig().cpq().ActiveChild.bxp = 40
+                    AppHost.cig().cpq().ActiveChild.OffsetX = 2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
+                    AppHost.cig().cpq().ActiveChild.ImagMin = 2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 4
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.bxl = -2
-                    AppHost.cig().cpq().ActiveChild.bxm = 4
-                    AppHost.cig().cpq().ActiveChild.bxn = -2
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 5000
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
             ElseIf Me.RBBIFMandelbrot.Checked Then
-                AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.bxq = 2
+                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.cig().cpq().ActiveChild.Exponent = 2
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.bxl = -1
-                    AppHost.cig().cpq().ActiveChild.bxm = 3
-                    AppHost.cig().cpq().ActiveChild.bxn = -1
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 40
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -1
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 3
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -1
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.bxl = -2
-                    AppHost.cig().cpq().ActiveChild.bxm = 2
-                    AppHost.cig().cpq().ActiveChild.bxn = -2
-                    AppHost.cig().cpq().ActiveChild.bxo = 2
-                    AppHost.cig().cpq().ActiveChild.bxp = 5000
+                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
+                    AppHost.cig().cpq().ActiveChild.OffsetY = 2
+                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
+                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
+                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.caw(True, True, True, False)
+                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
@@ -1077,28 +1077,28 @@ Partial Class FractalForm2
             End If
         Next
         If LocalizationSettings._showTerms = False Then
-            ' ReDim Preserve keeps the entries that still fit and drops the rest, so byf ends with
+            ' ReDim Preserve keeps the entries that still fit and drops the rest, so Mask ends with
             ' Value + 1 entries. For example, Value 4 gives indexes 0..4, which GuardarSecuencia
             ' then overwrites from the boxes.
-            ReDim Preserve AppHost.cig().cpq().ActiveChild.byf(Me.TBLongitudSecuenciaLyapunov.Value)
+            ReDim Preserve AppHost.cig().cpq().ActiveChild.Mask(Me.TBLongitudSecuenciaLyapunov.Value)
             Me.GuardarSecuencia()
         End If
     End Sub
 
     ''' <summary>
-    ''' Precondition: byf must have an upper bound of at least the slider Value, or the write throws
+    ''' Precondition: Mask must have an upper bound of at least the slider Value, or the write throws
     ''' IndexOutOfRangeException.
     ''' </summary>
     Private Sub GuardarSecuencia()
         Dim indice As Byte
         For indice = 0 To Me.TBLongitudSecuenciaLyapunov.Value
-            AppHost.cig().cpq().ActiveChild.byf(indice) = Me.SecuenciaLyapunovCHK(indice).Checked
+            AppHost.cig().cpq().ActiveChild.Mask(indice) = Me.SecuenciaLyapunovCHK(indice).Checked
         Next
     End Sub
 
     ''' <summary>
-    ''' limpiar True unchecks every box. Otherwise boxes 0..byf.Length-1 take byf's values and the
-    ''' rest are unchecked, so byf may hold at most 16 entries.
+    ''' limpiar True unchecks every box. Otherwise boxes 0..Mask.Length-1 take Mask's values and the
+    ''' rest are unchecked, so Mask may hold at most 16 entries.
     ''' </summary>
     Private Sub CargarSecuencia(ByVal limpiar As Boolean)
         Dim indice As Byte
@@ -1108,17 +1108,17 @@ Partial Class FractalForm2
             Next
         Else
             Dim posicion As Byte
-            For posicion = 0 To AppHost.cig().cpq().ActiveChild.byf.Length - 1
-                Me.SecuenciaLyapunovCHK(posicion).Checked = AppHost.cig().cpq().ActiveChild.byf(posicion)
+            For posicion = 0 To AppHost.cig().cpq().ActiveChild.Mask.Length - 1
+                Me.SecuenciaLyapunovCHK(posicion).Checked = AppHost.cig().cpq().ActiveChild.Mask(posicion)
             Next
-            For posicion = AppHost.cig().cpq().ActiveChild.byf.Length To Me.SecuenciaLyapunovCHK.Length - 1
+            For posicion = AppHost.cig().cpq().ActiveChild.Mask.Length To Me.SecuenciaLyapunovCHK.Length - 1
                 Me.SecuenciaLyapunovCHK(posicion).Checked = False
             Next
         End If
     End Sub
 
     ''' <summary>
-    ''' Each box change rewrites the whole sequence into byf but does not redraw; BTNAplicarLyapunov
+    ''' Each box change rewrites the whole sequence into Mask but does not redraw; BTNAplicarLyapunov
     ''' does that.
     ''' </summary>
     Private Sub SecuenciaLyapunovCHK00_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SecuenciaLyapunovCHK00.CheckedChanged
@@ -1216,12 +1216,12 @@ Partial Class FractalForm2
     End Sub
 
     ''' <summary>
-    ''' After sequence edits, this is what redraws the image; it passes False as the first caw
+    ''' After sequence edits, this is what redraws the image; it passes False as the first Render
     ''' argument.
     ''' </summary>
     Private Sub BTNAplicarLyapunov_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTNAplicarLyapunov.Click
-        AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
-        AppHost.cig().cpq().ActiveChild.caw(False, True, True, False)
+        AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+        AppHost.cig().cpq().ActiveChild.Render(False, True, True, False)
     End Sub
 
     ''' <summary>
@@ -1238,14 +1238,14 @@ Partial Class FractalForm2
         Dim maxDecimales As Integer = 17
         If Asc(e.KeyChar) = Keys.Enter Then
             ValidarTexto(sender, accion, destino)
-            ' ObtenerTipoFractal picks MANDELBROT2 or JULIA2 only when bxq is 2, so the kind is
+            ' ObtenerTipoFractal picks MANDELBROT2 or JULIA2 only when Exponent is 2, so the kind is
             ' recomputed after a new exponent is stored.
             If destino = EditTarget.Exponente Then
-                AppHost.cig().cpq().ActiveChild.bxr = Me.ObtenerTipoFractal()
+                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
             End If
-            ' The first caw argument is True only for center and C edits. Z, relaxation,
+            ' The first Render argument is True only for center and C edits. Z, relaxation,
             ' distortion and exponent edits pass False.
-            AppHost.cig().cpq().ActiveChild.caw(IIf(destino = EditTarget.Centro Or destino = EditTarget.ConstanteC, True, False), True, True, False) 'Genera la imagen
+            AppHost.cig().cpq().ActiveChild.Render(IIf(destino = EditTarget.Centro Or destino = EditTarget.ConstanteC, True, False), True, True, False) 'Genera la imagen
             sender.Select(0, 0)
             Return
         End If
@@ -1374,38 +1374,38 @@ Partial Class FractalForm2
                     Case EditTarget.ConstanteC
                         ' Only one component changes. The other is read from the current value and
                         ' passed into the new Complex unchanged.
-                        AppHost.cig().cpq().ActiveChild.bxz = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.bxz.cc())
+                        AppHost.cig().cpq().ActiveChild.Offset = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Offset.cc())
                     Case EditTarget.Relajacion
-                        AppHost.cig().cpq().ActiveChild.bxx = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.bxx.cc())
+                        AppHost.cig().cpq().ActiveChild.Relaxation = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Relaxation.cc())
                     Case EditTarget.Distorsion
-                        AppHost.cig().cpq().ActiveChild.bxy = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.bxy.cc())
+                        AppHost.cig().cpq().ActiveChild.Momentum = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Momentum.cc())
                     Case EditTarget.ZInicial
-                        AppHost.cig().cpq().ActiveChild.bxw = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.bxw.cc())
+                        AppHost.cig().cpq().ActiveChild.InitialValue = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.InitialValue.cc())
                     Case EditTarget.Centro
-                        ' Moving the center keeps the width. For bym = -2, byn = 1 and a new
+                        ' Moving the center keeps the width. For MinReal = -2, MaxReal = 1 and a new
                         ' center of 0, dimension is 3 and the range becomes -1.5..1.5.
-                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.byn - AppHost.cig().cpq().ActiveChild.bym
-                        AppHost.cig().cpq().ActiveChild.bym = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
-                        AppHost.cig().cpq().ActiveChild.byn = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
+                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.MaxReal - AppHost.cig().cpq().ActiveChild.MinReal
+                        AppHost.cig().cpq().ActiveChild.MinReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
+                        AppHost.cig().cpq().ActiveChild.MaxReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
                     Case EditTarget.Exponente
-                        AppHost.cig().cpq().ActiveChild.bxq = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture)
+                        AppHost.cig().cpq().ActiveChild.Exponent = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture)
                 End Select
             Case EditAction.ParteImaginaria
                 Select Case destino
                     Case EditTarget.ConstanteC
-                        AppHost.cig().cpq().ActiveChild.bxz = New Complex(AppHost.cig().cpq().ActiveChild.bxz.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.cig().cpq().ActiveChild.Offset = New Complex(AppHost.cig().cpq().ActiveChild.Offset.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Relajacion
-                        AppHost.cig().cpq().ActiveChild.bxx = New Complex(AppHost.cig().cpq().ActiveChild.bxx.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.cig().cpq().ActiveChild.Relaxation = New Complex(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Distorsion
-                        AppHost.cig().cpq().ActiveChild.bxy = New Complex(AppHost.cig().cpq().ActiveChild.bxy.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.cig().cpq().ActiveChild.Momentum = New Complex(AppHost.cig().cpq().ActiveChild.Momentum.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.ZInicial
-                        AppHost.cig().cpq().ActiveChild.bxw = New Complex(AppHost.cig().cpq().ActiveChild.bxw.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.cig().cpq().ActiveChild.InitialValue = New Complex(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Centro
-                        ' Same as for X: the height byp - byo is kept while the midpoint moves to
+                        ' Same as for X: the height MaxImaginary - MinImaginary is kept while the midpoint moves to
                         ' the typed value.
-                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.byp - AppHost.cig().cpq().ActiveChild.byo
-                        AppHost.cig().cpq().ActiveChild.byo = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
-                        AppHost.cig().cpq().ActiveChild.byp = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
+                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.MaxImaginary - AppHost.cig().cpq().ActiveChild.MinImaginary
+                        AppHost.cig().cpq().ActiveChild.MinImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
+                        AppHost.cig().cpq().ActiveChild.MaxImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
                 End Select
         End Select
         sender.Select(0, 0) 'Quita la selección de texto

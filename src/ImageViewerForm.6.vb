@@ -4,8 +4,8 @@ Partial Friend NotInheritable Class ImageViewerForm
     Inherits System.Windows.Forms.Form
 
     Private Sub OnExportClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If AppHost.cig.cpq.aqd.bze.Width = 0 _
-        Or AppHost.cig.cpq.aqd.bze.Height = 0 Then
+        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
+        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
             Exit Sub
         End If
         ' These controls are disabled on every click, whether the click starts the export or stops
@@ -36,13 +36,13 @@ Partial Friend NotInheritable Class ImageViewerForm
             Dim savedRepeat As RepeatChoice
             ' These settings are read from aqd before the setup calls below and written onto aqe
             ' just before the first tile is rendered.
-            savedRepeat = AppHost.cig.cpq.aqd.byb
-            savedColorize = AppHost.cig.cpq.aqd.byc
-            savedOption = AppHost.cig.cpq.aqd.bxv
-            palette1 = If((AppHost.cig.cpq.aqd.cab.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.cig.cpq.aqd.cab.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.cab, Nothing)
-            palette2 = If((AppHost.cig.cpq.aqd.cac.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.cig.cpq.aqd.cac.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.cac, Nothing)
+            savedRepeat = AppHost.cig.cpq.aqd.Mode
+            savedColorize = AppHost.cig.cpq.aqd.Quality
+            savedOption = AppHost.cig.cpq.aqd.SaveSnapshots
+            palette1 = If((AppHost.cig.cpq.aqd.Palette.cqa = LocalizedResources.GetString03()) _
+            Or (AppHost.cig.cpq.aqd.Palette.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.Palette, Nothing)
+            palette2 = If((AppHost.cig.cpq.aqd.ColorMap.cqa = LocalizedResources.GetString03()) _
+            Or (AppHost.cig.cpq.aqd.ColorMap.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.ColorMap, Nothing)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)
             AppHost.cig.cpc.bjc(StringDecoder.GetText(-671544892), True, Nothing)
             AppHost.cig.cpc.bjc(AppHost.cig.cpq.aqf.Length - 1, ImportService.ImportKind.None)
@@ -61,14 +61,14 @@ Partial Friend NotInheritable Class ImageViewerForm
             preview = New Bitmap(previewSize, previewSize, Imaging.PixelFormat.Format24bppRgb)
             previewGraphics = Graphics.FromImage(preview)
             Me.GetPictureBox46.SizeMode = PictureBoxSizeMode.StretchImage
-            stepX = (AppHost.cig.cpq.aqe.byn - AppHost.cig.cpq.aqe.bym) _
+            stepX = (AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) _
             / GetHScrollBar43.Value
-            stepY = (AppHost.cig.cpq.aqe.byp - AppHost.cig.cpq.aqe.byo) _
+            stepY = (AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) _
             / GetHScrollBar43.Value
-            ' Tiles are sampled at their centres, starting top-left. bym/byn are the left/right
-            ' bounds and byp/byo the top/bottom bounds. With bym = -2, byn = 2 and Value 4, stepX
+            ' Tiles are sampled at their centres, starting top-left. MinReal/MaxReal are the left/right
+            ' bounds and MaxImaginary/MinImaginary the top/bottom bounds. With MinReal = -2, MaxReal = 2 and Value 4, stepX
             ' is 1 and the first centre x is -1.5.
-            start = New Complex(AppHost.cig.cpq.aqe.bym + stepX / 2, AppHost.cig.cpq.aqe.byp - stepY / 2)
+            start = New Complex(AppHost.cig.cpq.aqe.MinReal + stepX / 2, AppHost.cig.cpq.aqe.MaxImaginary - stepY / 2)
             current = start
             bigPos = New Point(0, 0)
             previewPos = New Point(0, 0)
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class ImageViewerForm
             Try
                 ' If the large bitmap cannot be created, a message is shown and no tile is
                 ' rendered. CancelRequested is still False at that point.
-                _image = New Bitmap(GetHScrollBar43.Value * AppHost.cig.cpq.aqe.cax.Width, GetHScrollBar43.Value * AppHost.cig.cpq.aqe.cax.Height, Imaging.PixelFormat.Format24bppRgb)
+                _image = New Bitmap(GetHScrollBar43.Value * AppHost.cig.cpq.aqe.GetPictureBox.Width, GetHScrollBar43.Value * AppHost.cig.cpq.aqe.GetPictureBox.Height, Imaging.PixelFormat.Format24bppRgb)
                 bigGraphics = Graphics.FromImage(_image)
                 bigGraphics.Clear(Color.Black)
             Catch When Err.Number <> 0
@@ -88,22 +88,22 @@ Partial Friend NotInheritable Class ImageViewerForm
             GetButton47.Enabled = True
 
             ' The tile step and start point were already taken from the bounds above. Copying
-            ' bxl..bxo here only changes the bounds stored on aqe.
+            ' OffsetX..ImagMax here only changes the bounds stored on aqe.
             If GetCheckBox49.Checked Then
-                AppHost.cig.cpq.aqe.bym = AppHost.cig.cpq.aqe.bxl
-                AppHost.cig.cpq.aqe.byn = AppHost.cig.cpq.aqe.bxm
-                AppHost.cig.cpq.aqe.byo = AppHost.cig.cpq.aqe.bxn
-                AppHost.cig.cpq.aqe.byp = AppHost.cig.cpq.aqe.bxo
+                AppHost.cig.cpq.aqe.MinReal = AppHost.cig.cpq.aqe.OffsetX
+                AppHost.cig.cpq.aqe.MaxReal = AppHost.cig.cpq.aqe.OffsetY
+                AppHost.cig.cpq.aqe.MinImaginary = AppHost.cig.cpq.aqe.ImagMin
+                AppHost.cig.cpq.aqe.MaxImaginary = AppHost.cig.cpq.aqe.ImagMax
             End If
 
             If Not IsNothing(palette1.cqa) Then
-                AppHost.cig.cpq.aqe.cab = palette1
+                AppHost.cig.cpq.aqe.Palette = palette1
             End If
             If Not IsNothing(palette2.cqa) Then
-                AppHost.cig.cpq.aqe.cac = palette2
+                AppHost.cig.cpq.aqe.ColorMap = palette2
             End If
 
-            kind = AppHost.cig.cpq.aqe.bxr
+            kind = AppHost.cig.cpq.aqe.ActiveTool
 
             Dim row, column As Byte
 
@@ -124,9 +124,9 @@ Partial Friend NotInheritable Class ImageViewerForm
                     AppHost.cig.cpm.mf.Checked = True
             End Select
 
-            AppHost.cig.cpq.aqe.byb = savedRepeat
-            AppHost.cig.cpq.aqe.byc = savedColorize
-            AppHost.cig.cpq.aqe.bxv = savedOption
+            AppHost.cig.cpq.aqe.Mode = savedRepeat
+            AppHost.cig.cpq.aqe.Quality = savedColorize
+            AppHost.cig.cpq.aqe.SaveSnapshots = savedOption
 
             ' The stop branch restores the idle caption, so this check ends the export before the
             ' next tile. Row and column are Bytes, so the tile count must stay within 255.
@@ -139,18 +139,18 @@ Partial Friend NotInheritable Class ImageViewerForm
                         Exit For
                     End If
 
-                    AppHost.cig.cpq.aqe.bxz = RootLocator.cj(AppHost.cig.cpq.aqe.bya, current)
-                    AppHost.cig.cpq.aqe.caw(False, True, AppHost.cig.cpq.bai, False)
+                    AppHost.cig.cpq.aqe.Offset = RootLocator.cj(AppHost.cig.cpq.aqe.Roots, current)
+                    AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
 
-                    ' _image was sized from cax, but positions advance by bze's size. The two must
+                    ' _image was sized from GetPictureBox, but positions advance by Canvas's size. The two must
                     ' agree for the tiles to fill _image without gaps or overlap.
-                    bigGraphics.DrawImage(AppHost.cig.cpq.aqe.bze, bigPos)
-                    Using scaled As New Bitmap(AppHost.cig.cpq.aqe.bze, New Size(cellSize, cellSize))
+                    bigGraphics.DrawImage(AppHost.cig.cpq.aqe.Canvas, bigPos)
+                    Using scaled As New Bitmap(AppHost.cig.cpq.aqe.Canvas, New Size(cellSize, cellSize))
                         previewGraphics.DrawImage(scaled, previewPos)
                     End Using
 
                     GetPictureBox46.Image = preview
-                    bigPos.X = bigPos.X + AppHost.cig.cpq.aqe.bze.Width
+                    bigPos.X = bigPos.X + AppHost.cig.cpq.aqe.Canvas.Width
                     previewPos.X = previewPos.X + cellSize
                     current = New Complex(current.cb + stepX, current.cc)
 
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                 Next column
                 bigPos.X = 0
                 previewPos.X = 0
-                bigPos.Y = bigPos.Y + AppHost.cig.cpq.aqe.bze.Height
+                bigPos.Y = bigPos.Y + AppHost.cig.cpq.aqe.Canvas.Height
                 previewPos.Y = previewPos.Y + cellSize
                 ' Rows go top to bottom, so the imaginary part decreases by stepY and x returns to
                 ' the first column centre.
@@ -248,32 +248,32 @@ FinishExport:
     End Sub
 
     ''' <summary>
-    ''' For image items, cag is the half-extent of the longer axis. A portrait image (ratio below 1)
-    ''' scales the x extent down by ratio. Other kinds use cag for both axes.
+    ''' For image items, SelectionRadius is the half-extent of the longer axis. A portrait image (ratio below 1)
+    ''' scales the x extent down by ratio. Other kinds use SelectionRadius for both axes.
     ''' </summary>
     Private Function GetZoomScale(ByVal kind As Byte, ByVal ratio As Double) As Double
         Select Case kind
             Case KindTextConverter.ItemKind.Image
                 If ratio >= 1 Then
-                    Return AppHost.cig.cpq.aqe.cag
+                    Return AppHost.cig.cpq.aqe.SelectionRadius
                 Else
-                    Return AppHost.cig.cpq.aqe.cag * ratio
+                    Return AppHost.cig.cpq.aqe.SelectionRadius * ratio
                 End If
             Case Else
-                Return AppHost.cig.cpq.aqe.cag
+                Return AppHost.cig.cpq.aqe.SelectionRadius
         End Select
     End Function
 
     ''' <summary>
-    ''' Companion of GetZoomScale for the y axis. With ratio 2 and cag 1, x is 1 and y is 0.5.
+    ''' Companion of GetZoomScale for the y axis. With ratio 2 and SelectionRadius 1, x is 1 and y is 0.5.
     ''' </summary>
     Private Function GetInverseZoomScale(ByVal kind As Byte, ByVal ratio As Double) As Double
         Select Case kind
             Case KindTextConverter.ItemKind.Image
                 If ratio >= 1 Then
-                    Return AppHost.cig.cpq.aqe.cag / ratio
+                    Return AppHost.cig.cpq.aqe.SelectionRadius / ratio
                 Else
-                    Return AppHost.cig.cpq.aqe.cag
+                    Return AppHost.cig.cpq.aqe.SelectionRadius
                 End If
             Case Else
                 Return GetZoomScale(kind, ratio)
@@ -290,8 +290,8 @@ FinishExport:
         Dim ratio As Double
         Dim kind As KindTextConverter.ItemKind
 
-        If AppHost.cig.cpq.aqd.bze.Width = 0 _
-        Or AppHost.cig.cpq.aqd.bze.Height = 0 Then
+        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
+        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
             Exit Sub
         End If
         If UCase(GetButton58.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
@@ -310,7 +310,7 @@ FinishExport:
             zoomY = 0
 
             Dim source As System.Drawing.Bitmap
-            kind = AppHost.cig.cpq.aqe.cae
+            kind = AppHost.cig.cpq.aqe.Mode2
             ratio = 1
             Select Case kind
                 Case KindTextConverter.ItemKind.Image
@@ -343,15 +343,15 @@ FinishExport:
                     If ratio >= 1 Then
                         If zoomX + delta >= maxZoom Then
                             zoomX = maxZoom
-                            AppHost.cig.cpq.aqe.cag = zoomX
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
                             reachedMax = True
                         ElseIf zoomX + delta <= minZoom Then
                             zoomX = minZoom
-                            AppHost.cig.cpq.aqe.cag = zoomX
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
                             reachedMin = True
                         ElseIf delta <> 0 Then
                             zoomX = zoomX + delta
-                            AppHost.cig.cpq.aqe.cag = zoomX
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
                             reachedMax = False
                             reachedMin = False
                             needsRedraw = True
@@ -360,15 +360,15 @@ FinishExport:
                     Else
                         If zoomY + delta >= maxZoom Then
                             zoomY = maxZoom
-                            AppHost.cig.cpq.aqe.cag = zoomY
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
                             reachedMax = True
                         ElseIf zoomY + delta <= minZoom Then
                             zoomY = minZoom
-                            AppHost.cig.cpq.aqe.cag = zoomY
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
                             reachedMin = True
                         ElseIf delta <> 0 Then
                             zoomY = zoomY + delta
-                            AppHost.cig.cpq.aqe.cag = zoomY
+                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
                             reachedMax = False
                             reachedMin = False
                             needsRedraw = True
@@ -377,33 +377,33 @@ FinishExport:
                     End If
                     ' Keeps the view centre within ±(_defaultSize - zoom) on each axis, so the
                     ' zoomed window stays inside ±_defaultSize. With _defaultSize 2 and zoomX 0.5,
-                    ' caf.cb is held to [-1.5, 1.5].
-                    If AppHost.cig.cpq.aqe.caf.cb < -_defaultSize _
+                    ' Preview.cb is held to [-1.5, 1.5].
+                    If AppHost.cig.cpq.aqe.Preview.cb < -_defaultSize _
                     + zoomX Then
-                        AppHost.cig.cpq.aqe.caf = _
+                        AppHost.cig.cpq.aqe.Preview = _
                             New Complex(-_defaultSize _
-                            + zoomX, AppHost.cig.cpq.aqe.caf.cc)
-                    ElseIf AppHost.cig.cpq.aqe.caf.cb > _defaultSize _
+                            + zoomX, AppHost.cig.cpq.aqe.Preview.cc)
+                    ElseIf AppHost.cig.cpq.aqe.Preview.cb > _defaultSize _
                     - zoomX Then
-                        AppHost.cig.cpq.aqe.caf = _
+                        AppHost.cig.cpq.aqe.Preview = _
                             New Complex(_defaultSize _
-                            - zoomX, AppHost.cig.cpq.aqe.caf.cc)
+                            - zoomX, AppHost.cig.cpq.aqe.Preview.cc)
                     End If
-                    If AppHost.cig.cpq.aqe.caf.cc < -_defaultSize _
+                    If AppHost.cig.cpq.aqe.Preview.cc < -_defaultSize _
                     + zoomY Then
-                        AppHost.cig.cpq.aqe.caf = _
-                                    New Complex(AppHost.cig.cpq.aqe.caf.cb, _
+                        AppHost.cig.cpq.aqe.Preview = _
+                                    New Complex(AppHost.cig.cpq.aqe.Preview.cb, _
                                     -_defaultSize + zoomY)
-                    ElseIf AppHost.cig.cpq.aqe.caf.cc > _defaultSize _
+                    ElseIf AppHost.cig.cpq.aqe.Preview.cc > _defaultSize _
                     - zoomY Then
-                        AppHost.cig.cpq.aqe.caf = _
-                                    New Complex(AppHost.cig.cpq.aqe.caf.cb, _
+                        AppHost.cig.cpq.aqe.Preview = _
+                                    New Complex(AppHost.cig.cpq.aqe.Preview.cb, _
                                     _defaultSize - zoomY)
                     End If
                     ' After a limit is reached, one more redraw is done and then redraws stop
                     ' until a normal step sets needsRedraw again.
                     If needsRedraw Then
-                        AppHost.cig.cpq.aqe.caw(False, True, AppHost.cig.cpq.bai, False)
+                        AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
                         If reachedMax Or reachedMin Then
                             needsRedraw = False
                         End If
@@ -431,8 +431,8 @@ FinishExport:
         Dim topEdge As Double
         Dim bottomEdge As Double
 
-        If AppHost.cig.cpq.aqd.bze.Width = 0 _
-        Or AppHost.cig.cpq.aqd.bze.Height = 0 Then
+        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
+        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
             Exit Sub
         End If
         If UCase(GetButton15.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
@@ -443,14 +443,14 @@ FinishExport:
             Me.ApplyTabState(DisplayMode.FitAnimation)
             ' The centre is fixed once from the starting bounds, so the whole animation zooms
             ' about that point.
-            centerX = (AppHost.cig.cpq.aqe.byn - ((AppHost.cig.cpq.aqe.byn - AppHost.cig.cpq.aqe.bym) / 2))
-            centerY = (AppHost.cig.cpq.aqe.byp - ((AppHost.cig.cpq.aqe.byp - AppHost.cig.cpq.aqe.byo) / 2))
+            centerX = (AppHost.cig.cpq.aqe.MaxReal - ((AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) / 2))
+            centerY = (AppHost.cig.cpq.aqe.MaxImaginary - ((AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) / 2))
             leftEdge = 0
             topEdge = 0
             rightEdge = 0
             bottomEdge = 0
-            imageWidth = AppHost.cig.cpq.aqe.bze.Width
-            imageHeight = AppHost.cig.cpq.aqe.bze.Height
+            imageWidth = AppHost.cig.cpq.aqe.Canvas.Width
+            imageHeight = AppHost.cig.cpq.aqe.Canvas.Height
             aspect = imageWidth / imageHeight
             scaleX = 0
             scaleY = 0
@@ -471,12 +471,12 @@ FinishExport:
                 ' Scale is recomputed from the current bounds on every pass, so each pass with a
                 ' nonzero slider scales the bounds again about the fixed centre. With 720 of 800
                 ' kept, each pass multiplies the span by 0.9. Negative slider values widen it.
-                scaleX = (AppHost.cig.cpq.aqe.byn - AppHost.cig.cpq.aqe.bym) / imageWidth
-                scaleY = (AppHost.cig.cpq.aqe.byp - AppHost.cig.cpq.aqe.byo) / imageHeight
+                scaleX = (AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) / imageWidth
+                scaleY = (AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) / imageHeight
                 Application.DoEvents()
-                ' caw is also called while the slider is 0. A True result ends the animation in
+                ' IsPrecisionLimit is also called while the slider is 0. A True result ends the animation in
                 ' the same way as a stop click.
-                Dim finished As Boolean = AppHost.cig.cpq.aqe.caw((centerY - (((bottomEdge - topEdge) / 2) * scaleY)), (centerY + (((bottomEdge - topEdge) / 2) * scaleY)), centerX - (((rightEdge - leftEdge) / 2) * scaleX), centerX + (((rightEdge - leftEdge) / 2) * scaleX))
+                Dim finished As Boolean = AppHost.cig.cpq.aqe.IsPrecisionLimit((centerY - (((bottomEdge - topEdge) / 2) * scaleY)), (centerY + (((bottomEdge - topEdge) / 2) * scaleY)), centerX - (((rightEdge - leftEdge) / 2) * scaleX), centerX + (((rightEdge - leftEdge) / 2) * scaleX))
                 If (finished Or UCase(GetButton15.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture))) Then
 
                     If finished Then
@@ -492,12 +492,12 @@ FinishExport:
                     Exit Do
                 ElseIf Not GetHScrollBar12.Value = 0 Then
 
-                    AppHost.cig.cpq.aqe.byo = centerY - (((bottomEdge - topEdge) / 2) * scaleY)
-                    AppHost.cig.cpq.aqe.byp = centerY + (((bottomEdge - topEdge) / 2) * scaleY)
-                    AppHost.cig.cpq.aqe.bym = centerX - (((rightEdge - leftEdge) / 2) * scaleX)
-                    AppHost.cig.cpq.aqe.byn = centerX + (((rightEdge - leftEdge) / 2) * scaleX)
+                    AppHost.cig.cpq.aqe.MinImaginary = centerY - (((bottomEdge - topEdge) / 2) * scaleY)
+                    AppHost.cig.cpq.aqe.MaxImaginary = centerY + (((bottomEdge - topEdge) / 2) * scaleY)
+                    AppHost.cig.cpq.aqe.MinReal = centerX - (((rightEdge - leftEdge) / 2) * scaleX)
+                    AppHost.cig.cpq.aqe.MaxReal = centerX + (((rightEdge - leftEdge) / 2) * scaleX)
 
-                    AppHost.cig.cpq.aqe.caw(False, True, AppHost.cig.cpq.bai, False)
+                    AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
                 End If
             Loop
         Else
