@@ -7,10 +7,6 @@ Friend NotInheritable Class AppHost
         Return My.Forms
     End Function
 
-    Friend Shared Function cig() As My.MyProject.MyForms
-        Return My.Forms
-    End Function
-
     Friend Shared Function GetForms() As My.MyProject.MyForms
         Return My.Forms
     End Function
@@ -20,10 +16,6 @@ Friend NotInheritable Class AppHost
     End Function
 
     Friend Shared Function Application() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
-        Return My.Application
-    End Function
-
-    Friend Shared Function cie() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
         Return My.Application
     End Function
 

@@ -36,10 +36,6 @@ Friend NotInheritable Class Cipher
         Return BitConverter.ToString(datos).Replace("-", String.Empty)
     End Function
 
-    Friend Shared Function afs(ByVal imagen As Image, ByVal comprimir As Boolean, ByVal codificacion As ImageEncoding) As String
-        Return Encode(imagen, comprimir, codificacion)
-    End Function
-
     ''' <summary>
     ''' Text of hexadecimal digits only is NORMAL, any other is Base64 (PNG and GZip data in Base64
     ''' start with letters past F). GZip data, known by its first two bytes, is expanded.

@@ -5,7 +5,7 @@ Public Class DLGVisorFormulas
         InitializeComponent()
     End Sub
     Private Sub DLGVisorFormulas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        AppHost.cig.cpq.GetMenuItem352.Checked = False
+        AppHost.Forms.MainForm.GetMenuItem352.Checked = False
     End Sub
     Friend Sub RefreshVisor(ByVal Tipo As GridState)
         Select Case Tipo
@@ -15,7 +15,7 @@ Public Class DLGVisorFormulas
                 Dim opc As FractalKind
                 Dim img1 As Image = Nothing
                 Dim img2 As Image = Nothing
-                opc = AppHost.cig.cpq.ActiveChild.ActiveTool
+                opc = AppHost.Forms.MainForm.ActiveChild.ActiveTool
                 ' Select Case True runs the first case that is True, so cm, co and cn win over the
                 ' cp and cq pairs below. The kind must match some case, because img1 and img2 are
                 ' read after the block.
@@ -102,7 +102,7 @@ Public Class DLGVisorFormulas
                 ToolTipGrafica.ReshowDelay = 0
                 ToolTipGrafica.IsBalloon = True
                 ToolTipGrafica.BackColor = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(249, Byte), Integer))
-                ToolTipGrafica.SetToolTip(Me.PBVisor, AppHost.cig.cpq.ActiveChild.GetFractalName(opc, False))
+                ToolTipGrafica.SetToolTip(Me.PBVisor, AppHost.Forms.MainForm.ActiveChild.GetFractalName(opc, False))
             Case 4
                 Icon = LocalizedResources.GetIcon05()
                 Dim imagenPrevia As Image = PBVisor.Image
@@ -122,6 +122,6 @@ Public Class DLGVisorFormulas
     Private Sub DLGVisorFormulas_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' ResizeEnd also fires when a drag of the window ends, so each move is passed to
         ' ArrangeMdiChildren.
-        AppHost.cig.cpq.ArrangeMdiChildren(New Form() {Me}, 35, 35)
+        AppHost.Forms.MainForm.ArrangeMdiChildren(New Form() {Me}, 35, 35)
     End Sub
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The dialogs that cjq opens.
+''' The dialogs that ApplyLinkAction opens.
 ''' </summary>
 Friend Enum DialogAction
     MessageDialog

@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class FractalForm
                 ' overwrites one already on disk. DoEvents keeps the window responsive while it
                 ' scans a folder that holds many frames.
                 While File.Exists([in].FullName & StringDecoder.GetText(-671537927) & Author & StringDecoder.GetText(-671543668) & Format(Revision, StringDecoder.GetText(-671539567)) & StringDecoder.GetText(-671539553))
-                    AppHost.cie().DoEvents()
+                    AppHost.Application.DoEvents()
                     Revision += 1
                 End While
 
@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class FractalForm
         If [as] Then
             ' The current image is encoded only on request. Otherwise the field stays an empty
             ' string.
-            [is] = Cipher.afs(GetPictureBox().Image, True, Cipher.ImageEncoding.NORMAL)
+            [is] = Cipher.Encode(GetPictureBox().Image, True, Cipher.ImageEncoding.NORMAL)
         End If
 
         ' Nombre del tipo de conjunto
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class FractalForm
         ' Element 0 is empty. The order of the elements, from the bounds through to the image,
         ' must stay the same for every reader of this array. All Double values use the same format
         ' and culture.
-        e.ahe([in])
+        e.AddRecord([in])
 
     End Sub
 
@@ -978,7 +978,7 @@ Partial Friend NotInheritable Class FractalForm
     ' Establece el nivel de carga
     Friend Sub SetDetailLevel(ByVal e As Boolean)
         ' True selects LoadLevel.LIGERO and False selects LoadLevel.COMPLETO.
-        AppHost.cig().cpq().aqx(CByte(IIf(e, LoadLevel.LIGERO, LoadLevel.COMPLETO)))
+        AppHost.Forms.MainForm.ApplyLayoutMode(CByte(IIf(e, LoadLevel.LIGERO, LoadLevel.COMPLETO)))
     End Sub
 
     '******************************************************************************************

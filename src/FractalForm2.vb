@@ -50,13 +50,13 @@ Partial Class FractalForm2
                     Return FractalKind.MANDELBROTI
                 ElseIf Me.CHKInvertirMandelbrot.Checked And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIAI
-                ElseIf AppHost.cig().cpq().ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
+                ElseIf AppHost.Forms.MainForm.ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
                     Return FractalKind.MANDELBROT2
-                ElseIf AppHost.cig().cpq().ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
+                ElseIf AppHost.Forms.MainForm.ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIA2
-                ElseIf Not AppHost.cig().cpq().ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
+                ElseIf Not AppHost.Forms.MainForm.ActiveChild.Exponent = 2 And Not Me.CHKJuliaSet.Checked Then
                     Return FractalKind.MANDELBROT
-                ElseIf Not AppHost.cig().cpq().ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
+                ElseIf Not AppHost.Forms.MainForm.ActiveChild.Exponent = 2 And Me.CHKJuliaSet.Checked Then
                     Return FractalKind.JULIA
                 End If
             Case Me.TPPhoenix.Name 'Phoenix M & J
@@ -175,26 +175,26 @@ Partial Class FractalForm2
     Private Sub CambiarModoJulia(ByVal sender As Object, ByVal e As EventArgs)
         If LocalizationSettings._showTerms = False Then
             If sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.StartX = AppHost.cig().cpq().ActiveChild.MinReal
-                AppHost.cig().cpq().ActiveChild.StartY = AppHost.cig().cpq().ActiveChild.MaxReal
-                AppHost.cig().cpq().ActiveChild.EndX = AppHost.cig().cpq().ActiveChild.MinImaginary
-                AppHost.cig().cpq().ActiveChild.EndY = AppHost.cig().cpq().ActiveChild.MaxImaginary
+                AppHost.Forms.MainForm.ActiveChild.StartX = AppHost.Forms.MainForm.ActiveChild.MinReal
+                AppHost.Forms.MainForm.ActiveChild.StartY = AppHost.Forms.MainForm.ActiveChild.MaxReal
+                AppHost.Forms.MainForm.ActiveChild.EndX = AppHost.Forms.MainForm.ActiveChild.MinImaginary
+                AppHost.Forms.MainForm.ActiveChild.EndY = AppHost.Forms.MainForm.ActiveChild.MaxImaginary
             ElseIf Not sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.MinReal = AppHost.cig().cpq().ActiveChild.StartX
-                AppHost.cig().cpq().ActiveChild.MaxReal = AppHost.cig().cpq().ActiveChild.StartY
-                AppHost.cig().cpq().ActiveChild.MinImaginary = AppHost.cig().cpq().ActiveChild.EndX
-                AppHost.cig().cpq().ActiveChild.MaxImaginary = AppHost.cig().cpq().ActiveChild.EndY
+                AppHost.Forms.MainForm.ActiveChild.MinReal = AppHost.Forms.MainForm.ActiveChild.StartX
+                AppHost.Forms.MainForm.ActiveChild.MaxReal = AppHost.Forms.MainForm.ActiveChild.StartY
+                AppHost.Forms.MainForm.ActiveChild.MinImaginary = AppHost.Forms.MainForm.ActiveChild.EndX
+                AppHost.Forms.MainForm.ActiveChild.MaxImaginary = AppHost.Forms.MainForm.ActiveChild.EndY
             End If
             ' The kind is read after the sender's state has changed, because ObtenerTipoFractal
             ' reads the check boxes.
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         ElseIf LocalizationSettings._showTerms = True Then
             If sender.Checked Then
-                AppHost.cig().cpq().ActiveChild.StartX = AppHost.cig().cpq().ActiveChild.MinReal
-                AppHost.cig().cpq().ActiveChild.StartY = AppHost.cig().cpq().ActiveChild.MaxReal
-                AppHost.cig().cpq().ActiveChild.EndX = AppHost.cig().cpq().ActiveChild.MinImaginary
-                AppHost.cig().cpq().ActiveChild.EndY = AppHost.cig().cpq().ActiveChild.MaxImaginary
+                AppHost.Forms.MainForm.ActiveChild.StartX = AppHost.Forms.MainForm.ActiveChild.MinReal
+                AppHost.Forms.MainForm.ActiveChild.StartY = AppHost.Forms.MainForm.ActiveChild.MaxReal
+                AppHost.Forms.MainForm.ActiveChild.EndX = AppHost.Forms.MainForm.ActiveChild.MinImaginary
+                AppHost.Forms.MainForm.ActiveChild.EndY = AppHost.Forms.MainForm.ActiveChild.MaxImaginary
                 Return
             Else
                 Return
@@ -209,8 +209,8 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub CambiarInversion(ByVal sender As Object, ByVal e As EventArgs)
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
@@ -232,15 +232,15 @@ Partial Class FractalForm2
             Case GridState.LIBRE, GridState.MUESTRA_VISTA_PREVIA
                 ' The center is the midpoint of the range MinReal..MaxReal. For MinReal = -2 and MaxReal = 1, it
                 ' is 1 - (1 - (-2)) / 2 = 1 - 1.5 = -0.5.
-                Dim centroX As Double = AppHost.cig().cpq().ActiveChild.MaxReal - ((AppHost.cig().cpq().ActiveChild.MaxReal - AppHost.cig().cpq().ActiveChild.MinReal) / 2)
+                Dim centroX As Double = AppHost.Forms.MainForm.ActiveChild.MaxReal - ((AppHost.Forms.MainForm.ActiveChild.MaxReal - AppHost.Forms.MainForm.ActiveChild.MinReal) / 2)
                 ' This is the same midpoint for MinImaginary..MaxImaginary; for MinImaginary = -1.5 and MaxImaginary = 1.5 the center
                 ' is 0.
-                Dim centroY As Double = AppHost.cig().cpq().ActiveChild.MaxImaginary - ((AppHost.cig().cpq().ActiveChild.MaxImaginary - AppHost.cig().cpq().ActiveChild.MinImaginary) / 2)
+                Dim centroY As Double = AppHost.Forms.MainForm.ActiveChild.MaxImaginary - ((AppHost.Forms.MainForm.ActiveChild.MaxImaginary - AppHost.Forms.MainForm.ActiveChild.MinImaginary) / 2)
                 Me.TXTCoordenadaCentralX.Text = LocalizationSettings.dm(centroX, 17, True)
                 Me.TXTCoordenadaCentralY.Text = LocalizationSettings.dm(centroY, 17, True)
-                Me.TXTIteraciones.Text = CStr(AppHost.cig().cpq().ActiveChild.MaxIterations)
-                Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Exponent, 17, True)
-                Dim tipo As FractalKind = AppHost.cig().cpq().ActiveChild.ActiveTool 'Modo del fractal
+                Me.TXTIteraciones.Text = CStr(AppHost.Forms.MainForm.ActiveChild.MaxIterations)
+                Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Exponent, 17, True)
+                Dim tipo As FractalKind = AppHost.Forms.MainForm.ActiveChild.ActiveTool 'Modo del fractal
                 ' Select Case True runs only the first Case whose test is True, so if a kind
                 ' passes more than one FlagsHelper test, the earlier family wins.
                 Select Case True
@@ -262,10 +262,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaMandelbrot.Enabled = False
                         End If
                         Me.CHKInvertirMandelbrot.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
                         ' Changing SelectedTab raises SelectedIndexChanged, which is ignored here
                         ' because the loading flag is set.
                         Me.TCFractales.SelectedTab = Me.TPMandelbrot
@@ -284,16 +284,16 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaPhoenix.Enabled = False
                         End If
                         Me.CHKInvertirPhoenix.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Momentum.cc(), 17, True)
-                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Momentum.cb(), 17, True)
+                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cc(), 17, True)
+                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPPhoenix
                     Case FlagsHelper.cp(tipo) 'IRF
-                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cc(), 17, True)
-                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), 17, True)
+                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
+                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
                         Me.RBIRFNewton.Checked = FlagsHelper.cx(tipo)
                         Me.RBIRFHalley.Checked = FlagsHelper.cy(tipo)
                         Me.RBIRFSecante.Checked = FlagsHelper.cz(tipo)
@@ -317,12 +317,12 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaNova.Enabled = False
                         End If
                         Me.CHKInvertirNova.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cc(), 17, True)
-                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), 17, True)
+                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
+                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
                         Select Case True
                             Case FlagsHelper.cx(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519752)
@@ -349,10 +349,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaBShip.Enabled = False
                         End If
                         Me.CHKInvertirBShip.Checked = FlagsHelper.cw(tipo)
-                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
+                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
+                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPBurningShip
                     Case FlagsHelper.cr(tipo) 'Bifurcaciones y Lyapunov
                         ' The radio buttons and the Lyapunov box are set only from the four BIF
@@ -364,7 +364,7 @@ Partial Class FractalForm2
                             ' Keeps the rule Mask.Length = slider Value + 1, so 16 entries put the
                             ' slider at its Maximum of 15. Setting Value here does not resize Mask,
                             ' because ValueChanged resizes only while the loading flag is False.
-                            Me.TBLongitudSecuenciaLyapunov.Value = AppHost.cig().cpq().ActiveChild.Mask.Length - 1
+                            Me.TBLongitudSecuenciaLyapunov.Value = AppHost.Forms.MainForm.ActiveChild.Mask.Length - 1
                             Me.TBLongitudSecuenciaLyapunov_ValueChanged(Me.TBLongitudSecuenciaLyapunov, EventArgs.Empty)
                             ' CargarSecuencia reads SecuenciaLyapunovCHK, which only the slider's
                             ' ValueChanged fills, so the slider is set before this call.
@@ -380,7 +380,7 @@ Partial Class FractalForm2
                         If Me.CHKLyapunov.Checked Then
                             ' Shows InitialValue.cb(), the same value the TXTZReal fields show; without
                             ' Lyapunov the field is left blank.
-                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), 17, True)
+                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
                         Else
                             Me.TXTXInicial.Text = String.Empty
                         End If
@@ -408,8 +408,8 @@ Partial Class FractalForm2
                     End If
                 Next
                 ' Both panels stay disabled whenever IsActiveDocumentUnchanged returns True.
-                Me.GBConfiguracion.Enabled = Not AppHost.cig().cpq().IsActiveDocumentUnchanged()
-                Me.TCFractales.Enabled = Not AppHost.cig().cpq().IsActiveDocumentUnchanged()
+                Me.GBConfiguracion.Enabled = Not AppHost.Forms.MainForm.IsActiveDocumentUnchanged()
+                Me.TCFractales.Enabled = Not AppHost.Forms.MainForm.IsActiveDocumentUnchanged()
             Case GridState.OPERANDO_LIMPIAR_FORMULARIOS
                 Me.TCFractales.Enabled = False
                 Me.GBConfiguracion.Enabled = False
@@ -541,8 +541,8 @@ Partial Class FractalForm2
     Private Sub TXTIteraciones_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TXTIteraciones.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
             Me.TXTIteraciones_LostFocus(sender, e)
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(False, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(False, True, True, False)
             ' Leaves the caret at the end, since the text may have been rewritten.
             Me.TXTIteraciones.Select(Me.TXTIteraciones.Text.Length, 0)
         Else
@@ -569,40 +569,40 @@ Partial Class FractalForm2
                 ' Zero or negative counts are replaced before MaxIterations is assigned, so MaxIterations gets the
                 ' replacement text, not the typed value.
                 If Me.TXTIteraciones.Text <= 0 Then Me.TXTIteraciones.Text = StringDecoder.GetText(-671533280)
-                AppHost.cig().cpq().ActiveChild.MaxIterations = Me.TXTIteraciones.Text
+                AppHost.Forms.MainForm.ActiveChild.MaxIterations = Me.TXTIteraciones.Text
             Else
                 Me.TXTIteraciones.Text = Integer.MaxValue.ToString(CultureInfo.CurrentCulture)
-                AppHost.cig().cpq().ActiveChild.MaxIterations = Integer.MaxValue
+                AppHost.Forms.MainForm.ActiveChild.MaxIterations = Integer.MaxValue
             End If
         Else
             Me.TXTIteraciones.Text = StringDecoder.GetText(-671533280)
-            AppHost.cig().cpq().ActiveChild.MaxIterations = 0
+            AppHost.Forms.MainForm.ActiveChild.MaxIterations = 0
         End If
     End Sub
 
     ''' <summary>
-    ''' The window takes the tab's family, then each tab passes its own stored ahb value to
-    ''' cpc().bjc with ImportKind.TODAS, which applies that family's record. The handler is skipped
-    ''' while ActualizarInterfaz switches tabs.
+    ''' The window takes the tab's family, then each tab passes its own stored CurrentIndex to
+    ''' ImportService.AbrirFichero with ImportKind.TODAS, which applies that family's record. The
+    ''' handler is skipped while ActualizarInterfaz switches tabs.
     ''' </summary>
     Private Sub TCFractales_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TCFractales.SelectedIndexChanged
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
             Select Case Me.TCFractales.SelectedTab.Name
                 Case Me.TPMandelbrot.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripTop.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripTop.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPPhoenix.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripBottom.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripBottom.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPIRF.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripCenter.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripCenter.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPNova.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripRight.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripRight.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPBurningShip.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripLeft.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripLeft.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPBifurcacion.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripNorth.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripNorth.CurrentIndex, ImportService.ImportKind.TODAS)
                 Case Me.TPBuddhabrot.Name
-                    AppHost.cig().cpc().bjc(CInt(AppHost.cig().cpq().ActiveChild.GripSouth.ahb), ImportService.ImportKind.TODAS)
+                    AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ActiveChild.GripSouth.CurrentIndex, ImportService.ImportKind.TODAS)
 
             End Select
         End If
@@ -614,7 +614,7 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub FractalForm2_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then 'Si lo cierra el usuario, solo se esconde el formulario
-            AppHost.cig().cpq().GetMenuItem26().Checked = False
+            AppHost.Forms.MainForm.GetMenuItem26().Checked = False
             Me.Visible = False
             e.Cancel = True
         End If
@@ -664,7 +664,7 @@ Partial Class FractalForm2
         End If
         ' Runs on every path, so leaving the box always writes Exponent, even when the text did not
         ' change.
-        AppHost.cig().cpq().ActiveChild.Exponent = Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture)
+        AppHost.Forms.MainForm.ActiveChild.Exponent = Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture)
     End Sub
 
     Private Sub TXTCRealMandelbrot_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TXTCRealMandelbrot.KeyPress
@@ -889,43 +889,43 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub RBIRFNewton_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFNewton.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFNewton.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFHalley_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFHalley.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFHalley.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSecante_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSecante.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSecante.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFHouseholder_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFHouseholder.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFHouseholder.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSchroder_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSchroder.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSchroder.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
     Private Sub RBIRFSteffensen_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBIRFSteffensen.CheckedChanged
         If LocalizationSettings._showTerms = False And Me.RBIRFSteffensen.Checked = True Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
@@ -959,8 +959,8 @@ Partial Class FractalForm2
     ''' </summary>
     Private Sub CBMetodoIRF_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CBMetodoIRF.SelectedIndexChanged
         If LocalizationSettings._showTerms = False Then
-            AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-            AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+            AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+            AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
         End If
     End Sub
 
@@ -972,22 +972,22 @@ Partial Class FractalForm2
     Private Sub RBBIFMandelbrot_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBBIFMandelbrot.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFMandelbrot.Checked Then
-                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.Exponent = 2
+                AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.Forms.MainForm.ActiveChild.Exponent = 2
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -1
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 3
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -1
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -1
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 3
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -1
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 2
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+                AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
@@ -998,22 +998,22 @@ Partial Class FractalForm2
     Private Sub RBBIFLogistica_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RBBIFLogistica.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFLogistica.Checked Then
-                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.Exponent = 1
+                AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.Forms.MainForm.ActiveChild.Exponent = 1
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.OffsetX = 2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
-                    AppHost.cig().cpq().ActiveChild.ImagMin = 2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 4
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = 2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 4
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = 2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 4
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 4
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+                AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
@@ -1025,39 +1025,39 @@ Partial Class FractalForm2
     Private Sub CHKLyapunov_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CHKLyapunov.CheckedChanged
         If LocalizationSettings._showTerms = False Then
             If Me.RBBIFLogistica.Checked Then
-                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.Exponent = 1
+                AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.Forms.MainForm.ActiveChild.Exponent = 1
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.OffsetX = 2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
-                    AppHost.cig().cpq().ActiveChild.ImagMin = 2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 4
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = 2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 4
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = 2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 4
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 4
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 4
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+                AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
             ElseIf Me.RBBIFMandelbrot.Checked Then
-                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-                AppHost.cig().cpq().ActiveChild.Exponent = 2
+                AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.Forms.MainForm.ActiveChild.Exponent = 2
                 If Me.CHKLyapunov.Checked Then
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -1
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 3
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -1
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 40
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -1
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 3
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -1
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 40
                 Else
-                    AppHost.cig().cpq().ActiveChild.OffsetX = -2
-                    AppHost.cig().cpq().ActiveChild.OffsetY = 2
-                    AppHost.cig().cpq().ActiveChild.ImagMin = -2
-                    AppHost.cig().cpq().ActiveChild.ImagMax = 2
-                    AppHost.cig().cpq().ActiveChild.MaxIterations = 5000
+                    AppHost.Forms.MainForm.ActiveChild.OffsetX = -2
+                    AppHost.Forms.MainForm.ActiveChild.OffsetY = 2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMin = -2
+                    AppHost.Forms.MainForm.ActiveChild.ImagMax = 2
+                    AppHost.Forms.MainForm.ActiveChild.MaxIterations = 5000
                 End If
-                AppHost.cig().cpq().ActiveChild.Render(True, True, True, False)
+                AppHost.Forms.MainForm.ActiveChild.Render(True, True, True, False)
             End If
         End If
     End Sub
@@ -1080,7 +1080,7 @@ Partial Class FractalForm2
             ' ReDim Preserve keeps the entries that still fit and drops the rest, so Mask ends with
             ' Value + 1 entries. For example, Value 4 gives indexes 0..4, which GuardarSecuencia
             ' then overwrites from the boxes.
-            ReDim Preserve AppHost.cig().cpq().ActiveChild.Mask(Me.TBLongitudSecuenciaLyapunov.Value)
+            ReDim Preserve AppHost.Forms.MainForm.ActiveChild.Mask(Me.TBLongitudSecuenciaLyapunov.Value)
             Me.GuardarSecuencia()
         End If
     End Sub
@@ -1092,7 +1092,7 @@ Partial Class FractalForm2
     Private Sub GuardarSecuencia()
         Dim indice As Byte
         For indice = 0 To Me.TBLongitudSecuenciaLyapunov.Value
-            AppHost.cig().cpq().ActiveChild.Mask(indice) = Me.SecuenciaLyapunovCHK(indice).Checked
+            AppHost.Forms.MainForm.ActiveChild.Mask(indice) = Me.SecuenciaLyapunovCHK(indice).Checked
         Next
     End Sub
 
@@ -1108,10 +1108,10 @@ Partial Class FractalForm2
             Next
         Else
             Dim posicion As Byte
-            For posicion = 0 To AppHost.cig().cpq().ActiveChild.Mask.Length - 1
-                Me.SecuenciaLyapunovCHK(posicion).Checked = AppHost.cig().cpq().ActiveChild.Mask(posicion)
+            For posicion = 0 To AppHost.Forms.MainForm.ActiveChild.Mask.Length - 1
+                Me.SecuenciaLyapunovCHK(posicion).Checked = AppHost.Forms.MainForm.ActiveChild.Mask(posicion)
             Next
-            For posicion = AppHost.cig().cpq().ActiveChild.Mask.Length To Me.SecuenciaLyapunovCHK.Length - 1
+            For posicion = AppHost.Forms.MainForm.ActiveChild.Mask.Length To Me.SecuenciaLyapunovCHK.Length - 1
                 Me.SecuenciaLyapunovCHK(posicion).Checked = False
             Next
         End If
@@ -1220,8 +1220,8 @@ Partial Class FractalForm2
     ''' argument.
     ''' </summary>
     Private Sub BTNAplicarLyapunov_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTNAplicarLyapunov.Click
-        AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
-        AppHost.cig().cpq().ActiveChild.Render(False, True, True, False)
+        AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+        AppHost.Forms.MainForm.ActiveChild.Render(False, True, True, False)
     End Sub
 
     ''' <summary>
@@ -1241,11 +1241,11 @@ Partial Class FractalForm2
             ' ObtenerTipoFractal picks MANDELBROT2 or JULIA2 only when Exponent is 2, so the kind is
             ' recomputed after a new exponent is stored.
             If destino = EditTarget.Exponente Then
-                AppHost.cig().cpq().ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
+                AppHost.Forms.MainForm.ActiveChild.ActiveTool = Me.ObtenerTipoFractal()
             End If
             ' The first Render argument is True only for center and C edits. Z, relaxation,
             ' distortion and exponent edits pass False.
-            AppHost.cig().cpq().ActiveChild.Render(IIf(destino = EditTarget.Centro Or destino = EditTarget.ConstanteC, True, False), True, True, False) 'Genera la imagen
+            AppHost.Forms.MainForm.ActiveChild.Render(IIf(destino = EditTarget.Centro Or destino = EditTarget.ConstanteC, True, False), True, True, False) 'Genera la imagen
             sender.Select(0, 0)
             Return
         End If
@@ -1374,44 +1374,44 @@ Partial Class FractalForm2
                     Case EditTarget.ConstanteC
                         ' Only one component changes. The other is read from the current value and
                         ' passed into the new Complex unchanged.
-                        AppHost.cig().cpq().ActiveChild.Offset = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Offset.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Offset.cc())
                     Case EditTarget.Relajacion
-                        AppHost.cig().cpq().ActiveChild.Relaxation = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Relaxation.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Relaxation.cc())
                     Case EditTarget.Distorsion
-                        AppHost.cig().cpq().ActiveChild.Momentum = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.Momentum.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Momentum.cc())
                     Case EditTarget.ZInicial
-                        AppHost.cig().cpq().ActiveChild.InitialValue = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.cig().cpq().ActiveChild.InitialValue.cc())
+                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.InitialValue.cc())
                     Case EditTarget.Centro
                         ' Moving the center keeps the width. For MinReal = -2, MaxReal = 1 and a new
                         ' center of 0, dimension is 3 and the range becomes -1.5..1.5.
-                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.MaxReal - AppHost.cig().cpq().ActiveChild.MinReal
-                        AppHost.cig().cpq().ActiveChild.MinReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
-                        AppHost.cig().cpq().ActiveChild.MaxReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
+                        Dim dimension As Double = AppHost.Forms.MainForm.ActiveChild.MaxReal - AppHost.Forms.MainForm.ActiveChild.MinReal
+                        AppHost.Forms.MainForm.ActiveChild.MinReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
+                        AppHost.Forms.MainForm.ActiveChild.MaxReal = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
                     Case EditTarget.Exponente
-                        AppHost.cig().cpq().ActiveChild.Exponent = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture)
+                        AppHost.Forms.MainForm.ActiveChild.Exponent = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture)
                 End Select
             Case EditAction.ParteImaginaria
                 Select Case destino
                     Case EditTarget.ConstanteC
-                        AppHost.cig().cpq().ActiveChild.Offset = New Complex(AppHost.cig().cpq().ActiveChild.Offset.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Relajacion
-                        AppHost.cig().cpq().ActiveChild.Relaxation = New Complex(AppHost.cig().cpq().ActiveChild.Relaxation.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Distorsion
-                        AppHost.cig().cpq().ActiveChild.Momentum = New Complex(AppHost.cig().cpq().ActiveChild.Momentum.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(AppHost.Forms.MainForm.ActiveChild.Momentum.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.ZInicial
-                        AppHost.cig().cpq().ActiveChild.InitialValue = New Complex(AppHost.cig().cpq().ActiveChild.InitialValue.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Centro
                         ' Same as for X: the height MaxImaginary - MinImaginary is kept while the midpoint moves to
                         ' the typed value.
-                        Dim dimension As Double = AppHost.cig().cpq().ActiveChild.MaxImaginary - AppHost.cig().cpq().ActiveChild.MinImaginary
-                        AppHost.cig().cpq().ActiveChild.MinImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
-                        AppHost.cig().cpq().ActiveChild.MaxImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
+                        Dim dimension As Double = AppHost.Forms.MainForm.ActiveChild.MaxImaginary - AppHost.Forms.MainForm.ActiveChild.MinImaginary
+                        AppHost.Forms.MainForm.ActiveChild.MinImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) - (dimension / 2)
+                        AppHost.Forms.MainForm.ActiveChild.MaxImaginary = Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture) + (dimension / 2)
                 End Select
         End Select
         sender.Select(0, 0) 'Quita la selección de texto
     End Sub
 
     Private Sub FractalForm2_ResizeEnd(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.ResizeEnd
-        AppHost.cig().cpq().ArrangeMdiChildren(New Form() {Me}, 35, 35)
+        AppHost.Forms.MainForm.ArrangeMdiChildren(New Form() {Me}, 35, 35)
     End Sub
 End Class

@@ -25,7 +25,7 @@ Friend Class FractalRenderer
     ''' <summary>
     ''' Index of the current record in Items; -1 while there is none.
     ''' </summary>
-    Friend ahb As Integer = -1
+    Friend CurrentIndex As Integer = -1
 
     Friend Sub New(ByVal mode As ZoomMode, ByVal capacity As Integer)
         Me.Mode = mode
@@ -36,13 +36,13 @@ Friend Class FractalRenderer
     ''' Appends a record and makes it the current one. When the history is full the oldest record
     ''' is dropped first.
     ''' </summary>
-    Friend Sub ahe(ByVal record() As String)
+    Friend Sub AddRecord(ByVal record() As String)
         If Items.Length >= _capacity Then
             Items = Items.Skip(Items.Length - _capacity + 1).ToArray()
         End If
         ReDim Preserve Items(Items.Length)
         Items(Items.Length - 1) = record
-        ahb = Items.Length - 1
+        CurrentIndex = Items.Length - 1
     End Sub
 
     ''' <summary>
@@ -51,7 +51,7 @@ Friend Class FractalRenderer
     ''' </summary>
     Friend Sub SetParameters(ByVal record() As String)
         If Items.Length = 0 Then
-            ahe(record)
+            AddRecord(record)
         Else
             Items(0) = record
         End If
@@ -62,7 +62,7 @@ Friend Class FractalRenderer
     ''' </summary>
     Friend ReadOnly Property AtLowerLimit As Boolean
         Get
-            Return ahb <= 0
+            Return CurrentIndex <= 0
         End Get
     End Property
 
@@ -71,7 +71,7 @@ Friend Class FractalRenderer
     ''' </summary>
     Friend ReadOnly Property AtUpperLimit As Boolean
         Get
-            Return ahb >= Items.Length - 1
+            Return CurrentIndex >= Items.Length - 1
         End Get
     End Property
 

@@ -4,7 +4,7 @@ Imports System.IO
 ''' The point library: the recorded points (MainForm.ChildTags) with their thumbnails. A point
 ''' opens as a fractal window on double click; the File menu's point items open or remove one by
 ''' its index. It also takes palette files and sample images into the program's folders. Reached
-''' as ImageLibraryForm, MainViewer, BookmarksForm, GalleryForm, DataForm and cpk.
+''' as ImageLibraryForm, MainViewer, BookmarksForm, GalleryForm and DataForm.
 ''' </summary>
 Friend NotInheritable Class ImageLibraryForm
     Inherits Form
@@ -166,7 +166,7 @@ Friend NotInheritable Class ImageLibraryForm
     ''' <summary>
     ''' The link notices (MessageDialog) bring this window up and pass their action here.
     ''' </summary>
-    Friend Sub cjq(ByVal Accion As DialogAction)
+    Friend Sub ApplyLinkAction(ByVal Accion As DialogAction)
         RefreshItems()
     End Sub
 
@@ -174,7 +174,7 @@ Friend NotInheritable Class ImageLibraryForm
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Hide()
-            AppHost.Forms.MainForm.atp().Checked = False
+            AppHost.Forms.MainForm.menuItem61.Checked = False
         End If
     End Sub
 

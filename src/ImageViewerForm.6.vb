@@ -4,8 +4,8 @@ Partial Friend NotInheritable Class ImageViewerForm
     Inherits System.Windows.Forms.Form
 
     Private Sub OnExportClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
-        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
+        If AppHost.Forms.MainForm.ActiveChild.Canvas.Width = 0 _
+        Or AppHost.Forms.MainForm.ActiveChild.Canvas.Height = 0 Then
             Exit Sub
         End If
         ' These controls are disabled on every click, whether the click starts the export or stops
@@ -34,20 +34,20 @@ Partial Friend NotInheritable Class ImageViewerForm
             Dim start As Complex
             Dim savedColorize As ColorizeMode
             Dim savedRepeat As RepeatChoice
-            ' These settings are read from aqd before the setup calls below and written onto aqe
-            ' just before the first tile is rendered.
-            savedRepeat = AppHost.cig.cpq.aqd.Mode
-            savedColorize = AppHost.cig.cpq.aqd.Quality
-            savedOption = AppHost.cig.cpq.aqd.SaveSnapshots
-            palette1 = If((AppHost.cig.cpq.aqd.Palette.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.cig.cpq.aqd.Palette.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.Palette, Nothing)
-            palette2 = If((AppHost.cig.cpq.aqd.ColorMap.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.cig.cpq.aqd.ColorMap.cqa = LocalizedResources.GetString02()), AppHost.cig.cpq.aqd.ColorMap, Nothing)
+            ' These settings are read from ActiveChild before the setup calls below and written onto
+            ' PreviousDocument just before the first tile is rendered.
+            savedRepeat = AppHost.Forms.MainForm.ActiveChild.Mode
+            savedColorize = AppHost.Forms.MainForm.ActiveChild.Quality
+            savedOption = AppHost.Forms.MainForm.ActiveChild.SaveSnapshots
+            palette1 = If((AppHost.Forms.MainForm.ActiveChild.Palette.cqa = LocalizedResources.GetString03()) _
+            Or (AppHost.Forms.MainForm.ActiveChild.Palette.cqa = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.Palette, Nothing)
+            palette2 = If((AppHost.Forms.MainForm.ActiveChild.ColorMap.cqa = LocalizedResources.GetString03()) _
+            Or (AppHost.Forms.MainForm.ActiveChild.ColorMap.cqa = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.ColorMap, Nothing)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)
-            AppHost.cig.cpc.bjc(StringDecoder.GetText(-671544892), True, Nothing)
-            AppHost.cig.cpc.bjc(AppHost.cig.cpq.aqf.Length - 1, ImportService.ImportKind.None)
-            ' Drops the last entry of aqf after its last index has been passed to bjc.
-            ReDim Preserve AppHost.cig.cpq.aqf(AppHost.cig.cpq.aqf.Length - 2)
+            AppHost.Forms.ImportService.AddPoint(StringDecoder.GetText(-671544892), True, Nothing)
+            AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ChildTags.Length - 1, ImportService.ImportKind.None)
+            ' Drops the last entry of ChildTags after its last index has been passed to AbrirFichero.
+            ReDim Preserve AppHost.Forms.MainForm.ChildTags(AppHost.Forms.MainForm.ChildTags.Length - 2)
             Me.CancelRequested = False
             Me.SwitchEditing(True)
             Me.ResetOtherTabImages(Me.GetTabPage2)
@@ -61,14 +61,14 @@ Partial Friend NotInheritable Class ImageViewerForm
             preview = New Bitmap(previewSize, previewSize, Imaging.PixelFormat.Format24bppRgb)
             previewGraphics = Graphics.FromImage(preview)
             Me.GetPictureBox46.SizeMode = PictureBoxSizeMode.StretchImage
-            stepX = (AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) _
+            stepX = (AppHost.Forms.MainForm.PreviousDocument.MaxReal - AppHost.Forms.MainForm.PreviousDocument.MinReal) _
             / GetHScrollBar43.Value
-            stepY = (AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) _
+            stepY = (AppHost.Forms.MainForm.PreviousDocument.MaxImaginary - AppHost.Forms.MainForm.PreviousDocument.MinImaginary) _
             / GetHScrollBar43.Value
             ' Tiles are sampled at their centres, starting top-left. MinReal/MaxReal are the left/right
             ' bounds and MaxImaginary/MinImaginary the top/bottom bounds. With MinReal = -2, MaxReal = 2 and Value 4, stepX
             ' is 1 and the first centre x is -1.5.
-            start = New Complex(AppHost.cig.cpq.aqe.MinReal + stepX / 2, AppHost.cig.cpq.aqe.MaxImaginary - stepY / 2)
+            start = New Complex(AppHost.Forms.MainForm.PreviousDocument.MinReal + stepX / 2, AppHost.Forms.MainForm.PreviousDocument.MaxImaginary - stepY / 2)
             current = start
             bigPos = New Point(0, 0)
             previewPos = New Point(0, 0)
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class ImageViewerForm
             Try
                 ' If the large bitmap cannot be created, a message is shown and no tile is
                 ' rendered. CancelRequested is still False at that point.
-                _image = New Bitmap(GetHScrollBar43.Value * AppHost.cig.cpq.aqe.GetPictureBox.Width, GetHScrollBar43.Value * AppHost.cig.cpq.aqe.GetPictureBox.Height, Imaging.PixelFormat.Format24bppRgb)
+                _image = New Bitmap(GetHScrollBar43.Value * AppHost.Forms.MainForm.PreviousDocument.GetPictureBox.Width, GetHScrollBar43.Value * AppHost.Forms.MainForm.PreviousDocument.GetPictureBox.Height, Imaging.PixelFormat.Format24bppRgb)
                 bigGraphics = Graphics.FromImage(_image)
                 bigGraphics.Clear(Color.Black)
             Catch When Err.Number <> 0
@@ -88,22 +88,22 @@ Partial Friend NotInheritable Class ImageViewerForm
             GetButton47.Enabled = True
 
             ' The tile step and start point were already taken from the bounds above. Copying
-            ' OffsetX..ImagMax here only changes the bounds stored on aqe.
+            ' OffsetX..ImagMax here only changes the bounds stored on PreviousDocument.
             If GetCheckBox49.Checked Then
-                AppHost.cig.cpq.aqe.MinReal = AppHost.cig.cpq.aqe.OffsetX
-                AppHost.cig.cpq.aqe.MaxReal = AppHost.cig.cpq.aqe.OffsetY
-                AppHost.cig.cpq.aqe.MinImaginary = AppHost.cig.cpq.aqe.ImagMin
-                AppHost.cig.cpq.aqe.MaxImaginary = AppHost.cig.cpq.aqe.ImagMax
+                AppHost.Forms.MainForm.PreviousDocument.MinReal = AppHost.Forms.MainForm.PreviousDocument.OffsetX
+                AppHost.Forms.MainForm.PreviousDocument.MaxReal = AppHost.Forms.MainForm.PreviousDocument.OffsetY
+                AppHost.Forms.MainForm.PreviousDocument.MinImaginary = AppHost.Forms.MainForm.PreviousDocument.ImagMin
+                AppHost.Forms.MainForm.PreviousDocument.MaxImaginary = AppHost.Forms.MainForm.PreviousDocument.ImagMax
             End If
 
             If Not IsNothing(palette1.cqa) Then
-                AppHost.cig.cpq.aqe.Palette = palette1
+                AppHost.Forms.MainForm.PreviousDocument.Palette = palette1
             End If
             If Not IsNothing(palette2.cqa) Then
-                AppHost.cig.cpq.aqe.ColorMap = palette2
+                AppHost.Forms.MainForm.PreviousDocument.ColorMap = palette2
             End If
 
-            kind = AppHost.cig.cpq.aqe.ActiveTool
+            kind = AppHost.Forms.MainForm.PreviousDocument.ActiveTool
 
             Dim row, column As Byte
 
@@ -115,18 +115,18 @@ Partial Friend NotInheritable Class ImageViewerForm
             ' The first matching case wins. If none match, no menu item is checked.
             Select Case True
                 Case FlagsHelper.cm(kind) And FlagsHelper.cu(kind)
-                    AppHost.cig.cpm.kp.Checked = True
+                    AppHost.Forms.FractalForm2.kp.Checked = True
                 Case FlagsHelper.cn(kind) And FlagsHelper.cu(kind)
-                    AppHost.cig.cpm.lr.Checked = True
+                    AppHost.Forms.FractalForm2.lr.Checked = True
                 Case FlagsHelper.cq(kind) And FlagsHelper.cu(kind)
-                    AppHost.cig.cpm.ku.Checked = True
+                    AppHost.Forms.FractalForm2.ku.Checked = True
                 Case FlagsHelper.co(kind) And FlagsHelper.cu(kind)
-                    AppHost.cig.cpm.mf.Checked = True
+                    AppHost.Forms.FractalForm2.mf.Checked = True
             End Select
 
-            AppHost.cig.cpq.aqe.Mode = savedRepeat
-            AppHost.cig.cpq.aqe.Quality = savedColorize
-            AppHost.cig.cpq.aqe.SaveSnapshots = savedOption
+            AppHost.Forms.MainForm.PreviousDocument.Mode = savedRepeat
+            AppHost.Forms.MainForm.PreviousDocument.Quality = savedColorize
+            AppHost.Forms.MainForm.PreviousDocument.SaveSnapshots = savedOption
 
             ' The stop branch restores the idle caption, so this check ends the export before the
             ' next tile. Row and column are Bytes, so the tile count must stay within 255.
@@ -139,18 +139,18 @@ Partial Friend NotInheritable Class ImageViewerForm
                         Exit For
                     End If
 
-                    AppHost.cig.cpq.aqe.Offset = RootLocator.cj(AppHost.cig.cpq.aqe.Roots, current)
-                    AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
+                    AppHost.Forms.MainForm.PreviousDocument.Offset = RootLocator.cj(AppHost.Forms.MainForm.PreviousDocument.Roots, current)
+                    AppHost.Forms.MainForm.PreviousDocument.Render(False, True, AppHost.Forms.MainForm.IsActiveDocumentUnchanged(), False)
 
                     ' _image was sized from GetPictureBox, but positions advance by Canvas's size. The two must
                     ' agree for the tiles to fill _image without gaps or overlap.
-                    bigGraphics.DrawImage(AppHost.cig.cpq.aqe.Canvas, bigPos)
-                    Using scaled As New Bitmap(AppHost.cig.cpq.aqe.Canvas, New Size(cellSize, cellSize))
+                    bigGraphics.DrawImage(AppHost.Forms.MainForm.PreviousDocument.Canvas, bigPos)
+                    Using scaled As New Bitmap(AppHost.Forms.MainForm.PreviousDocument.Canvas, New Size(cellSize, cellSize))
                         previewGraphics.DrawImage(scaled, previewPos)
                     End Using
 
                     GetPictureBox46.Image = preview
-                    bigPos.X = bigPos.X + AppHost.cig.cpq.aqe.Canvas.Width
+                    bigPos.X = bigPos.X + AppHost.Forms.MainForm.PreviousDocument.Canvas.Width
                     previewPos.X = previewPos.X + cellSize
                     current = New Complex(current.cb + stepX, current.cc)
 
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                 Next column
                 bigPos.X = 0
                 previewPos.X = 0
-                bigPos.Y = bigPos.Y + AppHost.cig.cpq.aqe.Canvas.Height
+                bigPos.Y = bigPos.Y + AppHost.Forms.MainForm.PreviousDocument.Canvas.Height
                 previewPos.Y = previewPos.Y + cellSize
                 ' Rows go top to bottom, so the imaginary part decreases by stepY and x returns to
                 ' the first column centre.
@@ -184,9 +184,9 @@ FinishExport:
             ' The copy window closes and the first fractal window is activated, for a stopped map
             ' and for a finished one.
             Me.SwitchEditing(False)
-            AppHost.cig.cpq.aqd.Close()
-            For Each child In AppHost.cig.cpq.MdiChildren
-                If child.GetType.Name = AppHost.cig.cpj.GetType.Name Then
+            AppHost.Forms.MainForm.ActiveChild.Close()
+            For Each child In AppHost.Forms.MainForm.MdiChildren
+                If child.GetType.Name = AppHost.Forms.FractalForm.GetType.Name Then
                     child.Activate()
                     Exit For
                 End If
@@ -255,12 +255,12 @@ FinishExport:
         Select Case kind
             Case KindTextConverter.ItemKind.Image
                 If ratio >= 1 Then
-                    Return AppHost.cig.cpq.aqe.SelectionRadius
+                    Return AppHost.Forms.MainForm.PreviousDocument.SelectionRadius
                 Else
-                    Return AppHost.cig.cpq.aqe.SelectionRadius * ratio
+                    Return AppHost.Forms.MainForm.PreviousDocument.SelectionRadius * ratio
                 End If
             Case Else
-                Return AppHost.cig.cpq.aqe.SelectionRadius
+                Return AppHost.Forms.MainForm.PreviousDocument.SelectionRadius
         End Select
     End Function
 
@@ -271,9 +271,9 @@ FinishExport:
         Select Case kind
             Case KindTextConverter.ItemKind.Image
                 If ratio >= 1 Then
-                    Return AppHost.cig.cpq.aqe.SelectionRadius / ratio
+                    Return AppHost.Forms.MainForm.PreviousDocument.SelectionRadius / ratio
                 Else
-                    Return AppHost.cig.cpq.aqe.SelectionRadius
+                    Return AppHost.Forms.MainForm.PreviousDocument.SelectionRadius
                 End If
             Case Else
                 Return GetZoomScale(kind, ratio)
@@ -290,8 +290,8 @@ FinishExport:
         Dim ratio As Double
         Dim kind As KindTextConverter.ItemKind
 
-        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
-        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
+        If AppHost.Forms.MainForm.ActiveChild.Canvas.Width = 0 _
+        Or AppHost.Forms.MainForm.ActiveChild.Canvas.Height = 0 Then
             Exit Sub
         End If
         If UCase(GetButton58.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
@@ -310,7 +310,7 @@ FinishExport:
             zoomY = 0
 
             Dim source As System.Drawing.Bitmap
-            kind = AppHost.cig.cpq.aqe.Mode2
+            kind = AppHost.Forms.MainForm.PreviousDocument.Mode2
             ratio = 1
             Select Case kind
                 Case KindTextConverter.ItemKind.Image
@@ -343,15 +343,15 @@ FinishExport:
                     If ratio >= 1 Then
                         If zoomX + delta >= maxZoom Then
                             zoomX = maxZoom
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomX
                             reachedMax = True
                         ElseIf zoomX + delta <= minZoom Then
                             zoomX = minZoom
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomX
                             reachedMin = True
                         ElseIf delta <> 0 Then
                             zoomX = zoomX + delta
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomX
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomX
                             reachedMax = False
                             reachedMin = False
                             needsRedraw = True
@@ -360,15 +360,15 @@ FinishExport:
                     Else
                         If zoomY + delta >= maxZoom Then
                             zoomY = maxZoom
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomY
                             reachedMax = True
                         ElseIf zoomY + delta <= minZoom Then
                             zoomY = minZoom
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomY
                             reachedMin = True
                         ElseIf delta <> 0 Then
                             zoomY = zoomY + delta
-                            AppHost.cig.cpq.aqe.SelectionRadius = zoomY
+                            AppHost.Forms.MainForm.PreviousDocument.SelectionRadius = zoomY
                             reachedMax = False
                             reachedMin = False
                             needsRedraw = True
@@ -378,32 +378,32 @@ FinishExport:
                     ' Keeps the view centre within ±(_defaultSize - zoom) on each axis, so the
                     ' zoomed window stays inside ±_defaultSize. With _defaultSize 2 and zoomX 0.5,
                     ' Preview.cb is held to [-1.5, 1.5].
-                    If AppHost.cig.cpq.aqe.Preview.cb < -_defaultSize _
+                    If AppHost.Forms.MainForm.PreviousDocument.Preview.cb < -_defaultSize _
                     + zoomX Then
-                        AppHost.cig.cpq.aqe.Preview = _
+                        AppHost.Forms.MainForm.PreviousDocument.Preview = _
                             New Complex(-_defaultSize _
-                            + zoomX, AppHost.cig.cpq.aqe.Preview.cc)
-                    ElseIf AppHost.cig.cpq.aqe.Preview.cb > _defaultSize _
+                            + zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.cc)
+                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.cb > _defaultSize _
                     - zoomX Then
-                        AppHost.cig.cpq.aqe.Preview = _
+                        AppHost.Forms.MainForm.PreviousDocument.Preview = _
                             New Complex(_defaultSize _
-                            - zoomX, AppHost.cig.cpq.aqe.Preview.cc)
+                            - zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.cc)
                     End If
-                    If AppHost.cig.cpq.aqe.Preview.cc < -_defaultSize _
+                    If AppHost.Forms.MainForm.PreviousDocument.Preview.cc < -_defaultSize _
                     + zoomY Then
-                        AppHost.cig.cpq.aqe.Preview = _
-                                    New Complex(AppHost.cig.cpq.aqe.Preview.cb, _
+                        AppHost.Forms.MainForm.PreviousDocument.Preview = _
+                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.cb, _
                                     -_defaultSize + zoomY)
-                    ElseIf AppHost.cig.cpq.aqe.Preview.cc > _defaultSize _
+                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.cc > _defaultSize _
                     - zoomY Then
-                        AppHost.cig.cpq.aqe.Preview = _
-                                    New Complex(AppHost.cig.cpq.aqe.Preview.cb, _
+                        AppHost.Forms.MainForm.PreviousDocument.Preview = _
+                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.cb, _
                                     _defaultSize - zoomY)
                     End If
                     ' After a limit is reached, one more redraw is done and then redraws stop
                     ' until a normal step sets needsRedraw again.
                     If needsRedraw Then
-                        AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
+                        AppHost.Forms.MainForm.PreviousDocument.Render(False, True, AppHost.Forms.MainForm.IsActiveDocumentUnchanged(), False)
                         If reachedMax Or reachedMin Then
                             needsRedraw = False
                         End If
@@ -431,8 +431,8 @@ FinishExport:
         Dim topEdge As Double
         Dim bottomEdge As Double
 
-        If AppHost.cig.cpq.aqd.Canvas.Width = 0 _
-        Or AppHost.cig.cpq.aqd.Canvas.Height = 0 Then
+        If AppHost.Forms.MainForm.ActiveChild.Canvas.Width = 0 _
+        Or AppHost.Forms.MainForm.ActiveChild.Canvas.Height = 0 Then
             Exit Sub
         End If
         If UCase(GetButton15.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture)) Then
@@ -443,14 +443,14 @@ FinishExport:
             Me.ApplyTabState(DisplayMode.FitAnimation)
             ' The centre is fixed once from the starting bounds, so the whole animation zooms
             ' about that point.
-            centerX = (AppHost.cig.cpq.aqe.MaxReal - ((AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) / 2))
-            centerY = (AppHost.cig.cpq.aqe.MaxImaginary - ((AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) / 2))
+            centerX = (AppHost.Forms.MainForm.PreviousDocument.MaxReal - ((AppHost.Forms.MainForm.PreviousDocument.MaxReal - AppHost.Forms.MainForm.PreviousDocument.MinReal) / 2))
+            centerY = (AppHost.Forms.MainForm.PreviousDocument.MaxImaginary - ((AppHost.Forms.MainForm.PreviousDocument.MaxImaginary - AppHost.Forms.MainForm.PreviousDocument.MinImaginary) / 2))
             leftEdge = 0
             topEdge = 0
             rightEdge = 0
             bottomEdge = 0
-            imageWidth = AppHost.cig.cpq.aqe.Canvas.Width
-            imageHeight = AppHost.cig.cpq.aqe.Canvas.Height
+            imageWidth = AppHost.Forms.MainForm.PreviousDocument.Canvas.Width
+            imageHeight = AppHost.Forms.MainForm.PreviousDocument.Canvas.Height
             aspect = imageWidth / imageHeight
             scaleX = 0
             scaleY = 0
@@ -471,16 +471,16 @@ FinishExport:
                 ' Scale is recomputed from the current bounds on every pass, so each pass with a
                 ' nonzero slider scales the bounds again about the fixed centre. With 720 of 800
                 ' kept, each pass multiplies the span by 0.9. Negative slider values widen it.
-                scaleX = (AppHost.cig.cpq.aqe.MaxReal - AppHost.cig.cpq.aqe.MinReal) / imageWidth
-                scaleY = (AppHost.cig.cpq.aqe.MaxImaginary - AppHost.cig.cpq.aqe.MinImaginary) / imageHeight
+                scaleX = (AppHost.Forms.MainForm.PreviousDocument.MaxReal - AppHost.Forms.MainForm.PreviousDocument.MinReal) / imageWidth
+                scaleY = (AppHost.Forms.MainForm.PreviousDocument.MaxImaginary - AppHost.Forms.MainForm.PreviousDocument.MinImaginary) / imageHeight
                 Application.DoEvents()
                 ' IsPrecisionLimit is also called while the slider is 0. A True result ends the animation in
                 ' the same way as a stop click.
-                Dim finished As Boolean = AppHost.cig.cpq.aqe.IsPrecisionLimit((centerY - (((bottomEdge - topEdge) / 2) * scaleY)), (centerY + (((bottomEdge - topEdge) / 2) * scaleY)), centerX - (((rightEdge - leftEdge) / 2) * scaleX), centerX + (((rightEdge - leftEdge) / 2) * scaleX))
+                Dim finished As Boolean = AppHost.Forms.MainForm.PreviousDocument.IsPrecisionLimit((centerY - (((bottomEdge - topEdge) / 2) * scaleY)), (centerY + (((bottomEdge - topEdge) / 2) * scaleY)), centerX - (((rightEdge - leftEdge) / 2) * scaleX), centerX + (((rightEdge - leftEdge) / 2) * scaleX))
                 If (finished Or UCase(GetButton15.Text) = UCase(LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515613), LocalizationSettings._primaryCulture))) Then
 
                     If finished Then
-                        AppHost.cig.cpq.aqe.Icon = LocalizedResources.GetIcon03
+                        AppHost.Forms.MainForm.PreviousDocument.Icon = LocalizedResources.GetIcon03
                         Me.CancelRequested = True
                         GetHScrollBar12.Enabled = False
                         GetButton15.Enabled = False
@@ -492,12 +492,12 @@ FinishExport:
                     Exit Do
                 ElseIf Not GetHScrollBar12.Value = 0 Then
 
-                    AppHost.cig.cpq.aqe.MinImaginary = centerY - (((bottomEdge - topEdge) / 2) * scaleY)
-                    AppHost.cig.cpq.aqe.MaxImaginary = centerY + (((bottomEdge - topEdge) / 2) * scaleY)
-                    AppHost.cig.cpq.aqe.MinReal = centerX - (((rightEdge - leftEdge) / 2) * scaleX)
-                    AppHost.cig.cpq.aqe.MaxReal = centerX + (((rightEdge - leftEdge) / 2) * scaleX)
+                    AppHost.Forms.MainForm.PreviousDocument.MinImaginary = centerY - (((bottomEdge - topEdge) / 2) * scaleY)
+                    AppHost.Forms.MainForm.PreviousDocument.MaxImaginary = centerY + (((bottomEdge - topEdge) / 2) * scaleY)
+                    AppHost.Forms.MainForm.PreviousDocument.MinReal = centerX - (((rightEdge - leftEdge) / 2) * scaleX)
+                    AppHost.Forms.MainForm.PreviousDocument.MaxReal = centerX + (((rightEdge - leftEdge) / 2) * scaleX)
 
-                    AppHost.cig.cpq.aqe.Render(False, True, AppHost.cig.cpq.bai, False)
+                    AppHost.Forms.MainForm.PreviousDocument.Render(False, True, AppHost.Forms.MainForm.IsActiveDocumentUnchanged(), False)
                 End If
             Loop
         Else

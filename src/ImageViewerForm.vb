@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class ImageViewerForm
     ''' Field initializers run on every construction, before InitializeComponent, so this value is
     ''' read once per form instance and does not follow later changes to the source.
     ''' </summary>
-    Private _defaultSize As Integer = AppHost.cig().cpj().EscapeRadius
+    Private _defaultSize As Integer = AppHost.Forms.FractalForm.EscapeRadius
     Private _savedFirst As Byte = 1
     Private _mediumLevel As Byte = 1
     Private _decimalPlaces As Byte = 3

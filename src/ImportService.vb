@@ -7,7 +7,7 @@ Imports System.Globalization
 ''' and the hibernated renders (MainForm._filters). A record has the 16 fields that
 ''' FractalForm.ExportParameters writes: 0 name, 1-4 bounds, 5 iterations, 6 palette and trap, 7 kind
 ''' and mask, 8 exponent, 9 Offset, 10 InitialValue, 11 Relaxation, 12 Momentum, 13 Roots, 14 Caption,
-''' 15 image. Also reached as AppHost.Forms.cpc (bjc).
+''' 15 image. Also reached as AppHost.Forms.ImportService.
 ''' </summary>
 Friend NotInheritable Class ImportService
 
@@ -63,16 +63,12 @@ Friend NotInheritable Class ImportService
     ''' Adds the active window's record to the point library under Nombre, with its image when
     ''' ConImagen is set.
     ''' </summary>
-    Friend Shared Sub bjc(ByVal Nombre As String, ByVal ConImagen As Boolean, ByVal Sin_Uso As Object)
+    Friend Shared Sub AddPoint(ByVal Nombre As String, ByVal ConImagen As Boolean, ByVal Sin_Uso As Object)
         Dim Registro As New FractalRenderer(FractalRenderer.ZoomMode.Images, 1)
         AppHost.Forms.MainForm.ActiveChild.ExportParameters(Registro, ConImagen)
         Registro.Items(0)(0) = Nombre
         ReDim Preserve AppHost.Forms.MainForm.ChildTags(AppHost.Forms.MainForm.ChildTags.Length)
         AppHost.Forms.MainForm.ChildTags(AppHost.Forms.MainForm.ChildTags.Length - 1) = Registro.Items(0)
-    End Sub
-
-    Friend Shared Sub bjc(ByVal Indice As Integer, ByVal Tipo As ImportKind)
-        AbrirFichero(Indice, Tipo)
     End Sub
 
 #End Region

@@ -2,7 +2,7 @@ Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
     Dim _windowState As FormWindowState = FormWindowState.Normal
-    Friend ActiveChild As FractalForm = AppHost.cig().cpj()
+    Friend ActiveChild As FractalForm = AppHost.Forms.FractalForm
 
     ''' <summary>
     ''' These start as empty arrays, not Nothing, so Length and For Each work before anything is
@@ -180,9 +180,6 @@ Partial Friend NotInheritable Class MainForm
         Return menuItem572
     End Function
     ' The View item of the browsing window the link notices open.
-    Friend Function atp() As ToolStripMenuItem
-        Return menuItem61
-    End Function
     ' No text box of the main window takes the input focus from the animations window.
     Friend InputTextBox As TextBox
     ' The View item of the animations window.
@@ -206,14 +203,6 @@ Partial Friend NotInheritable Class MainForm
 
     ' Other names of ActiveChild, PreviousDocument, ChildTags, IsActiveDocumentUnchanged and
     ' ApplyLayoutMode.
-    Friend Property aqd As FractalForm
-        Get
-            Return ActiveChild
-        End Get
-        Set(ByVal value As FractalForm)
-            ActiveChild = value
-        End Set
-    End Property
     Friend Property ActiveView As FractalForm
         Get
             Return ActiveChild
@@ -237,14 +226,6 @@ Partial Friend NotInheritable Class MainForm
             Return ActiveChild
         End Get
     End Property
-    Friend Property aqe As FractalForm
-        Get
-            Return PreviousDocument
-        End Get
-        Set(ByVal value As FractalForm)
-            PreviousDocument = value
-        End Set
-    End Property
     Friend Property EditingView As FractalForm
         Get
             Return PreviousDocument
@@ -263,24 +244,10 @@ Partial Friend NotInheritable Class MainForm
             Return PreviousDocument
         End Get
     End Property
-    Friend Property aqf As String()()
-        Get
-            Return ChildTags
-        End Get
-        Set(ByVal value As String()())
-            ChildTags = value
-        End Set
-    End Property
-    Friend Function bai() As Boolean
-        Return IsActiveDocumentUnchanged()
-    End Function
     Friend Function UseSmoothing() As Boolean
         Return IsActiveDocumentUnchanged()
     End Function
     Friend Function GetRenderOption() As Boolean
         Return IsActiveDocumentUnchanged()
     End Function
-    Friend Sub aqx(ByVal e As LoadLevel)
-        ApplyLayoutMode(e)
-    End Sub
 End Class

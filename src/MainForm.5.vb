@@ -746,8 +746,8 @@ Partial Friend NotInheritable Class MainForm
             Case FlagsHelper.IsNorth(tool) : grip = ActiveChild.GripNorth
             Case FlagsHelper.IsSouth(tool) : grip = ActiveChild.GripSouth
         End Select
-        grip.ahb += steps
-        AppHost.cig().cpc().bjc(CInt(grip.ahb), ImportService.ImportKind.TODAS)
+        grip.CurrentIndex += steps
+        AppHost.Forms.ImportService.AbrirFichero(grip.CurrentIndex, ImportService.ImportKind.TODAS)
     End Sub
 
     Private Sub OnHistoryBackClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -1002,7 +1002,7 @@ Partial Friend NotInheritable Class MainForm
     Friend Sub Entrada(ByVal sender As Object, ByVal e As EventArgs)
         Dim name As String = InputBox(menuItem11.Text, Text, ActiveChild.Text)
         If name = String.Empty Then Exit Sub
-        AppHost.cig().cpc().bjc(name, True, Nothing)
+        AppHost.Forms.ImportService.AddPoint(name, True, Nothing)
         RefreshPointMenus()
     End Sub
 

@@ -55,15 +55,15 @@ Friend NotInheritable Class MessageDialog
         Me.Hide() 'Primero se oculta la ventana
 
         'Se hace visible la ventana del explorador
-        If AppHost.cig().cpk.Visible = False Then
+        If AppHost.Forms.ImageLibraryForm.Visible = False Then
             ' Set up only when hidden; an already visible window just receives the action.
-            AppHost.cig().cpk.MdiParent = AppHost.cig().cpq()
-            AppHost.cig().cpk.Dock = DockStyle.Fill
-            AppHost.cig().cpk.Show()
-            AppHost.cig().cpq().atp.Checked = True
+            AppHost.Forms.ImageLibraryForm.MdiParent = AppHost.Forms.MainForm
+            AppHost.Forms.ImageLibraryForm.Dock = DockStyle.Fill
+            AppHost.Forms.ImageLibraryForm.Show()
+            AppHost.Forms.MainForm.menuItem61.Checked = True
         End If
 
-        AppHost.cig().cpk().cjq(accionEnlace)
+        AppHost.Forms.ImageLibraryForm.ApplyLinkAction(accionEnlace)
         Me.Close()
     End Sub
 

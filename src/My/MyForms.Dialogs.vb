@@ -34,15 +34,6 @@ Namespace My
             End Property
 
             ''' <summary>
-            ''' The browsing window the link notices of MessageDialog open.
-            ''' </summary>
-            Friend ReadOnly Property cpk As ImageLibraryForm
-                Get
-                    Return ImageLibraryForm
-                End Get
-            End Property
-
-            ''' <summary>
             ''' The library's file dialogs: palettes (gallery) and images (data).
             ''' </summary>
             Friend ReadOnly Property GalleryForm As ImageLibraryForm
@@ -85,11 +76,6 @@ Namespace My
                 End Get
             End Property
 
-            Friend ReadOnly Property cpc As ImportService
-                Get
-                    Return ImportService
-                End Get
-            End Property
         End Class
     End Module
 End Namespace

@@ -4,12 +4,6 @@ Namespace My
         ''' The names under which the program's code reaches its forms.
         ''' </summary>
         Partial Friend NotInheritable Class MyForms
-            Friend ReadOnly Property cpq As MainForm
-                Get
-                    Return MainForm
-                End Get
-            End Property
-
             Friend ReadOnly Property GetMainForm As MainForm
                 Get
                     Return MainForm
@@ -19,18 +13,6 @@ Namespace My
             Friend ReadOnly Property GetExplorer As MainForm
                 Get
                     Return MainForm
-                End Get
-            End Property
-
-            Friend ReadOnly Property cpj As FractalForm
-                Get
-                    Return FractalForm
-                End Get
-            End Property
-
-            Friend ReadOnly Property cpm As FractalForm2
-                Get
-                    Return FractalForm2
                 End Get
             End Property
 

@@ -62,7 +62,7 @@ Public Class FormatsTests
         Dim imagen As New Bitmap(5, 4)
         imagen.SetPixel(1, 2, Color.Red)
 
-        Dim normal As String = Cipher.afs(imagen, True, Cipher.ImageEncoding.NORMAL)
+        Dim normal As String = Cipher.Encode(imagen, True, Cipher.ImageEncoding.NORMAL)
         Dim base64 As String = Cipher.Encode(Cipher.Decode(normal), True, Cipher.ImageEncoding.Base64)
 
         Dim leida As Bitmap = CType(Cipher.Decode(base64), Bitmap)

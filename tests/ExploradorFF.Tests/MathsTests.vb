@@ -68,11 +68,11 @@ Public Class MathsTests
         Assert.True(history.AtUpperLimit)
         history.SetParameters({"0"})
         For i As Integer = 1 To 3
-            history.ahe({CStr(i)})
+            history.AddRecord({CStr(i)})
         Next
         Assert.Equal(3, history.Items.Length)
         Assert.Equal("1", history.Items(0)(0))
-        Assert.Equal(2, history.ahb)
+        Assert.Equal(2, history.CurrentIndex)
         Assert.False(history.AtLowerLimit)
         Assert.True(history.AtUpperLimit)
     End Sub
