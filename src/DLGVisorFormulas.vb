@@ -16,52 +16,52 @@ Public Class DLGVisorFormulas
                 Dim img1 As Image = Nothing
                 Dim img2 As Image = Nothing
                 opc = AppHost.Forms.MainForm.ActiveChild.ActiveTool
-                ' Select Case True runs the first case that is True, so cm, co and cn win over the
-                ' cp and cq pairs below. The kind must match some case, because img1 and img2 are
-                ' read after the block.
+                ' Select Case True runs the first case that is True, so IsMandelbrotOrJulia,
+                ' IsBurningShip and IsPhoenix win over the IsRootFinding and IsNova pairs below. The kind
+                ' must match some case, because img1 and img2 are read after the block.
                 Select Case True
-                    Case FlagsHelper.cm(opc)
+                    Case FlagsHelper.IsMandelbrotOrJulia(opc)
                         img1 = LocalizedResources.GetBitmap12()
                         ' A blank 1x1 second image lets the stacking code treat single-formula
                         ' kinds the same way.
                         img2 = New Bitmap(1, 1)
-                    Case FlagsHelper.co(opc)
+                    Case FlagsHelper.IsBurningShip(opc)
                         img1 = LocalizedResources.GetBitmap01()
                         img2 = New Bitmap(1, 1)
-                    Case FlagsHelper.cn(opc)
+                    Case FlagsHelper.IsPhoenix(opc)
                         img1 = LocalizedResources.GetBitmap25()
                         img2 = New Bitmap(1, 1)
-                    Case FlagsHelper.cp(opc) And FlagsHelper.cx(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsNewtonMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap15()
-                    Case FlagsHelper.cp(opc) And FlagsHelper.cy(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsHalleyMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap06()
-                    Case FlagsHelper.cp(opc) And FlagsHelper.cz(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsSecantMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap28()
-                    Case FlagsHelper.cp(opc) And FlagsHelper.da(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsHouseholderMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap07()
-                    Case FlagsHelper.cp(opc) And FlagsHelper.db(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsSchroderMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap27()
-                    Case FlagsHelper.cp(opc) And FlagsHelper.dc(opc)
+                    Case FlagsHelper.IsRootFinding(opc) And FlagsHelper.IsSteffensenMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap29()
-                    Case FlagsHelper.cq(opc) And FlagsHelper.cx(opc)
+                    Case FlagsHelper.IsNova(opc) And FlagsHelper.IsNewtonMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap18()
-                    Case FlagsHelper.cq(opc) And FlagsHelper.cy(opc)
+                    Case FlagsHelper.IsNova(opc) And FlagsHelper.IsHalleyMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap16()
-                    Case FlagsHelper.cq(opc) And FlagsHelper.da(opc)
+                    Case FlagsHelper.IsNova(opc) And FlagsHelper.IsHouseholderMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap17()
-                    Case FlagsHelper.cq(opc) And FlagsHelper.db(opc)
+                    Case FlagsHelper.IsNova(opc) And FlagsHelper.IsSchroderMethod(opc)
                         img1 = LocalizedResources.GetBitmap08()
                         img2 = LocalizedResources.GetBitmap19()
-                    Case FlagsHelper.cr(opc)
+                    Case FlagsHelper.IsBifurcation(opc)
                         If opc = FractalKind.BIFLYAPUNOVL Then
                             img1 = LocalizedResources.GetBitmap09()
                             img2 = LocalizedResources.GetBitmap11()
@@ -75,7 +75,7 @@ Public Class DLGVisorFormulas
                             img1 = LocalizedResources.GetBitmap12()
                             img2 = New Bitmap(1, 1)
                         End If
-                    Case FlagsHelper.ct(opc)
+                    Case FlagsHelper.IsBuddhabrot(opc)
                         img1 = LocalizedResources.GetBitmap12()
                         img2 = New Bitmap(1, 1)
 

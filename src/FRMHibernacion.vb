@@ -70,7 +70,7 @@ Public Class FRMHibernacion
                             Dim obj As FractalKind = .ActiveTool
                             ' Hit counts are rendered before the canvas is written at 195, so the
                             ' saved PNG reflects that call.
-                            If FlagsHelper.UsesHitCounts(obj) Then
+                            If FlagsHelper.IsBuddhabrot(obj) Then
                                 .RenderHitCounts()
                             End If
                             ReDim Preserve strVolcadoImagen(strVolcadoImagen.Length)
@@ -109,7 +109,7 @@ Public Class FRMHibernacion
                                 StringDecoder.GetText(-671535671) & String.Empty &
                                 StringDecoder.GetText(-671535671) & StringDecoder.GetText(-671533886) & (.CurrentColumn - 1)
                             strtextoarchivo += StringDecoder.GetText(-671545883) & CByte(.Mode) & StringDecoder.GetText(-671545866) & .Samples & StringDecoder.GetText(-671545914) & .SaveSnapshots & StringDecoder.GetText(-671545898) & .RefreshWhileRendering
-                            If FlagsHelper.UsesHitCounts(obj) Then
+                            If FlagsHelper.IsBuddhabrot(obj) Then
                                 ' The per-channel hit files go in a separate folder named by the
                                 ' current tick count and are then packed into one file listed in
                                 ' field 4.

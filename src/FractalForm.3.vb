@@ -207,10 +207,10 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Si se trata de un iterador geométrico recalculamos la coordenada
         ' a tratar en la siguiente iteración
-        If FlagsHelper.cu(ActiveTool) Then
+        If FlagsHelper.IsMandelbrotType(ActiveTool) Then
             ' The center is taken as Max - span / 2, which is the midpoint of the domain. For a
             ' real range of -2 to 1 the center is 1 - 3 / 2 = -0.5. Offset is rewritten only for
-            ' kinds where FlagsHelper.cu is true.
+            ' kinds where FlagsHelper.IsMandelbrotType is true.
             Offset = RootLocator.cj(Roots, New Complex(MaxReal - (MaxReal - MinReal) / 2, MaxImaginary - (MaxImaginary - MinImaginary) / 2))
         End If
 
@@ -251,19 +251,19 @@ Partial Friend NotInheritable Class FractalForm
             ' Select Case True takes the first flag that matches, so each render updates at most
             ' one history menu.
             Select Case True
-                Case FlagsHelper.cm(ActiveTool)
+                Case FlagsHelper.IsMandelbrotOrJulia(ActiveTool)
                     ExportParameters(GripTop, False)
-                Case FlagsHelper.cn(ActiveTool)
+                Case FlagsHelper.IsPhoenix(ActiveTool)
                     ExportParameters(GripBottom, False)
-                Case FlagsHelper.cp(ActiveTool)
+                Case FlagsHelper.IsRootFinding(ActiveTool)
                     ExportParameters(GripCenter, False)
-                Case FlagsHelper.cq(ActiveTool)
+                Case FlagsHelper.IsNova(ActiveTool)
                     ExportParameters(GripRight, False)
-                Case FlagsHelper.co(ActiveTool)
+                Case FlagsHelper.IsBurningShip(ActiveTool)
                     ExportParameters(GripLeft, False)
-                Case FlagsHelper.cr(ActiveTool)
+                Case FlagsHelper.IsBifurcation(ActiveTool)
                     ExportParameters(GripNorth, False)
-                Case FlagsHelper.ct(ActiveTool)
+                Case FlagsHelper.IsBuddhabrot(ActiveTool)
                     ExportParameters(GripSouth, False)
             End Select
         End If
@@ -713,9 +713,9 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Nombre del tipo de conjunto
         [or] = ActiveTool.ToString
-        ' The mask text is appended only for kinds where FlagsHelper.cs is true.
+        ' The mask text is appended only for kinds where FlagsHelper.UsesMask is true.
         Select Case True
-            Case FlagsHelper.cs(ActiveTool)
+            Case FlagsHelper.UsesMask(ActiveTool)
                 [or] &= StringDecoder.GetText(-671535737) & MaskToString(Nothing)
         End Select
 
@@ -990,8 +990,8 @@ Partial Friend NotInheritable Class FractalForm
         ' The Integer is converted to Boolean, so any nonzero column shows progress.
         If CurrentColumn Then
             Select Case True
-                Case FlagsHelper.ct(ActiveTool)
-                    ' For kinds where FlagsHelper.ct is true, progress is measured against
+                Case FlagsHelper.IsBuddhabrot(ActiveTool)
+                    ' For kinds where FlagsHelper.IsBuddhabrot is true, progress is measured against
                     ' MaxIterations.
                     StatusParts(0) = LocalizationSettings.dm(100.0 * CurrentColumn / MaxIterations, 2, False) & StringDecoder.GetText(-671546033)
                 Case Else

@@ -40,19 +40,19 @@ Partial Friend NotInheritable Class FractalForm
         If categoria = ColorPalettes.Category.ByFractal Then
             'la paleta depende del tipo de fractal
             Select Case True
-                Case FlagsHelper.IsMandelbrot(ActiveTool)
+                Case FlagsHelper.IsMandelbrotOrJulia(ActiveTool)
                     paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateFullPalette())
-                Case FlagsHelper.IsJulia(ActiveTool)
+                Case FlagsHelper.IsPhoenix(ActiveTool)
                     paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateFullPalette())
                 Case FlagsHelper.IsBurningShip(ActiveTool)
                     paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateEmberPalette())
-                Case FlagsHelper.IsMultibrot(ActiveTool)
+                Case FlagsHelper.IsRootFinding(ActiveTool)
                     paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateFullPalette())
-                Case FlagsHelper.IsTricorn(ActiveTool)
-                    paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateFullPalette())
-                Case FlagsHelper.IsNewton(ActiveTool)
-                    paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.GetFractalPalette(ActiveTool))
                 Case FlagsHelper.IsNova(ActiveTool)
+                    paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.CreateFullPalette())
+                Case FlagsHelper.IsBifurcation(ActiveTool)
+                    paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.GetFractalPalette(ActiveTool))
+                Case FlagsHelper.IsBuddhabrot(ActiveTool)
                     paleta = New ColorPalettes.Palette(LocalizedResources.GetString06(), ColorPalettes.GetFractalPalette(ActiveTool))
             End Select
         Else
@@ -167,8 +167,8 @@ Partial Friend NotInheritable Class FractalForm
             Dim e4 As Complex
 
             ' This matches HandleMouseUp, which never rotates Newton or Nova.
-            If FlagsHelper.IsNewton(ActiveTool) OrElse
-                FlagsHelper.IsNova(ActiveTool) Then
+            If FlagsHelper.IsBifurcation(ActiveTool) OrElse
+                FlagsHelper.IsBuddhabrot(ActiveTool) Then
                 'no se permite la rotación para este tipo de fractal
                 GetPictureBox().Cursor = Cursors.No
                 GetPictureBox().Image = Canvas
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class FractalForm
                 MaxImaginary = MaxImaginary - (CursorY - DragEndY) * pasoY
 
             ElseIf e.Button = MouseButtons.Right And
-                (AppHost.GetComputer().Keyboard.CtrlKeyDown) And Not FlagsHelper.IsNewton(ActiveTool) AndAlso Not FlagsHelper.IsNova(ActiveTool) Then
+                (AppHost.GetComputer().Keyboard.CtrlKeyDown) And Not FlagsHelper.IsBifurcation(ActiveTool) AndAlso Not FlagsHelper.IsBuddhabrot(ActiveTool) Then
                 'seleccionamos el punto medio y rotamos
                 Dim centro As New Complex(MaxReal - ((MaxReal - MinReal) / 2),
                                           MaxImaginary - ((MaxImaginary - MinImaginary) / 2))
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class FractalForm
                 RootLocator.RotateRoots(Roots, RootLocator.Transform(AppHost.GetForms().GetMainForm().ActiveChild.Roots, centro), -(grados * (Math.PI / 180)))
 
             ElseIf e.Button = MouseButtons.Right And
-                   (AppHost.GetComputer().Keyboard.ShiftKeyDown) And Not FlagsHelper.IsNewton(ActiveTool) AndAlso Not FlagsHelper.IsNova(ActiveTool) Then
+                   (AppHost.GetComputer().Keyboard.ShiftKeyDown) And Not FlagsHelper.IsBifurcation(ActiveTool) AndAlso Not FlagsHelper.IsBuddhabrot(ActiveTool) Then
                 'rotamos alrededor del punto pulsado
                 Dim pulsado As New Complex(MinReal + (CursorX * pasoX),
                                            MaxImaginary - (CursorY * pasoY))

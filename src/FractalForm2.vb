@@ -244,11 +244,11 @@ Partial Class FractalForm2
                 ' Select Case True runs only the first Case whose test is True, so if a kind
                 ' passes more than one FlagsHelper test, the earlier family wins.
                 Select Case True
-                    Case FlagsHelper.cm(tipo) 'Mandelbrot & Julia
+                    Case FlagsHelper.IsMandelbrotOrJulia(tipo) 'Mandelbrot & Julia
                         ' The Julia box is the opposite of this test. When the test is True, the C
                         ' fields are disabled and the starting Z fields enabled; otherwise the
                         ' reverse.
-                        If FlagsHelper.cu(tipo) Then
+                        If FlagsHelper.IsMandelbrotType(tipo) Then
                             Me.CHKJuliaSet.Checked = False
                             Me.TXTCRealMandelbrot.Enabled = False
                             Me.TXTCImaginariaMandelbrot.Enabled = False
@@ -261,7 +261,7 @@ Partial Class FractalForm2
                             Me.TXTZRealMandelbrot.Enabled = False
                             Me.TXTZImaginariaMandelbrot.Enabled = False
                         End If
-                        Me.CHKInvertirMandelbrot.Checked = FlagsHelper.cw(tipo)
+                        Me.CHKInvertirMandelbrot.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
                         Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
                         Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
@@ -269,8 +269,8 @@ Partial Class FractalForm2
                         ' Changing SelectedTab raises SelectedIndexChanged, which is ignored here
                         ' because the loading flag is set.
                         Me.TCFractales.SelectedTab = Me.TPMandelbrot
-                    Case FlagsHelper.cn(tipo) 'Phoenix M & J
-                        If FlagsHelper.cu(tipo) Then
+                    Case FlagsHelper.IsPhoenix(tipo) 'Phoenix M & J
+                        If FlagsHelper.IsMandelbrotType(tipo) Then
                             Me.CHKJuliaPhoenix.Checked = False
                             Me.TXTCRealPhoenix.Enabled = False
                             Me.TXTCImaginariaPhoenix.Enabled = False
@@ -283,7 +283,7 @@ Partial Class FractalForm2
                             Me.TXTZRealPhoenix.Enabled = False
                             Me.TXTZImaginariaPhoenix.Enabled = False
                         End If
-                        Me.CHKInvertirPhoenix.Checked = FlagsHelper.cw(tipo)
+                        Me.CHKInvertirPhoenix.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
                         Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
                         Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
@@ -291,19 +291,19 @@ Partial Class FractalForm2
                         Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cc(), 17, True)
                         Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPPhoenix
-                    Case FlagsHelper.cp(tipo) 'IRF
+                    Case FlagsHelper.IsRootFinding(tipo) 'IRF
                         Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
                         Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
-                        Me.RBIRFNewton.Checked = FlagsHelper.cx(tipo)
-                        Me.RBIRFHalley.Checked = FlagsHelper.cy(tipo)
-                        Me.RBIRFSecante.Checked = FlagsHelper.cz(tipo)
-                        Me.RBIRFHouseholder.Checked = FlagsHelper.da(tipo)
-                        Me.RBIRFSchroder.Checked = FlagsHelper.db(tipo)
-                        Me.RBIRFSteffensen.Checked = FlagsHelper.dc(tipo)
-                        Me.CHKInvertirIRF.Checked = FlagsHelper.cw(tipo)
+                        Me.RBIRFNewton.Checked = FlagsHelper.IsNewtonMethod(tipo)
+                        Me.RBIRFHalley.Checked = FlagsHelper.IsHalleyMethod(tipo)
+                        Me.RBIRFSecante.Checked = FlagsHelper.IsSecantMethod(tipo)
+                        Me.RBIRFHouseholder.Checked = FlagsHelper.IsHouseholderMethod(tipo)
+                        Me.RBIRFSchroder.Checked = FlagsHelper.IsSchroderMethod(tipo)
+                        Me.RBIRFSteffensen.Checked = FlagsHelper.IsSteffensenMethod(tipo)
+                        Me.CHKInvertirIRF.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TCFractales.SelectedTab = Me.TPIRF
-                    Case FlagsHelper.cq(tipo) 'Nova
-                        If FlagsHelper.cu(tipo) Then
+                    Case FlagsHelper.IsNova(tipo) 'Nova
+                        If FlagsHelper.IsMandelbrotType(tipo) Then
                             Me.CHKJuliaNova.Checked = False
                             Me.TXTCRealNova.Enabled = False
                             Me.TXTCImaginariaNova.Enabled = False
@@ -316,7 +316,7 @@ Partial Class FractalForm2
                             Me.TXTZRealNova.Enabled = False
                             Me.TXTZImaginariaNova.Enabled = False
                         End If
-                        Me.CHKInvertirNova.Checked = FlagsHelper.cw(tipo)
+                        Me.CHKInvertirNova.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
                         Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
                         Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
@@ -324,18 +324,18 @@ Partial Class FractalForm2
                         Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
                         Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
                         Select Case True
-                            Case FlagsHelper.cx(tipo)
+                            Case FlagsHelper.IsNewtonMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519752)
-                            Case FlagsHelper.cy(tipo)
+                            Case FlagsHelper.IsHalleyMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519801)
-                            Case FlagsHelper.da(tipo)
+                            Case FlagsHelper.IsHouseholderMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519790)
-                            Case FlagsHelper.db(tipo)
+                            Case FlagsHelper.IsSchroderMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519964)
                         End Select
                         Me.TCFractales.SelectedTab = Me.TPNova
-                    Case FlagsHelper.co(tipo) 'Burning Ship M & J
-                        If FlagsHelper.cu(tipo) Then
+                    Case FlagsHelper.IsBurningShip(tipo) 'Burning Ship M & J
+                        If FlagsHelper.IsMandelbrotType(tipo) Then
                             Me.CHKJuliaBShip.Checked = False
                             Me.TXTCRealBShip.Enabled = False
                             Me.TXTCImaginariaBShip.Enabled = False
@@ -348,13 +348,13 @@ Partial Class FractalForm2
                             Me.TXTZRealBShip.Enabled = False
                             Me.TXTZImaginariaBShip.Enabled = False
                         End If
-                        Me.CHKInvertirBShip.Checked = FlagsHelper.cw(tipo)
+                        Me.CHKInvertirBShip.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
                         Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
                         Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
                         Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPBurningShip
-                    Case FlagsHelper.cr(tipo) 'Bifurcaciones y Lyapunov
+                    Case FlagsHelper.IsBifurcation(tipo) 'Bifurcaciones y Lyapunov
                         ' The radio buttons and the Lyapunov box are set only from the four BIF
                         ' kinds. Any other kind in this family leaves all three unchecked.
                         Me.RBBIFMandelbrot.Checked = IIf(tipo = FractalKind.BIFMANDELBROT Or tipo = FractalKind.BIFLYAPUNOVM, True, False)
@@ -385,8 +385,8 @@ Partial Class FractalForm2
                             Me.TXTXInicial.Text = String.Empty
                         End If
                         Me.TCFractales.SelectedTab = Me.TPBifurcacion
-                    Case FlagsHelper.ct(tipo) 'Buddhabrot
-                        Me.CHKInvertirBuddhabrot.Checked = FlagsHelper.cw(tipo)
+                    Case FlagsHelper.IsBuddhabrot(tipo) 'Buddhabrot
+                        Me.CHKInvertirBuddhabrot.Checked = FlagsHelper.IsInverted(tipo)
                         Me.TCFractales.SelectedTab = Me.TPBuddhabrot
                 End Select
                 Me.LBLIteraciones.Enabled = True

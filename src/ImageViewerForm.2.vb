@@ -420,14 +420,14 @@ Partial Friend NotInheritable Class ImageViewerForm
 
                     ' Each group follows the fractal kind flags. Fixed-view and preset kinds
                     ' disable every group here except those for the R and D constants.
-                    GetGroupBox8().Enabled = IIf(Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind), True, False)
-                    Me._centerXYGroup.Enabled = IIf(Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind), True, False)
-                    GetGroupBox24().Enabled = IIf(Not FlagsHelper.IsRadial(kind) And Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind), True, False)
-                    GetGroupBox18().Enabled = IIf(Not FlagsHelper.IsRadial(kind) And Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind) And Not FlagsHelper.IgnoresInitial(kind), True, False)
-                    GetGroupBox36().Enabled = IIf(FlagsHelper.IsRadial(kind) Or FlagsHelper.UsesConstantR(kind), True, False)
-                    GetGroupBox30().Enabled = IIf(FlagsHelper.UsesConstantD(kind), True, False)
+                    GetGroupBox8().Enabled = IIf(Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind), True, False)
+                    Me._centerXYGroup.Enabled = IIf(Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind), True, False)
+                    GetGroupBox24().Enabled = IIf(Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind), True, False)
+                    GetGroupBox18().Enabled = IIf(Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) And Not FlagsHelper.IgnoresInitial(kind), True, False)
+                    GetGroupBox36().Enabled = IIf(FlagsHelper.IsRootFinding(kind) Or FlagsHelper.IsNova(kind), True, False)
+                    GetGroupBox30().Enabled = IIf(FlagsHelper.IsPhoenix(kind), True, False)
                     ' GroupBox57 also needs a Category other than None.
-                    GetGroupBox57().Enabled = IIf(AppHost.GetInstance().GetMainForm().ActiveView.Category <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind)), True, False)
+                    GetGroupBox57().Enabled = IIf(AppHost.GetInstance().GetMainForm().ActiveView.Category <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind)), True, False)
 
                     ' The list counts as having entries only when some row's third column
                     ' (SubItems(2)) is non-empty. An empty list or all-blank rows disable it and
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                     ' Enabled only when the list is enabled and has at least one checked row.
                     GetButton62().Enabled = IIf(GetListView63().Enabled AndAlso GetListView63().CheckedIndices.Count > 0, True, False)
 
-                    If FlagsHelper.UsesImage(kind) Then
+                    If FlagsHelper.IsMandelbrotType(kind) Then
                         GetLabel44().Enabled = True
                         GetLabel51().Enabled = True
                         GetLabel48().Enabled = True
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                     GetTabPage56().ImageKey = IIf(GetGroupBox57().Enabled, StringDecoder.GetText(-671515182), StringDecoder.GetText(-671515174))
                     ' TabPage61 has no group of its own, so its key follows the fixed-view and
                     ' preset flags directly.
-                    GetTabPage61().ImageKey = IIf(Not FlagsHelper.IsFixedView(kind) And Not FlagsHelper.IsPreset(kind), StringDecoder.GetText(-671515182), StringDecoder.GetText(-671515174))
+                    GetTabPage61().ImageKey = IIf(Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind), StringDecoder.GetText(-671515182), StringDecoder.GetText(-671515174))
                     ' TabPage2 also gets the first key when Button45 is disabled but carries the
                     ' resource text named here.
                     GetTabPage2().ImageKey = IIf(GetButton45().Enabled Or (Not GetButton45().Enabled And GetButton45().Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)), StringDecoder.GetText(-671515182), StringDecoder.GetText(-671515174))

@@ -415,16 +415,16 @@ Partial Friend NotInheritable Class ImageViewerForm
                                 ' removed from the list, and the first case whose test is True
                                 ' checks the matching formula menu item. The tests use And, so
                                 ' both helper calls run for every case tried.
-                                If Not FlagsHelper.IsStandard(currentKind) Then
+                                If Not FlagsHelper.IgnoresInitial(currentKind) Then
                                     GetListView63().Items.Remove(linkedItem)
                                     Select Case True
-                                        Case FlagsHelper.IsVariantA(currentKind) And FlagsHelper.IsCombined(currentKind)
+                                        Case FlagsHelper.IsMandelbrotOrJulia(currentKind) And FlagsHelper.IsMandelbrotType(currentKind)
                                             AppHost.GetForms().GetMenuForm().GetFormulaMenuItem1().Checked = True
-                                        Case FlagsHelper.IsVariantB(currentKind) And FlagsHelper.IsCombined(currentKind)
+                                        Case FlagsHelper.IsPhoenix(currentKind) And FlagsHelper.IsMandelbrotType(currentKind)
                                             AppHost.GetForms().GetMenuForm().GetFormulaMenuItem2().Checked = True
-                                        Case FlagsHelper.IsVariantC(currentKind) And FlagsHelper.IsCombined(currentKind)
+                                        Case FlagsHelper.IsNova(currentKind) And FlagsHelper.IsMandelbrotType(currentKind)
                                             AppHost.GetForms().GetMenuForm().GetFormulaMenuItem3().Checked = True
-                                        Case FlagsHelper.IsVariantD(currentKind) And FlagsHelper.IsCombined(currentKind)
+                                        Case FlagsHelper.IsBurningShip(currentKind) And FlagsHelper.IsMandelbrotType(currentKind)
                                             AppHost.GetForms().GetMenuForm().GetFormulaMenuItem4().Checked = True
                                     End Select
                                 End If

@@ -320,13 +320,13 @@ Partial Friend NotInheritable Class ImageViewerForm
             ' checks only the earliest item, in the order first, second, fourth, third.
             Dim tipo As FractalKind = AppHost.GetInstance().GetExplorer().Fractal.ActiveTool
             Select Case True
-                Case FlagsHelper.IsFirstKind(tipo) And FlagsHelper.HasOffset(tipo)
+                Case FlagsHelper.IsMandelbrotOrJulia(tipo) And FlagsHelper.IsMandelbrotType(tipo)
                     AppHost.GetInstance().GetMainMenu().GetFirstKindItem().Checked = True
-                Case FlagsHelper.IsSecondKind(tipo) And FlagsHelper.HasOffset(tipo)
+                Case FlagsHelper.IsPhoenix(tipo) And FlagsHelper.IsMandelbrotType(tipo)
                     AppHost.GetInstance().GetMainMenu().GetSecondKindItem().Checked = True
-                Case FlagsHelper.IsFourthKind(tipo) And FlagsHelper.HasOffset(tipo)
+                Case FlagsHelper.IsNova(tipo) And FlagsHelper.IsMandelbrotType(tipo)
                     AppHost.GetInstance().GetMainMenu().GetFourthKindItem().Checked = True
-                Case FlagsHelper.IsThirdKind(tipo) And FlagsHelper.HasOffset(tipo)
+                Case FlagsHelper.IsBurningShip(tipo) And FlagsHelper.IsMandelbrotType(tipo)
                     AppHost.GetInstance().GetMainMenu().GetThirdKindItem().Checked = True
             End Select
 

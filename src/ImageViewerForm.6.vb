@@ -114,13 +114,13 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             ' The first matching case wins. If none match, no menu item is checked.
             Select Case True
-                Case FlagsHelper.cm(kind) And FlagsHelper.cu(kind)
+                Case FlagsHelper.IsMandelbrotOrJulia(kind) And FlagsHelper.IsMandelbrotType(kind)
                     AppHost.Forms.FractalForm2.kp.Checked = True
-                Case FlagsHelper.cn(kind) And FlagsHelper.cu(kind)
+                Case FlagsHelper.IsPhoenix(kind) And FlagsHelper.IsMandelbrotType(kind)
                     AppHost.Forms.FractalForm2.lr.Checked = True
-                Case FlagsHelper.cq(kind) And FlagsHelper.cu(kind)
+                Case FlagsHelper.IsNova(kind) And FlagsHelper.IsMandelbrotType(kind)
                     AppHost.Forms.FractalForm2.ku.Checked = True
-                Case FlagsHelper.co(kind) And FlagsHelper.cu(kind)
+                Case FlagsHelper.IsBurningShip(kind) And FlagsHelper.IsMandelbrotType(kind)
                     AppHost.Forms.FractalForm2.mf.Checked = True
             End Select
 

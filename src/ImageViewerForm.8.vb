@@ -72,13 +72,13 @@ Partial Friend NotInheritable Class ImageViewerForm
             Dim kind As FractalKind = AppHost.Forms.MainForm.ActiveChild.Kind
 
             'Creamos un array que contenga el estado de las filas visibles.
-            Dim visibleStates() As Boolean = New Boolean() {Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind),
-                                                            Not FlagsHelper.HasOptionB(kind) And Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind) And Not FlagsHelper.HasOptionF(kind),
-                                                            Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind),
-                                                            Not FlagsHelper.HasOptionB(kind) And Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind),
-                                                            FlagsHelper.HasOptionA(kind),
-                                                            FlagsHelper.HasOptionB(kind) Or FlagsHelper.HasOptionC(kind),
-                                                            AppHost.Forms.MainForm.ActiveChild.ItemKind <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind))}
+            Dim visibleStates() As Boolean = New Boolean() {Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind),
+                                                            Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) And Not FlagsHelper.IgnoresInitial(kind),
+                                                            Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind),
+                                                            Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind),
+                                                            FlagsHelper.IsPhoenix(kind),
+                                                            FlagsHelper.IsRootFinding(kind) Or FlagsHelper.IsNova(kind),
+                                                            AppHost.Forms.MainForm.ActiveChild.ItemKind <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind))}
             ' _checkedStates must already hold one entry per visibleStates entry. Nothing throws
             ' on Length, and an empty array makes CByte(-1) overflow.
             Dim changed As Boolean = False
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             ' Each block's condition must match its visibleStates entry above, otherwise every
             ' rebuild counts as changed.
-            If Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind) Then
+            If Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) Then
 
                 ' Group 0 adds five rows, group 6 adds two and the others add one each, so
                 ' ListView row indices are not _checkedStates indices. Restoring checks by row
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If Not FlagsHelper.HasOptionB(kind) And Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind) And Not FlagsHelper.HasOptionF(kind) Then
+            If Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) And Not FlagsHelper.IgnoresInitial(kind) Then
 
                 _checkedStates(1) = True
                 ' Two-part rows join the two names with one separator and the two values with
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind) Then
+            If Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) Then
 
                 _checkedStates(2) = True
                 ListView63.Items.Add(CentroTab.Text, CentroTab.Text, 0).SubItems.Add(Strings.Left(IncrementXLabel.Text, InStr(IncrementXLabel.Text, StringDecoder.GetText(-671546041)) - 1) & _
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If Not FlagsHelper.HasOptionB(kind) And Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind) Then
+            If Not FlagsHelper.IsRootFinding(kind) And Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind) Then
 
                 _checkedStates(3) = True
                 ListView63.Items.Add(TabConstantC.Text, TabConstantC.Text, 0).SubItems.Add(Strings.Left(Label27.Text, InStr(Label27.Text, StringDecoder.GetText(-671546041)) - 1) & _
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If FlagsHelper.HasOptionA(kind) Then
+            If FlagsHelper.IsPhoenix(kind) Then
 
                 _checkedStates(4) = True
                 ListView63.Items.Add(TabConstantD.Text, TabConstantD.Text, 0).SubItems.Add(Strings.Left(Label33.Text, InStr(Label33.Text, StringDecoder.GetText(-671546041)) - 1) & _
@@ -198,7 +198,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If FlagsHelper.HasOptionB(kind) Or FlagsHelper.HasOptionC(kind) Then
+            If FlagsHelper.IsRootFinding(kind) Or FlagsHelper.IsNova(kind) Then
 
                 _checkedStates(5) = True
                 ListView63.Items.Add(TabConstantR.Text, TabConstantR.Text, 0).SubItems.Add(Strings.Left(Label39.Text, InStr(Label39.Text, StringDecoder.GetText(-671546041)) - 1) & _
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 
             End If
 
-            If AppHost.Forms.MainForm.ActiveChild.ItemKind <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.HasOptionD(kind) And Not FlagsHelper.HasOptionE(kind)) Then
+            If AppHost.Forms.MainForm.ActiveChild.ItemKind <> KindTextConverter.ItemKind.None AndAlso (Not FlagsHelper.IsBifurcation(kind) And Not FlagsHelper.IsBuddhabrot(kind)) Then
 
                 _checkedStates(6) = True
                 ListView63.Items.Add(TabPage56.Text, TabPage56.Text, 0).SubItems.Add(Strings.Left(Label59.Text, InStr(Label59.Text, StringDecoder.GetText(-671546041)) - 1))

@@ -90,13 +90,13 @@ Friend NotInheritable Class ImportService
                 Dim Hijo As FractalForm = Principal.ActiveChild
                 Dim Historia As FractalRenderer = Nothing
                 Select Case True
-                    Case FlagsHelper.IsTop(Hijo.ActiveTool) : Historia = Hijo.GripTop
-                    Case FlagsHelper.IsBottom(Hijo.ActiveTool) : Historia = Hijo.GripBottom
-                    Case FlagsHelper.IsCenter(Hijo.ActiveTool) : Historia = Hijo.GripCenter
-                    Case FlagsHelper.IsRight(Hijo.ActiveTool) : Historia = Hijo.GripRight
-                    Case FlagsHelper.IsLeft(Hijo.ActiveTool) : Historia = Hijo.GripLeft
-                    Case FlagsHelper.IsNorth(Hijo.ActiveTool) : Historia = Hijo.GripNorth
-                    Case FlagsHelper.IsSouth(Hijo.ActiveTool) : Historia = Hijo.GripSouth
+                    Case FlagsHelper.IsMandelbrotOrJulia(Hijo.ActiveTool) : Historia = Hijo.GripTop
+                    Case FlagsHelper.IsPhoenix(Hijo.ActiveTool) : Historia = Hijo.GripBottom
+                    Case FlagsHelper.IsRootFinding(Hijo.ActiveTool) : Historia = Hijo.GripCenter
+                    Case FlagsHelper.IsNova(Hijo.ActiveTool) : Historia = Hijo.GripRight
+                    Case FlagsHelper.IsBurningShip(Hijo.ActiveTool) : Historia = Hijo.GripLeft
+                    Case FlagsHelper.IsBifurcation(Hijo.ActiveTool) : Historia = Hijo.GripNorth
+                    Case FlagsHelper.IsBuddhabrot(Hijo.ActiveTool) : Historia = Hijo.GripSouth
                 End Select
                 Return AbrirRegistro(Historia.Items(Indice), Hijo, False)
             Case Else
@@ -241,7 +241,7 @@ Friend NotInheritable Class ImportService
         Desplazamiento = Replace(Desplazamiento, "+GroupName=", StringDecoder.GetText(-671533931))
         R(6) = L(6) & SepA & Desplazamiento & Trampa
         R(7) = L(n)
-        If FlagsHelper.HasFlags(ParseKind(L(n))) Then
+        If FlagsHelper.UsesMask(ParseKind(L(n))) Then
             n += 1
             R(7) &= SepA & L(n)
         End If

@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' The dropdown is disabled for a hidden, batch or locked child, and also when the tool is
         ' North or South.
-        If Not ActiveChild.Visible Or ActiveChild.BatchMode Or ActiveChild.CloseLocked Then GetMenuDropDown43().DropDown.Enabled = False Else Dim tool As FractalKind = ActiveChild.ActiveTool : GetMenuDropDown43().DropDown.Enabled = IIf(Not FlagsHelper.IsNorth(tool) And Not FlagsHelper.IsSouth(tool), True, False)
+        If Not ActiveChild.Visible Or ActiveChild.BatchMode Or ActiveChild.CloseLocked Then GetMenuDropDown43().DropDown.Enabled = False Else Dim tool As FractalKind = ActiveChild.ActiveTool : GetMenuDropDown43().DropDown.Enabled = IIf(Not FlagsHelper.IsBifurcation(tool) And Not FlagsHelper.IsBuddhabrot(tool), True, False)
 
     End Sub
 
@@ -214,34 +214,34 @@ Partial Friend NotInheritable Class MainForm
             ' applies when several flags are set. If none matches, items 36 and 37 keep their
             ' earlier state.
             Select Case True
-                Case FlagsHelper.IsTop(tool)
+                Case FlagsHelper.IsMandelbrotOrJulia(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripTop.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripTop.AtUpperLimit
-                Case FlagsHelper.IsBottom(tool)
+                Case FlagsHelper.IsPhoenix(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripBottom.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripBottom.AtUpperLimit
-                Case FlagsHelper.IsCenter(tool)
+                Case FlagsHelper.IsRootFinding(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripCenter.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripCenter.AtUpperLimit
-                Case FlagsHelper.IsRight(tool)
+                Case FlagsHelper.IsNova(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripRight.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripRight.AtUpperLimit
-                Case FlagsHelper.IsLeft(tool)
+                Case FlagsHelper.IsBurningShip(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripLeft.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripLeft.AtUpperLimit
-                Case FlagsHelper.IsNorth(tool)
+                Case FlagsHelper.IsBifurcation(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripNorth.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripNorth.AtUpperLimit
-                Case FlagsHelper.IsSouth(tool)
+                Case FlagsHelper.IsBuddhabrot(tool)
                     GetMenuItem36().Enabled = Not ActiveChild.GripSouth.AtLowerLimit
                     GetMenuItem37().Enabled = Not ActiveChild.GripSouth.AtUpperLimit
             End Select
             GetMenuItem19().Enabled = True
             GetMenuItem18().Enabled = True
             ' North and South tools disable these three dropdowns even when the child is usable.
-            GetMenuDropDown20().DropDown.Enabled = IIf(Not FlagsHelper.IsNorth(tool) And Not FlagsHelper.IsSouth(tool), True, False)
-            GetMenuItem572().DropDown.Enabled = IIf(Not FlagsHelper.IsNorth(tool) And Not FlagsHelper.IsSouth(tool), True, False)
-            GetMenuItem452().DropDown.Enabled = IIf(Not FlagsHelper.IsNorth(tool) And Not FlagsHelper.IsSouth(tool), True, False)
+            GetMenuDropDown20().DropDown.Enabled = IIf(Not FlagsHelper.IsBifurcation(tool) And Not FlagsHelper.IsBuddhabrot(tool), True, False)
+            GetMenuItem572().DropDown.Enabled = IIf(Not FlagsHelper.IsBifurcation(tool) And Not FlagsHelper.IsBuddhabrot(tool), True, False)
+            GetMenuItem452().DropDown.Enabled = IIf(Not FlagsHelper.IsBifurcation(tool) And Not FlagsHelper.IsBuddhabrot(tool), True, False)
         End If
         ' The parent items follow only visibility, separately from their dropdowns, so they stay
         ' visible while their contents are disabled.
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub UpdateCaptionMenuState(ByVal sender As Object, ByVal e As EventArgs)
 
-        If Not FlagsHelper.IsNorth(ActiveChild.ActiveTool) And Not FlagsHelper.IsSouth(ActiveChild.ActiveTool) Then
+        If Not FlagsHelper.IsBifurcation(ActiveChild.ActiveTool) And Not FlagsHelper.IsBuddhabrot(ActiveChild.ActiveTool) Then
             ' The trailing "&&" displays as a literal ampersand, not a mnemonic.
             GetMenuDropDown22().Text = LocalizationSettings.Resources.GetString("BorrarMarcadoresDeCapitulo", LocalizationSettings._primaryCulture) & "&&"
         Else
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class MainForm
             GetMenuDropDown22().DropDown.Enabled = False
         Else
             Dim tool As FractalKind = ActiveChild.ActiveTool
-            GetMenuDropDown49().DropDown.Enabled = IIf(Not FlagsHelper.IsNorth(tool) And Not FlagsHelper.IsSouth(tool), True, False)
+            GetMenuDropDown49().DropDown.Enabled = IIf(Not FlagsHelper.IsBifurcation(tool) And Not FlagsHelper.IsBuddhabrot(tool), True, False)
             GetMenuDropDown22().DropDown.Enabled = True
         End If
         GetMenuDropDown49().Enabled = ActiveChild.Visible
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class MainForm
             .BitmapFileName = LocalizedResources.GetString06()
             .UseInteriorColor = True
             ' The bifurcation diagrams plot their points in the interior colour, on black.
-            .InteriorColor = IIf(FlagsHelper.IsNorth(kind), Color.White, Color.Black)
+            .InteriorColor = IIf(FlagsHelper.IsBifurcation(kind), Color.White, Color.Black)
             .RefreshWhileRendering = True
             Dim bounds() As Double = {-2, 2, -2, 2}
             Select Case kind
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class MainForm
                     .Offset = New Complex(-0.8, 0.156)
                 Case FractalKind.PHOENIXM, FractalKind.PHOENIXMI, FractalKind.PHOENIXJ, FractalKind.PHOENIXJI
                     .Momentum = New Complex(-0.5, 0)
-                    If FlagsHelper.IsBottom(kind) AndAlso Not FlagsHelper.HasOffset(kind) Then .Offset = New Complex(0.5667, 0)
+                    If FlagsHelper.IsPhoenix(kind) AndAlso Not FlagsHelper.IsMandelbrotType(kind) Then .Offset = New Complex(0.5667, 0)
                 Case FractalKind.BIFMANDELBROT, FractalKind.BIFLOGISTICA, FractalKind.BIFLYAPUNOVL, FractalKind.BIFLYAPUNOVM
                     ' The presets FractalForm2 loads for the same kinds.
                     .Exponent = IIf(kind = FractalKind.BIFMANDELBROT Or kind = FractalKind.BIFLYAPUNOVM, 2, 1)
@@ -653,8 +653,8 @@ Partial Friend NotInheritable Class MainForm
                     End Select
             End Select
             ' The root-finding and Nova kinds solve z^3 - 1; the Nova M kinds start from its root 1.
-            If FlagsHelper.IsCenter(kind) Or FlagsHelper.IsRight(kind) Then .Exponent = 3
-            If FlagsHelper.IsRight(kind) AndAlso FlagsHelper.HasOffset(kind) Then .InitialValue = New Complex(1, 0)
+            If FlagsHelper.IsRootFinding(kind) Or FlagsHelper.IsNova(kind) Then .Exponent = 3
+            If FlagsHelper.IsNova(kind) AndAlso FlagsHelper.IsMandelbrotType(kind) Then .InitialValue = New Complex(1, 0)
             If FlagsHelper.UsesMask(kind) Then
                 ' The first Lyapunov item of each kind takes the AB sequence, the second a random one.
                 .Mask = New Boolean() {False, True}
@@ -738,13 +738,13 @@ Partial Friend NotInheritable Class MainForm
         Dim grip As FractalRenderer = Nothing
         Dim tool As FractalKind = ActiveChild.ActiveTool
         Select Case True
-            Case FlagsHelper.IsTop(tool) : grip = ActiveChild.GripTop
-            Case FlagsHelper.IsBottom(tool) : grip = ActiveChild.GripBottom
-            Case FlagsHelper.IsCenter(tool) : grip = ActiveChild.GripCenter
-            Case FlagsHelper.IsRight(tool) : grip = ActiveChild.GripRight
-            Case FlagsHelper.IsLeft(tool) : grip = ActiveChild.GripLeft
-            Case FlagsHelper.IsNorth(tool) : grip = ActiveChild.GripNorth
-            Case FlagsHelper.IsSouth(tool) : grip = ActiveChild.GripSouth
+            Case FlagsHelper.IsMandelbrotOrJulia(tool) : grip = ActiveChild.GripTop
+            Case FlagsHelper.IsPhoenix(tool) : grip = ActiveChild.GripBottom
+            Case FlagsHelper.IsRootFinding(tool) : grip = ActiveChild.GripCenter
+            Case FlagsHelper.IsNova(tool) : grip = ActiveChild.GripRight
+            Case FlagsHelper.IsBurningShip(tool) : grip = ActiveChild.GripLeft
+            Case FlagsHelper.IsBifurcation(tool) : grip = ActiveChild.GripNorth
+            Case FlagsHelper.IsBuddhabrot(tool) : grip = ActiveChild.GripSouth
         End Select
         grip.CurrentIndex += steps
         AppHost.Forms.ImportService.AbrirFichero(grip.CurrentIndex, ImportService.ImportKind.TODAS)

@@ -66,7 +66,7 @@ Friend NotInheritable Class ParametersExportForm
 
         Dim S As String = MainForm.ActiveChild.RenderMode.ToString
 
-        If FlagsHelper.HasFlags(MainForm.ActiveChild.RenderMode) Then
+        If FlagsHelper.UsesMask(MainForm.ActiveChild.RenderMode) Then
             S = S & Constantes.TipoEnter & MainForm.ActiveChild.DescribeOptions(Nothing)
         End If
 
@@ -251,7 +251,7 @@ Friend NotInheritable Class ParametersExportForm
     Friend Function SaveExportPackage(ByVal Proyecto As String, ByVal ImagenA As String) As String
 
         Dim S As String = MainForm.ActiveChild.RenderMode.ToString
-        If FlagsHelper.HasFlags(MainForm.ActiveChild.RenderMode) Then
+        If FlagsHelper.UsesMask(MainForm.ActiveChild.RenderMode) Then
             S = S & Constantes.TipoEnter & MainForm.ActiveChild.DescribeOptions(Nothing)
         End If
 

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class SettingsForm
         LocalizationSettings._showTerms = True
         ' The caption depends on whether the kind is palette or gradient based; both captions get
         ' the same suffix.
-        If Not FlagsHelper.IsPaletteKind(My.Forms.MainForm.ActiveChild.Kind) And Not FlagsHelper.IsGradientKind(My.Forms.MainForm.ActiveChild.Kind) Then
+        If Not FlagsHelper.IsBifurcation(My.Forms.MainForm.ActiveChild.Kind) And Not FlagsHelper.IsBuddhabrot(My.Forms.MainForm.ActiveChild.Kind) Then
             CHKColorearUltimaIteracion.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671543061), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671546041)
         Else
             CHKColorearUltimaIteracion.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671543093), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671546041)
@@ -55,8 +55,8 @@ Partial Friend NotInheritable Class SettingsForm
                 Dim tipo As FractalKind = My.Forms.MainForm.ActiveChild.Kind
                 ' Anti-aliasing and grid size apply only to kinds that are neither palette nor
                 ' gradient.
-                CHKAntiAlias.Enabled = CBool(IIf(Not FlagsHelper.IsPaletteKind(tipo) And Not FlagsHelper.IsGradientKind(tipo), True, False))
-                CBRejillas.Enabled = CBool(IIf(Not FlagsHelper.IsPaletteKind(tipo) And Not FlagsHelper.IsGradientKind(tipo), True, False))
+                CHKAntiAlias.Enabled = CBool(IIf(Not FlagsHelper.IsBifurcation(tipo) And Not FlagsHelper.IsBuddhabrot(tipo), True, False))
+                CBRejillas.Enabled = CBool(IIf(Not FlagsHelper.IsBifurcation(tipo) And Not FlagsHelper.IsBuddhabrot(tipo), True, False))
                 GBOpcionesSinCalculo.Enabled = True
                 GBOpcionesConCalculo.Enabled = Not My.Forms.MainForm.IsActiveDocumentUnchanged()
             ' With no document both groups are disabled and the controls are reset; the colour
@@ -118,9 +118,9 @@ Partial Friend NotInheritable Class SettingsForm
         If Not LocalizationSettings._showTerms Then
             If Not CHKColorearUltimaIteracion.Checked Then
                 Dim tipo As FractalKind = My.Forms.MainForm.ActiveChild.Kind
-                If FlagsHelper.IsPaletteKind(tipo) Then
+                If FlagsHelper.IsBifurcation(tipo) Then
                     My.Forms.MainForm.ActiveChild.LastIterationColor = ColorPalettes.GetFractalPalette(tipo)(0)
-                ElseIf FlagsHelper.IsGradientKind(tipo) Then
+                ElseIf FlagsHelper.IsBuddhabrot(tipo) Then
                     My.Forms.MainForm.ActiveChild.LastIterationColor = ColorPalettes.GetFractalPalette(tipo)(0)
                 End If
             End If

@@ -105,7 +105,7 @@ Public Class PreviewsAndTabsTests
             Assert.Same(editor.TPMandelbrot, editor.TCFractales.SelectedTab)
             Dim before As Bitmap = CType(child.Canvas.Clone(), Bitmap)
             editor.TCFractales.SelectedTab = editor.TPPhoenix
-            Assert.True(FlagsHelper.IsBottom(child.ActiveTool), child.ActiveTool.ToString())
+            Assert.True(FlagsHelper.IsPhoenix(child.ActiveTool), child.ActiveTool.ToString())
             Assert.Same(editor.TPPhoenix, editor.TCFractales.SelectedTab)
             Assert.True(Differs(before, child.Canvas))
         Finally
