@@ -53,7 +53,7 @@ Partial Public NotInheritable Class Complex
     End Function
 
     ''' <summary>
-    ''' Real part. Re, GetReal, the instance cb and X are other names for it.
+    ''' Real part. Re, GetReal and X are other names for it.
     ''' </summary>
     Public Function Real() As Double
         Return _real
@@ -67,16 +67,12 @@ Partial Public NotInheritable Class Complex
         Return Real()
     End Function
 
-    Public Function cb() As Double
-        Return Real()
-    End Function
-
     Public Function X() As Double
         Return Real()
     End Function
 
     ''' <summary>
-    ''' Imaginary part. Im, Imag, GetImaginary, cc and Y are other names for it.
+    ''' Imaginary part. Im, Imag, GetImaginary and Y are other names for it.
     ''' </summary>
     Public Function Imaginary() As Double
         Return _imaginary
@@ -94,16 +90,12 @@ Partial Public NotInheritable Class Complex
         Return Imaginary()
     End Function
 
-    Public Function cc() As Double
-        Return Imaginary()
-    End Function
-
     Public Function Y() As Double
         Return Imaginary()
     End Function
 
     ''' <summary>
-    ''' Modulus |z|. Magnitude, Modulo and ch are other names for it.
+    ''' Modulus |z|. Magnitude and Modulo are other names for it.
     ''' </summary>
     Public Function Modulus() As Double
         Return Math.Sqrt(_real * _real + _imaginary * _imaginary)
@@ -117,10 +109,6 @@ Partial Public NotInheritable Class Complex
         Return Modulus()
     End Function
 
-    Public Function ch() As Double
-        Return Modulus()
-    End Function
-
     ''' <summary>
     ''' The true conjugate, used by the / operator.
     ''' </summary>
@@ -130,7 +118,7 @@ Partial Public NotInheritable Class Complex
 
     ''' <summary>
     ''' z^n in polar form, so n may be any Double (non-integer and negative exponents occur).
-    ''' Power and the two-argument cb are other names for it.
+    ''' Power is another name for it.
     ''' </summary>
     Public Shared Function Pow(z As Complex, n As Double) As Complex
         Dim modulo As Double = Math.Pow(z.Modulus(), n)
@@ -142,30 +130,18 @@ Partial Public NotInheritable Class Complex
         Return Pow(z, n)
     End Function
 
-    Public Shared Function cb(z As Complex, n As Double) As Complex
-        Return Pow(z, n)
-    End Function
-
     ''' <summary>
-    ''' 1 + 0i. ce is another name for it.
+    ''' 1 + 0i.
     ''' </summary>
     Public Shared Function One() As Complex
         Return New Complex(1, 0)
     End Function
 
-    Public Shared Function ce() As Complex
-        Return One()
-    End Function
-
     ''' <summary>
-    ''' 0 + 0i. cd and Origin are other names for it.
+    ''' 0 + 0i. Origin is another name for it.
     ''' </summary>
     Public Shared Function Zero() As Complex
         Return New Complex(0, 0)
-    End Function
-
-    Public Shared Function cd() As Complex
-        Return Zero()
     End Function
 
     Public Shared Function Origin() As Complex
@@ -173,35 +149,10 @@ Partial Public NotInheritable Class Complex
     End Function
 
     ''' <summary>
-    ''' The inversion 1/z that every inverted ("I") kind applies to its sample. Normalize, the
-    ''' one-argument Conjugate, Transform and cb, Copy and Wrap are other names for it. Zero gives
-    ''' NaN parts, as the / operator does.
+    ''' The inversion 1/z that every inverted ("I") kind applies to its sample. Zero gives NaN
+    ''' parts, as the / operator does.
     ''' </summary>
     Public Shared Function Invert(z As Complex) As Complex
         Return One() / z
-    End Function
-
-    Public Shared Function Normalize(z As Complex) As Complex
-        Return Invert(z)
-    End Function
-
-    Public Shared Function Conjugate(z As Complex) As Complex
-        Return Invert(z)
-    End Function
-
-    Public Shared Function Transform(z As Complex) As Complex
-        Return Invert(z)
-    End Function
-
-    Public Shared Function cb(z As Complex) As Complex
-        Return Invert(z)
-    End Function
-
-    Public Shared Function Copy(z As Complex) As Complex
-        Return Invert(z)
-    End Function
-
-    Public Shared Function Wrap(z As Complex) As Complex
-        Return Invert(z)
     End Function
 End Class

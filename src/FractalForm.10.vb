@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class FractalForm
         ' Starting from CurrentColumn rather than 0 puts a resumed render at that column's real
         ' coordinate. For example, column 100 at a step of 0.01 starts at MinReal + 1.
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -38,9 +38,9 @@ Partial Friend NotInheritable Class FractalForm
                         ' This runs once per sample, Width × Height × Samples² times in all. It is
                         ' what lets a UI event set CancelRequested while this loop is running.
                         My.Application.DoEvents()
-                        ptoC = Complex.cb(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
                         auxPuntIter = 0
-                        ' The loop runs until the square of fncOptC.ch drops to 1.0E-7F or the cap
+                        ' The loop runs until the square of fncOptC.Magnitude() drops to 1.0E-7F or the cap
                         ' is hit. The literal is a Single widened to Double, so the bound is close
                         ' to but not exactly 1e-7. Taken as a magnitude, iteration stops below
                         ' about 3.16e-4.
@@ -52,13 +52,13 @@ Partial Friend NotInheritable Class FractalForm
                             ' allowed step also ends with MaxIterations and is coloured the same
                             ' way.
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
                             ' Relaxation scales the quotient and Offset is added after it. The
                             ' stop test measures this adjusted step, not the raw quotient.
                             fncOptC = ptoFnc / auxPC * Relaxation + Offset
                             ptoC -= fncOptC
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -75,11 +75,11 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
                     ' Only the imaginary part moved during a column of sub-samples. Stepping one
                     ' sub-step right and back to the pixel's top starts the next column.
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 ' With Samples = 0 the sample loops never run and this is 0/0, which gives NaN.
                 ' Samples must be at least 1.
@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class FractalForm
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
                 ' Move down one pixel step for the next row of this column.
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             ' CurrentColumn is advanced before the cancel check, so a pause never redraws the
             ' finished column.
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class FractalForm
             ' rebuilds ptoMandMax from CurrentColumn.
             If CancelRequested Then Exit For
             ' Return to the top of the view and move one pixel step right for the next column.
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         ' A cancelled run keeps CurrentColumn and clears the flag, so the next call resumes at the
         ' first unfinished column. A run that reaches the right edge resets to 0, so the next call
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.cb(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
                         auxPuntIter = 0
                         ' The reset matters when the cap is hit before MapToPixel has run, which
                         ' happens when MaxIterations is below 1. GetPixelColor then gets -1 rather
@@ -160,12 +160,12 @@ Partial Friend NotInheritable Class FractalForm
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
                             fncOptC = ptoFnc / auxPC * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F AndAlso p1.X = -1
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F AndAlso p1.X = -1
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -180,9 +180,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -192,14 +192,14 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -232,19 +232,19 @@ Partial Friend NotInheritable Class FractalForm
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
                         ' Unlike RenderNewtonEarlyExit, the start point is RootLocator.cj's result
-                        ' as is, not passed through Complex.cb.
+                        ' as is, not passed through Complex.Invert.
                         ptoC = RootLocator.cj(Roots, ptoMando)
                         auxPuntIter = 0
                         p1.X = -1
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
                             fncOptC = ptoFnc / auxPC * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F AndAlso p1.X = -1
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F AndAlso p1.X = -1
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -257,9 +257,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -269,14 +269,14 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC, auxPex2In As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -308,20 +308,20 @@ Partial Friend NotInheritable Class FractalForm
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
                         ' Unlike RenderHalleyCopy, the start point is RootLocator.cj's result as
-                        ' is, not passed through Complex.cb.
+                        ' is, not passed through Complex.Invert.
                         ptoC = RootLocator.cj(Roots, ptoMando)
                         auxPuntIter = 0
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            auxPex2In = Complex.Pow(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
                             ' The Halley step puts the auxPex2In term in the denominator.
                             ' Relaxation and Offset are applied as in the Newton step.
-                            fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
+                            fncOptC = ptoFnc * auxPC / (Complex.Pow(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -334,9 +334,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -346,26 +346,26 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub
 
     ''' <summary>
-    ''' This is the same as RenderHalley except that the start point passes through Complex.cb.
+    ''' This is the same as RenderHalley except that the start point passes through Complex.Invert.
     ''' </summary>
     Private Sub RenderHalleyCopy()
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC, auxPex2In As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -383,17 +383,17 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.cb(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
                         auxPuntIter = 0
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
-                            fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            auxPex2In = Complex.Pow(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
+                            fncOptC = ptoFnc * auxPC / (Complex.Pow(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -406,9 +406,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -418,14 +418,14 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC, auxPex2In As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -457,19 +457,19 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.cb(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
                         auxPuntIter = 0
                         p1.X = -1
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
-                            fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            auxPex2In = Complex.Pow(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
+                            fncOptC = ptoFnc * auxPC / (Complex.Pow(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F AndAlso p1.X = -1
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F AndAlso p1.X = -1
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -482,9 +482,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -494,14 +494,14 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim razonRex As Double = (MaxReal - MinReal) / (Canvas.Width - 1)
         Dim razonImy As Double = (MaxImaginary - MinImaginary) / (Canvas.Height - 1)
         Dim ptoMandMax As New Complex(MinReal + (razonRex * CurrentColumn), MaxImaginary)
-        Dim ptoC As New Complex(ptoMandMax.cb, ptoMandMax.cc)
+        Dim ptoC As New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary())
         Dim fncOptC, ptoFnc, auxPC, auxPex2In As New Complex(0.0, 0.0)
         Dim numPmX As Integer = Samples
         Dim ptoMando As New Complex(0.0, 0.0)
@@ -534,20 +534,20 @@ Partial Friend NotInheritable Class FractalForm
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
                         ' Unlike RenderHalleyEarlyExit, the start point is RootLocator.cj's result
-                        ' as is, not passed through Complex.cb.
+                        ' as is, not passed through Complex.Invert.
                         ptoC = RootLocator.cj(Roots, ptoMando)
                         auxPuntIter = 0
                         p1.X = -1
                         Do
                             auxPuntIter += 1
                             If auxPuntIter > MaxIterations Then auxPuntIter -= 1 : Exit Do
-                            ptoFnc = Complex.cb(ptoC, Exponent) - Complex.ce()
-                            auxPC = Complex.cb(ptoC, Exponent - 1) * New Complex(Exponent, 0)
-                            auxPex2In = Complex.cb(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
-                            fncOptC = ptoFnc * auxPC / (Complex.cb(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
+                            ptoFnc = Complex.Pow(ptoC, Exponent) - Complex.One()
+                            auxPC = Complex.Pow(ptoC, Exponent - 1) * New Complex(Exponent, 0)
+                            auxPex2In = Complex.Pow(ptoC, Exponent - 2) * New Complex(Exponent * (Exponent - 1), 0)
+                            fncOptC = ptoFnc * auxPC / (Complex.Pow(auxPC, 2) - ptoFnc * auxPex2In) * Relaxation + Offset
                             ptoC -= fncOptC
                             p1 = MapToPixel(ptoC)
-                        Loop While fncOptC.ch ^ 2 > 1.0E-7F AndAlso p1.X = -1
+                        Loop While fncOptC.Magnitude() ^ 2 > 1.0E-7F AndAlso p1.X = -1
 
                         'Dibujos
                         If auxPuntIter = MaxIterations AndAlso UseInteriorColor Then
@@ -560,9 +560,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
                         End If
-                        ptoMando = New Complex(ptoMando.cb, ptoMando.cc - razonhimg)
+                        ptoMando = New Complex(ptoMando.Real(), ptoMando.Imaginary() - razonhimg)
                     Next
-                    ptoMando = New Complex(ptoMando.cb + razonhreal, ptoMandMax.cc)
+                    ptoMando = New Complex(ptoMando.Real() + razonhreal, ptoMandMax.Imaginary())
                 Next
                 promedMX /= (numPmX ^ 2)
                 promedMY /= (numPmX ^ 2)
@@ -572,14 +572,14 @@ Partial Friend NotInheritable Class FractalForm
                 promedMY = promedMY ^ (1 / 2.2) * 255
                 promedEst = promedEst ^ (1 / 2.2) * 255
                 Canvas.SetPixel(ix, iy, Color.FromArgb(CInt(promedMX), CInt(promedMY), CInt(promedEst)))
-                ptoMandMax = New Complex(ptoMandMax.cb, ptoMandMax.cc - razonImy)
+                ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            ptoMandMax = New Complex(ptoMandMax.cb + razonRex, MaxImaginary)
+            ptoMandMax = New Complex(ptoMandMax.Real() + razonRex, MaxImaginary)
         Next
         If CancelRequested Then CancelRequested = False Else CurrentColumn = 0
     End Sub

@@ -169,7 +169,7 @@ Partial Class FractalForm
                         DOp = 0
                         z1 = InitialValue
                         ' Conjugating s is the only change from RenderHalleyColumns.
-                        s = Complex.Conjugate(RootLocator.Evaluate(Roots, valoractual))
+                        s = Complex.Invert(RootLocator.Evaluate(Roots, valoractual))
 
                         Do
                             DOp += 1
@@ -252,7 +252,7 @@ Partial Class FractalForm
 
                         DOp = 0
                         z1 = InitialValue
-                        s = Complex.Conjugate(RootLocator.Evaluate(Roots, valoractual))
+                        s = Complex.Invert(RootLocator.Evaluate(Roots, valoractual))
                         ' The reset matters when MaxIterations is 0. The loop then exits before
                         ' the first MapToPixel call, and GetPixelColor must not receive the
                         ' previous sample's hit.
@@ -425,7 +425,7 @@ Partial Class FractalForm
 
                         DOp = 0
                         z1 = InitialValue
-                        s = Complex.Conjugate(RootLocator.Evaluate(Roots, valoractual))
+                        s = Complex.Invert(RootLocator.Evaluate(Roots, valoractual))
 
                         Do
                             DOp += 1
@@ -507,7 +507,7 @@ Partial Class FractalForm
 
                         DOp = 0
                         z1 = InitialValue
-                        s = Complex.Conjugate(RootLocator.Evaluate(Roots, valoractual))
+                        s = Complex.Invert(RootLocator.Evaluate(Roots, valoractual))
                         ' Prevents a stale hit from reaching GetPixelColor when MaxIterations is 0
                         ' and the loop exits before mapping.
                         clc.X = -1

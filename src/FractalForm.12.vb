@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class FractalForm
                         z = InitialValue
                         ' Conjugation flips the sign of the offset's imaginary part, so samples
                         ' mirrored across the real axis swap offsets.
-                        constant = Complex.Conjugate(RootLocator.Locate(Roots, samplePoint))
+                        constant = Complex.Invert(RootLocator.Locate(Roots, samplePoint))
                         Do
                             iterations += 1
                             If iterations > MaxIterations Then iterations -= 1 : Exit Do
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class FractalForm
                         iterations = 0
 
                         z = InitialValue
-                        constant = Complex.Conjugate(RootLocator.Locate(Roots, samplePoint))
+                        constant = Complex.Invert(RootLocator.Locate(Roots, samplePoint))
                         rootPixel.X = -1
                         Do
                             iterations += 1
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class FractalForm
 
                         iterations = 0
                         z = InitialValue
-                        constant = Complex.Conjugate(RootLocator.Locate(Roots, samplePoint))
+                        constant = Complex.Invert(RootLocator.Locate(Roots, samplePoint))
                         Do
                             iterations += 1
                             If iterations > MaxIterations Then iterations -= 1 : Exit Do

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class FractalForm
                         z = InitialValue ' new start point
                         ' This variant passes the evaluated value through Complex.Wrap;
                         ' RenderNewtonRootsByRow uses it unwrapped and is otherwise the same.
-                        cValue = Complex.Wrap(RootLocator.Evaluate(Roots, samplePoint)) ' value of c
+                        cValue = Complex.Invert(RootLocator.Evaluate(Roots, samplePoint)) ' value of c
                         pixel.X = -1 ' assume not escaped
                         Do
                             iteration += 1 ' increment the iteration counter
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class FractalForm
                         AppHost.GetApplication().DoEvents()
                         iteration = 0
 
-                        z = Complex.Wrap(RootLocator.Evaluate(Roots, samplePoint)) ' pixel start value
+                        z = Complex.Invert(RootLocator.Evaluate(Roots, samplePoint)) ' pixel start value
                         previousZ = Complex.Zero() ' initializes "previous z" value
 
                         Do While iteration < MaxIterations AndAlso z.Magnitude() <= EscapeRadius
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class FractalForm
                     For sampleY As Integer = 0 To sampleCount - 1
                         AppHost.GetApplication().DoEvents()
                         iteration = 0
-                        z = Complex.Wrap(RootLocator.Evaluate(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.Evaluate(Roots, samplePoint))
                         previousZ = Complex.Zero()
                         pixel.X = -1
                         ' Three exits: the iteration limit, magnitude above EscapeRadius, or

@@ -44,17 +44,17 @@ Partial Friend NotInheritable Class FractalForm
                         ' column is finished.
                         System.Windows.Forms.Application.DoEvents()
                         zw = Me.InitialValue
-                        zp = Complex.cd()
+                        zp = Complex.Zero()
                         x = 0
-                        origen = Complex.cb(RootLocator.cj(Me.Roots, paso))
-                        Do While ((((x < Me.MaxIterations) AndAlso (zw.ch <= Me.EscapeRadius)))) 'Mandelbrot Function
+                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
+                        Do While ((((x < Me.MaxIterations) AndAlso (zw.Magnitude() <= Me.EscapeRadius)))) 'Mandelbrot Function
 
                             zw1 = zw
 
                             ' Each step adds Momentum times the previous z. For that reason zw1
                             ' must capture z before it is overwritten, and zp may only take it
                             ' afterwards.
-                            zw = (Complex.cb(zw1, Me.Exponent) + origen) + (zp * Me.Momentum)
+                            zw = (Complex.Pow(zw1, Me.Exponent) + origen) + (zp * Me.Momentum)
                             zp = zw1
 
                             x += 1
@@ -77,11 +77,11 @@ Partial Friend NotInheritable Class FractalForm
                         End If
 
                         ' Moves down one sub-row.
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
                     ' Back to the pixel's top row of sub-samples, one sub-column to the right.
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ' Samples are averaged in linear light: each channel was raised to 2.2 before
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class FractalForm
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
                 ' Next pixel down. After the last row, centro0 is moved back to MaxImaginary one
                 ' column to the right.
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             ' Recorded before the cancel check, so a cancelled render resumes at the next column
             ' and the finished one is not redrawn.
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         ' A cancelled render keeps CurrentColumn and clears the flag, so the next call carries on
         ' from that column. A completed render rewinds to column 0.
@@ -153,9 +153,9 @@ Partial Friend NotInheritable Class FractalForm
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
                         zw = Me.InitialValue
-                        zp = Complex.cd()
+                        zp = Complex.Zero()
                         x = 0
-                        origen = Complex.cb(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
 
                         ' Reset before every sample. The loop below tests xt.X before its first
                         ' step, so a hit kept from the previous sample would skip iterating
@@ -166,10 +166,10 @@ Partial Friend NotInheritable Class FractalForm
                         ' orbit. A hit on the last allowed step also leaves x equal to
                         ' MaxIterations, so that sample gets InteriorColor when UseInteriorColor
                         ' is set.
-                        Do While (((x < Me.MaxIterations AndAlso (zw.ch <= Me.EscapeRadius AndAlso xt.X = -1)))) 'Mandelbrot Function
+                        Do While (((x < Me.MaxIterations AndAlso (zw.Magnitude() <= Me.EscapeRadius AndAlso xt.X = -1)))) 'Mandelbrot Function
 
                             zw1 = zw
-                            zw = (Complex.cb(zw1, Me.Exponent) + origen) + (zp * Me.Momentum)
+                            zw = (Complex.Pow(zw1, Me.Exponent) + origen) + (zp * Me.Momentum)
                             zp = zw1
                             xt = Me.MapToPixel(zw)
 
@@ -187,10 +187,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((pixel.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False
@@ -250,17 +250,17 @@ Partial Friend NotInheritable Class FractalForm
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
                         ' Unlike the orbit and trapped versions, the point from RootLocator.cj is
-                        ' added as it is, without passing through the one-argument Complex.cb.
+                        ' added as it is, without passing through Complex.Invert.
                         dix = RootLocator.cj(Me.Roots, paso)
                         zw = Me.InitialValue
-                        zp = Complex.cd()
+                        zp = Complex.Zero()
                         x = 0
                         xt.X = -1
 
-                        Do While (((x < Me.MaxIterations AndAlso (zw.ch <= Me.EscapeRadius AndAlso xt.X = -1)))) 'Mandelbrot Function
+                        Do While (((x < Me.MaxIterations AndAlso (zw.Magnitude() <= Me.EscapeRadius AndAlso xt.X = -1)))) 'Mandelbrot Function
 
                             zw1 = zw
-                            zw = (Complex.cb(zw1, Me.Exponent) + dix) + (zp * Me.Momentum)
+                            zw = (Complex.Pow(zw1, Me.Exponent) + dix) + (zp * Me.Momentum)
                             zp = zw1
                             xt = Me.MapToPixel(zw)
 
@@ -278,10 +278,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((pixel.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class FractalForm
         dx = (Me.MaxReal - Me.MinReal) / (Me.Canvas.Width - 1)
         dy = (Me.MaxImaginary - Me.MinImaginary) / (Me.Canvas.Height - 1)
         Dim centro0 As New Complex(Me.MinReal + dx * Me.CurrentColumn, Me.MaxImaginary)
-        Dim origen As New Complex(centro0.cb, centro0.cc)
+        Dim origen As New Complex(centro0.Real(), centro0.Imaginary())
         Dim zw, zw1, zw2, signo As New Complex(0, 0)
         Dim cuenta As Integer = Me.Samples
         Dim paso As New Complex(0, 0)
@@ -354,15 +354,15 @@ Partial Friend NotInheritable Class FractalForm
 
                             ' zw1 is the derivative of the z^Exponent term of zw. The step is
                             ' zw·zw1 / (zw1² − zw·zw2), scaled by Relaxation.
-                            zw = Complex.cb(origen, Me.Exponent) - Complex.ce
-                            zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
-                            signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
-                            ' The loop repeats while signo.ch squared exceeds 1.0E-7F, that is
-                            ' while signo.ch is above about 3.2e-4. The literal is a Single, so
+                            zw = Complex.Pow(origen, Me.Exponent) - Complex.One()
+                            zw1 = Complex.Pow(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
+                            zw2 = Complex.Pow(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
+                            signo = zw * zw1 / ((Complex.Pow(zw1, 2)) - (zw * zw2)) * Me.Relaxation
+                            ' The loop repeats while signo.Magnitude() squared exceeds 1.0E-7F, that is
+                            ' while signo.Magnitude() is above about 3.2e-4. The literal is a Single, so
                             ' the bound is the Single nearest 1e-7 widened to Double.
                             origen = origen - signo
-                        Loop While signo.ch ^ 2 > 1.0E-7F
+                        Loop While signo.Magnitude() ^ 2 > 1.0E-7F
 
                         If x = Me.MaxIterations AndAlso Me.UseInteriorColor Then
                             ref1 += (((Me.InteriorColor.R / 255) ^ 2.2))
@@ -375,10 +375,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((col.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False
@@ -407,8 +407,8 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderNewtonSupersampled, except that the start point first goes through the
-    ''' one-argument Complex.cb.
+    ''' Same as RenderNewtonSupersampled, except that the start point first goes through
+    ''' Complex.Invert.
     ''' </summary>
     Private Sub RenderNewtonFixed()
         Dim x As Integer = 0
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class FractalForm
         dx = (Me.MaxReal - Me.MinReal) / (Me.Canvas.Width - 1)
         dy = (Me.MaxImaginary - Me.MinImaginary) / (Me.Canvas.Height - 1)
         Dim centro0 As New Complex(Me.MinReal + dx * Me.CurrentColumn, Me.MaxImaginary)
-        Dim origen As New Complex(centro0.cb, centro0.cc)
+        Dim origen As New Complex(centro0.Real(), centro0.Imaginary())
         Dim zw, zw1, zw2, signo As New Complex(0, 0)
         Dim cuenta As Integer = Me.Samples
         Dim paso As New Complex(0, 0)
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = Complex.cb(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
 
                         x = 0
 
@@ -444,12 +444,12 @@ Partial Friend NotInheritable Class FractalForm
                             If x > Me.MaxIterations Then x -= 1 : Exit Do
 
 
-                            zw = Complex.cb(origen, Me.Exponent) - Complex.ce
-                            zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
-                            signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
+                            zw = Complex.Pow(origen, Me.Exponent) - Complex.One()
+                            zw1 = Complex.Pow(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
+                            zw2 = Complex.Pow(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
+                            signo = zw * zw1 / ((Complex.Pow(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
-                        Loop While signo.ch ^ 2 > 1.0E-7F
+                        Loop While signo.Magnitude() ^ 2 > 1.0E-7F
 
                         If x = Me.MaxIterations AndAlso Me.UseInteriorColor Then
                             ref1 += (((Me.InteriorColor.R / 255) ^ 2.2))
@@ -462,10 +462,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((col.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class FractalForm
         dx = (Me.MaxReal - Me.MinReal) / (Me.Canvas.Width - 1)
         dy = (Me.MaxImaginary - Me.MinImaginary) / (Me.Canvas.Height - 1)
         Dim centro0 As New Complex(Me.MinReal + dx * Me.CurrentColumn, Me.MaxImaginary)
-        Dim origen As New Complex(centro0.cb, centro0.cc)
+        Dim origen As New Complex(centro0.Real(), centro0.Imaginary())
         Dim zw, zw1, zw2, signo As New Complex(0, 0)
         Dim cuenta As Integer = Me.Samples
         Dim paso As New Complex(0, 0)
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = Complex.cb(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
 
                         x = 0
 
@@ -540,15 +540,15 @@ Partial Friend NotInheritable Class FractalForm
                             If x > Me.MaxIterations Then x -= 1 : Exit Do
 
 
-                            zw = Complex.cb(origen, Me.Exponent) - Complex.ce
-                            zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
-                            signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
+                            zw = Complex.Pow(origen, Me.Exponent) - Complex.One()
+                            zw1 = Complex.Pow(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
+                            zw2 = Complex.Pow(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
+                            signo = zw * zw1 / ((Complex.Pow(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
                             ' Checked after every step. The loop stops at the first X other than
                             ' -1 even if the point is still moving.
                             xt = Me.MapToPixel(origen)
-                        Loop While signo.ch ^ 2 > 1.0E-7F AndAlso xt.X = -1
+                        Loop While signo.Magnitude() ^ 2 > 1.0E-7F AndAlso xt.X = -1
 
                         If x = Me.MaxIterations AndAlso Me.UseInteriorColor Then
                             ref1 += (((Me.InteriorColor.R / 255) ^ 2.2))
@@ -561,10 +561,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((pixel.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class FractalForm
 
     ''' <summary>
     ''' Same as RenderPointSupersampled, except that the RootLocator.cj point is the start without
-    ''' Complex.cb.
+    ''' Complex.Invert.
     ''' </summary>
     Private Sub RenderPointFixed()
         Dim x As Integer = 0
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class FractalForm
         dx = (Me.MaxReal - Me.MinReal) / (Me.Canvas.Width - 1)
         dy = (Me.MaxImaginary - Me.MinImaginary) / (Me.Canvas.Height - 1)
         Dim centro0 As New Complex(Me.MinReal + dx * Me.CurrentColumn, Me.MaxImaginary)
-        Dim origen As New Complex(centro0.cb, centro0.cc)
+        Dim origen As New Complex(centro0.Real(), centro0.Imaginary())
         Dim zw, zw1, zw2, signo As New Complex(0, 0)
         Dim cuenta As Integer = Me.Samples
         Dim paso As New Complex(0, 0)
@@ -636,13 +636,13 @@ Partial Friend NotInheritable Class FractalForm
                             If x > Me.MaxIterations Then x -= 1 : Exit Do
 
 
-                            zw = Complex.cb(origen, Me.Exponent) - Complex.ce
-                            zw1 = Complex.cb(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
-                            zw2 = Complex.cb(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
-                            signo = zw * zw1 / ((Complex.cb(zw1, 2)) - (zw * zw2)) * Me.Relaxation
+                            zw = Complex.Pow(origen, Me.Exponent) - Complex.One()
+                            zw1 = Complex.Pow(origen, Me.Exponent - 1) * New Complex(Me.Exponent, 0)
+                            zw2 = Complex.Pow(origen, Me.Exponent - 2) * New Complex(Me.Exponent * (Me.Exponent - 1), 0)
+                            signo = zw * zw1 / ((Complex.Pow(zw1, 2)) - (zw * zw2)) * Me.Relaxation
                             origen = origen - signo
                             xt = Me.MapToPixel(origen)
-                        Loop While signo.ch ^ 2 > 1.0E-7F AndAlso xt.X = -1
+                        Loop While signo.Magnitude() ^ 2 > 1.0E-7F AndAlso xt.X = -1
 
                         If x = Me.MaxIterations AndAlso Me.UseInteriorColor Then
                             ref1 += (((Me.InteriorColor.R / 255) ^ 2.2))
@@ -655,10 +655,10 @@ Partial Friend NotInheritable Class FractalForm
                             d += (((pixel.B / 255) ^ 2.2))
                         End If
 
-                        paso = New Complex(paso.cb, paso.cc - dpy)
+                        paso = New Complex(paso.Real(), paso.Imaginary() - dpy)
 
                     Next l
-                    paso = New Complex(paso.cb + dpx, centro0.cc)
+                    paso = New Complex(paso.Real() + dpx, centro0.Imaginary())
                 Next k
 
                 ref1 /= cuenta ^ 2
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class FractalForm
                 d = (d ^ (1 / 2.2)) * 255
 
                 Me.Canvas.SetPixel(j, m, System.Drawing.Color.FromArgb(CInt(ref1), CInt(ref2), CInt(d)))
-                centro0 = New Complex((centro0.cb), (centro0.cc) - dy)
+                centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
             Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
@@ -677,7 +677,7 @@ Partial Friend NotInheritable Class FractalForm
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
 
-            centro0 = New Complex(centro0.cb + dx, Me.MaxImaginary)
+            centro0 = New Complex(centro0.Real() + dx, Me.MaxImaginary)
         Next j
         If Me.CancelRequested Then
             Me.CancelRequested = False

@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class FractalForm
                         My.Application.DoEvents()
 
                         ' This Complex.Wrap call is the only difference from RenderPlain.
-                        iZr = Complex.Wrap(RootLocator.Locate(Roots, iMuestra))
+                        iZr = Complex.Invert(RootLocator.Locate(Roots, iMuestra))
                         iZr0 = Complex.Zero()
 
                         intIteracion = 0
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class FractalForm
 
                         My.Application.DoEvents()
 
-                        iZr = Complex.Wrap(RootLocator.Locate(Roots, iMuestra))
+                        iZr = Complex.Invert(RootLocator.Locate(Roots, iMuestra))
                         iZr0 = Complex.Zero()
 
                         intIteracion = 0
@@ -848,7 +848,7 @@ Partial Friend NotInheritable Class FractalForm
 
                         My.Application.DoEvents()
 
-                        iZr = Complex.Wrap(RootLocator.Locate(Roots, iMuestra))
+                        iZr = Complex.Invert(RootLocator.Locate(Roots, iMuestra))
 
                         intIteracion = 0
 
@@ -988,7 +988,7 @@ Partial Friend NotInheritable Class FractalForm
 
                         My.Application.DoEvents()
 
-                        iZr = Complex.Wrap(RootLocator.Locate(Roots, iMuestra))
+                        iZr = Complex.Invert(RootLocator.Locate(Roots, iMuestra))
 
                         intIteracion = 0
                         ptPixel.X = -1

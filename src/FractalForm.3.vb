@@ -1037,12 +1037,12 @@ Partial Friend NotInheritable Class FractalForm
         Select Case True
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_X
-                If Abs(e.cc() - Preview.cc()) <= SelectionRadius Then
+                If Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
                     ' The index grows linearly with distance: 0 at Preview and ColorMap.cqb() - 1
                     ' at SelectionRadius. Example: a radius of 0.5, a cqb() of 256 and a distance
                     ' of 0.25 give CInt(127.5) = 128, because CInt rounds halves to even. A result
                     ' of X = -1 means the point lies outside the antialias region.
-                    MapToPixel = New Point(CInt(Abs(e.cc() - Preview.cc()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs(e.Imaginary() - Preview.Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1050,8 +1050,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_Y
-                If Abs(e.cb() - Preview.cb()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(e.cb() - Preview.cb()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                If Abs(e.Real() - Preview.Real()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs(e.Real() - Preview.Real()) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1062,8 +1062,8 @@ Partial Friend NotInheritable Class FractalForm
                 ' The test uses Or, so the point passes when either axis is within the radius. The
                 ' smaller of the two distances is then never above SelectionRadius, and the index
                 ' stays inside the map.
-                If Abs(e.cb() - Preview.cb()) <= SelectionRadius Or Abs(e.cc() - Preview.cc()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Min(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                If Abs(e.Real() - Preview.Real()) <= SelectionRadius Or Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Min(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1071,8 +1071,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XMY
-                If Abs((e - Preview).cb() - (e - Preview).cc()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs((e - Preview).cb() - (e - Preview).cc()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                If Abs((e - Preview).Real() - (e - Preview).Imaginary()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() - (e - Preview).Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1081,9 +1081,9 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XPY
 
-                If Abs((e - Preview).cb() + (e - Preview).cc()) <= SelectionRadius Then
+                If Abs((e - Preview).Real() + (e - Preview).Imaginary()) <= SelectionRadius Then
                     ' Indica que debe pintarse
-                    MapToPixel = New Point(CInt(Abs((e - Preview).cb() + (e - Preview).cc()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() + (e - Preview).Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1092,8 +1092,8 @@ Partial Friend NotInheritable Class FractalForm
 
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XZmY
-                If Abs(Abs((e - Preview).cb()) - Abs((e - Preview).cc())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(Abs((e - Preview).cb()) - Abs((e - Preview).cc())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                If Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1103,8 +1103,8 @@ Partial Friend NotInheritable Class FractalForm
             Case Mode2 = KindTextConverter.ItemKind.CAF_MAXIMO
                 ' Pasamos el número de píxeles que abarca el dominio, de tal forma que el entero
                 ' calculado vale para averiguar el color que hay que asignar en la escala del pixel
-                If Max(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Max(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1112,8 +1112,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_MODULO_1
-                If ((e - Preview).ch() <= SelectionRadius) Then
-                    MapToPixel = New Point(CInt((e - Preview).ch() * (ColorMap.cqb() - 1) / SelectionRadius))
+                If ((e - Preview).Magnitude() <= SelectionRadius) Then
+                    MapToPixel = New Point(CInt((e - Preview).Magnitude() * (ColorMap.cqb() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1127,8 +1127,8 @@ Partial Friend NotInheritable Class FractalForm
                 ' Only a band from SelectionRadius / 2 to SelectionRadius is colored, and the
                 ' index is rescaled over the half-width band. Example: with a radius of 0.4 the
                 ' half is 0.2, so a distance of 0.3 maps to 0.5 * (ColorMap.cqb() - 1).
-                If Max(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) <= SelectionRadius And Max(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) >= SelectionRadius - half Then
-                    MapToPixel = New Point(CInt((Max(Abs(e.cb() - Preview.cb()), Abs(e.cc() - Preview.cc())) - half) * (ColorMap.cqb() - 1) / half))
+                If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius And Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) >= SelectionRadius - half Then
+                    MapToPixel = New Point(CInt((Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) - half) * (ColorMap.cqb() - 1) / half))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1139,9 +1139,9 @@ Partial Friend NotInheritable Class FractalForm
                 ' Antialias multidireccional de rango reducido
                 [as] = SelectionRadius / 2
 
-                ' This is the same band rule as the mode above, applied to (e - Preview).ch().
-                If (e - Preview).ch() <= SelectionRadius And (e - Preview).ch() >= SelectionRadius - [as] Then
-                    MapToPixel = New Point(CInt(((e - Preview).ch() - [as]) * (ColorMap.cqb() - 1) / [as]))
+                ' This is the same band rule as the mode above, applied to (e - Preview).Magnitude().
+                If (e - Preview).Magnitude() <= SelectionRadius And (e - Preview).Magnitude() >= SelectionRadius - [as] Then
+                    MapToPixel = New Point(CInt(((e - Preview).Magnitude() - [as]) * (ColorMap.cqb() - 1) / [as]))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1159,18 +1159,18 @@ Partial Friend NotInheritable Class FractalForm
                 [in] = IIf(Snapshot.Width >= Snapshot.Height, Snapshot.Height * SelectionRadius / Snapshot.Width, SelectionRadius)
 
                 ' Comprobamos si el pixel pertenece al rectángulo
-                If Abs(e.cb() - Preview.cb()) <= [on] And Abs(e.cc() - Preview.cc()) <= [in] Then
+                If Abs(e.Real() - Preview.Real()) <= [on] And Abs(e.Imaginary() - Preview.Imaginary()) <= [in] Then
                     ' Retornamos las coordenadas del píxel del bitmap si pasa el test del color
                     half = (Snapshot.Width - 1) / ([on] * 2)
                     [as] = (Snapshot.Height - 1) / ([in] * 2)
                     ' [do] and daw are Integer, so each assignment rounds the Double, and the
                     ' value is rounded twice before use.
-                    [do] = (([on] + e.cb()) * half)
+                    [do] = (([on] + e.Real()) * half)
                     ' The vertical term is subtracted, so a higher imaginary value maps to a lower
                     ' bitmap row, which puts it nearer the top.
-                    daw = (([in] - e.cc()) * [as])
-                    [do] = CInt([do] - (Preview.cb() * half))
-                    daw = CInt(daw + (Preview.cc() * [as]))
+                    daw = (([in] - e.Imaginary()) * [as])
+                    [do] = CInt([do] - (Preview.Real() * half))
+                    daw = CInt(daw + (Preview.Imaginary() * [as]))
                     ' Bitmap pixels with alpha of 128 or less count as transparent and fall back
                     ' like points outside the rectangle. This mode signals outside with (-1, -1)
                     ' rather than (-1, 0).

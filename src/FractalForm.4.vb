@@ -841,7 +841,7 @@ Partial Friend NotInheritable Class FractalForm
 
                         ' This is the only step that differs from RenderSupersampled: the
                         ' transformed starting point goes through Complex.Normalize.
-                        z = Complex.Normalize(RootLocator.Transform(Roots, muestra))
+                        z = Complex.Invert(RootLocator.Transform(Roots, muestra))
                         iteraciones = 0
 
                         'realizamos el ciclo
@@ -969,7 +969,7 @@ Partial Friend NotInheritable Class FractalForm
                         ' Sampling, averaging and gamma work as in the other two loops. Here the
                         ' iteration also stops as soon as MapToPixel gives a point whose X is not
                         ' -1, and the colour comes from GetPixelColor instead of the palette.
-                        z = Complex.Normalize(RootLocator.Transform(Roots, muestra))
+                        z = Complex.Invert(RootLocator.Transform(Roots, muestra))
                         iteraciones = 0
                         ' -1 marks that no point inside the image has been reached yet. It must be
                         ' reset for every sample, or the loop would stop at once.

@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class FractalForm
                         zn = InitialValue
                         ' The conjugate flips the sign of the imaginary part before the point is
                         ' used as the subtracted term.
-                        zx = Complex.Conjugate(RootLocator.Transform(Roots, mov))
+                        zx = Complex.Invert(RootLocator.Transform(Roots, mov))
                         i = 0
                         Do While i < MaxIterations AndAlso zn.Magnitude() <= EscapeRadius 'Motor del fractal
                             zin = New Complex(Abs(zn.Real()), Abs(zn.Imaginary())) 'Formula de interacion
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class FractalForm
                 For x = 0 To antialising - 1 'AntiAliasing
                     For y = 0 To antialising - 1 'AntiAliasing
                         AppHost.Application.DoEvents()
-                        zin = Complex.Conjugate(RootLocator.Transform(Roots, zn)) 'Transformada antes de iniciar las iteraciones
+                        zin = Complex.Invert(RootLocator.Transform(Roots, zn)) 'Transformada antes de iniciar las iteraciones
                         zx = InitialValue
                         i = 0
                         ' Reset for every sample so an earlier hit does not end this orbit at
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class FractalForm
                 For x = 0 To antialising - 1
                     For y = 0 To antialising - 1
                         AppHost.Application.DoEvents()
-                        zn = Complex.Conjugate(RootLocator.Transform(Roots, mov))
+                        zn = Complex.Invert(RootLocator.Transform(Roots, mov))
                         i = 0
                         ' Repeats until the squared step size falls to 1e-7, i.e. a step under
                         ' about 0.000316.

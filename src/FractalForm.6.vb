@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class FractalForm
                         ' can be set while the render is under way.
                         My.Application.DoEvents()
 
-                        T = Complex.Transform(RootLocator.Evaluate(Roots, Presley))
+                        T = Complex.Invert(RootLocator.Evaluate(Roots, Presley))
                         per = 0
                         ' Reset so that, if the cap stops the loop before any step is taken,
                         ' GetPixelColor receives X = -1 rather than the previous sample's point.
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class FractalForm
                 For rx As Integer = 0 To Supersample - 1
                     For ry As Integer = 0 To Supersample - 1
                         My.Application.DoEvents()
-                        T = Complex.Transform(RootLocator.Evaluate(Roots, Presley))
+                        T = Complex.Invert(RootLocator.Evaluate(Roots, Presley))
                         per = 0
                         Do
                             per += 1
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class FractalForm
                     For ry As Integer = 0 To Supersample - 1
                         My.Application.DoEvents()
 
-                        T = Complex.Transform(RootLocator.Evaluate(Roots, Presley))
+                        T = Complex.Invert(RootLocator.Evaluate(Roots, Presley))
                         per = 0
                         ultimo.X = -1
                         Do

@@ -150,7 +150,7 @@ Partial Friend Class FractalForm
                         ' Differs from RenderPointwiseColumns only by Transform on the start value
                         ' and Complex.Pow with Exponent. Despite the name, it also fills the
                         ' bitmap column by column.
-                        zn = Complex.Transform(RootLocator.Apply(Roots, xf))
+                        zn = Complex.Invert(RootLocator.Apply(Roots, xf))
                         naj = 0
                         While naj < MaxIterations AndAlso zn.Modulo() <= EscapeRadius
                             zn = Complex.Pow(zn, Exponent) + Offset
@@ -215,7 +215,7 @@ Partial Friend Class FractalForm
                 For m As Integer = 0 To tamMuestra - 1
                     For n As Integer = 0 To tamMuestra - 1
                         My.Application.DoEvents()
-                        zn = Complex.Transform(RootLocator.Apply(Roots, xf))
+                        zn = Complex.Invert(RootLocator.Apply(Roots, xf))
                         naj = 0
                         ' Only X carries the trap sentinel, and -1 means no hit yet. It must be
                         ' reset for each sub-sample, or a hit left over from the previous sample
@@ -512,7 +512,7 @@ Partial Friend Class FractalForm
                         z = 0
                         ' Seeded iteration like RenderSeededColumns, with Transform on the added
                         ' constant. There is no trap here despite the name.
-                        z1 = Complex.Transform(RootLocator.Apply(Roots, xf))
+                        z1 = Complex.Invert(RootLocator.Apply(Roots, xf))
                         While z < MaxIterations AndAlso zn.Modulo() <= EscapeRadius
                             zn = Complex.Pow(zn, Exponent) + z1
                             z = z + 1
@@ -582,7 +582,7 @@ Partial Friend Class FractalForm
                         My.Application.DoEvents()
                         zn = InitialValue
                         z = 0
-                        z1 = Complex.Transform(RootLocator.Apply(Roots, xf))
+                        z1 = Complex.Invert(RootLocator.Apply(Roots, xf))
                         ' The trap sentinel is reset for each sub-sample, as in RenderTrapColumns.
                         ' This variant adds the pixel value and starts from InitialValue.
                         c.X = -1

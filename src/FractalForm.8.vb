@@ -50,10 +50,10 @@ Partial Friend NotInheritable Class FractalForm
                         ' sample would skip the loop at once and reuse that colour.
                         pixel.X = -1
                         ' A pixel.X of -1 means MapToPixel has not reported a hit yet. The loop
-                        ' ends on the first hit, after MaxIterations steps, or once z.ch exceeds
+                        ' ends on the first hit, after MaxIterations steps, or once z.Magnitude() exceeds
                         ' EscapeRadius.
-                        While iteration < MaxIterations AndAlso z.ch <= EscapeRadius AndAlso pixel.X = -1
-                            z = Complex.cb(z, Exponent) + parameter
+                        While iteration < MaxIterations AndAlso z.Magnitude() <= EscapeRadius AndAlso pixel.X = -1
+                            z = Complex.Pow(z, Exponent) + parameter
                             pixel = MapToPixel(z)
                             iteration += 1
                         End While
@@ -69,9 +69,9 @@ Partial Friend NotInheritable Class FractalForm
                         End If
                         ' Moves down one sub-step. After Samples of these, the next assignment
                         ' moves one sub-step across and resets the vertical part from pixelPoint.
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 ' Samples is a per-axis count, so each pixel averages Samples squared values: 3
                 ' gives 9.
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class FractalForm
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
                 ' The next row starts one full step below this pixel's grid point, independent of
                 ' where the sub-samples ended.
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             ' Set before the cancel check so that a resumed render starts at the first column not
             ' yet drawn.
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class FractalForm
             If CancelRequested Then Exit For
             ' Returns to the top of the next column. This is skipped on cancel, which costs
             ' nothing because the next call rebuilds pixelPoint from CurrentColumn.
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         ' On cancel the flag is cleared and CurrentColumn is kept as the resume point. A finished
         ' render resets CurrentColumn to 0 so the next call starts over. A cancel seen after the
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim pixelPoint As New Complex(MinReal + stepX * CurrentColumn, MaxImaginary)
         Dim sampleCount As Integer
         Dim delta, samplePoint, z As Complex
-        z = New Complex(pixelPoint.cb, pixelPoint.cc)
+        z = New Complex(pixelPoint.Real(), pixelPoint.Imaginary())
         delta = New Complex(0, 0)
         Dim numerator As Complex = New Complex(0, 0)
         sampleCount = Samples
@@ -160,16 +160,16 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
                             Dim derivative As Complex
-                            derivative = Complex.cb(z, Exponent - 1)
+                            derivative = Complex.Pow(z, Exponent - 1)
                             derivative *= New Complex(Exponent, 0)
                             ' Each step subtracts numerator over derivative, scaled by Relaxation.
                             ' A Relaxation of (1, 0) leaves the step unscaled.
                             delta = numerator / derivative
                             delta *= Relaxation
                             z -= delta
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07
                         ' Only samples that used all MaxIterations steps get InteriorColor, and
                         ' only when it is enabled. All other samples take a palette colour chosen
                         ' by iteration count.
@@ -185,9 +185,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -196,14 +196,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderNewtonRoots except that z starts from Complex.cb applied to the RootLocator.cj
+    ''' Same as RenderNewtonRoots except that z starts from Complex.Invert applied to the RootLocator.cj
     ''' value. A change to the shared loop has to be made in both.
     ''' </summary>
     Private Sub RenderNewtonRootsFromPoint()
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim pixelPoint As New Complex(MinReal + stepX * CurrentColumn, MaxImaginary)
         Dim sampleCount As Integer
         Dim delta, samplePoint, z As Complex
-        z = New Complex(pixelPoint.cb, pixelPoint.cc)
+        z = New Complex(pixelPoint.Real(), pixelPoint.Imaginary())
         delta = New Complex(0, 0)
         Dim numerator As Complex = New Complex(0, 0)
         sampleCount = Samples
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.cb(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
                         iteration = 0
                         Do
                             iteration += 1
@@ -252,14 +252,14 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
                             Dim derivative As Complex
-                            derivative = Complex.cb(z, Exponent - 1)
+                            derivative = Complex.Pow(z, Exponent - 1)
                             derivative *= New Complex(Exponent, 0)
                             delta = numerator / derivative
                             delta *= Relaxation
                             z -= delta
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07
                         If iteration = MaxIterations AndAlso UseInteriorColor Then
                             red += (InteriorColor.R / 255.0#) ^ 2.2
                             green += (InteriorColor.G / 255.0#) ^ 2.2
@@ -270,9 +270,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -281,14 +281,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim pixelPoint As Complex
         pixelPoint = New Complex(MinReal + stepX * CurrentColumn, MaxImaginary)
         Dim z, numerator As Complex
-        z = New Complex(pixelPoint.cb, pixelPoint.cc)
+        z = New Complex(pixelPoint.Real(), pixelPoint.Imaginary())
         numerator = New Complex(0, 0)
         Dim delta As Complex
         delta = New Complex(0, 0)
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.cb(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
                         iteration = 0
                         pixel.X = -1
                         Do
@@ -351,14 +351,14 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
-                            derivative = Complex.cb(z, Exponent - 1)
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
+                            derivative = Complex.Pow(z, Exponent - 1)
                             derivative *= New Complex(Exponent, 0)
                             delta = numerator / derivative
                             delta *= Relaxation
                             z -= delta
                             pixel = MapToPixel(z)
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07 AndAlso pixel.X = -1
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07 AndAlso pixel.X = -1
                         If iteration = MaxIterations AndAlso UseInteriorColor Then
                             red += (InteriorColor.R / 255.0#) ^ 2.2
                             green += (InteriorColor.G / 255.0#) ^ 2.2
@@ -369,9 +369,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -380,14 +380,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class FractalForm
 
     ''' <summary>
     ''' Same as RenderNewtonEscapeTimes except that z starts directly from RootLocator.cj, without
-    ''' Complex.cb.
+    ''' Complex.Invert.
     ''' </summary>
     Private Sub RenderNewtonEscapeTimesDirect()
         Dim iteration As Integer = 0
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim pixelPoint As Complex
         pixelPoint = New Complex(MinReal + stepX * CurrentColumn, MaxImaginary)
         Dim z, numerator As Complex
-        z = New Complex(pixelPoint.cb, pixelPoint.cc)
+        z = New Complex(pixelPoint.Real(), pixelPoint.Imaginary())
         numerator = New Complex(0, 0)
         Dim delta As Complex
         delta = New Complex(0, 0)
@@ -450,14 +450,14 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
-                            derivative = Complex.cb(z, Exponent - 1)
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
+                            derivative = Complex.Pow(z, Exponent - 1)
                             derivative *= New Complex(Exponent, 0)
                             delta = numerator / derivative
                             delta *= Relaxation
                             z -= delta
                             pixel = MapToPixel(z)
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07 AndAlso pixel.X = -1
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07 AndAlso pixel.X = -1
                         If iteration = MaxIterations AndAlso UseInteriorColor Then
                             red += (InteriorColor.R / 255.0#) ^ 2.2
                             green += (InteriorColor.G / 255.0#) ^ 2.2
@@ -468,9 +468,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -479,14 +479,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False
@@ -535,19 +535,19 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
-                            derivative = Complex.cb(z, Exponent - 1) * New Complex(Exponent, 0)
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
+                            derivative = Complex.Pow(z, Exponent - 1) * New Complex(Exponent, 0)
                             Dim secondDerivative As Complex
-                            secondDerivative = Complex.cb(z, Exponent - 2)
+                            secondDerivative = Complex.Pow(z, Exponent - 2)
                             secondDerivative *= New Complex(Exponent * (Exponent - 1), 0)
-                            delta = (numerator * derivative * New Complex(2, 0)) / (Complex.cb(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
+                            delta = (numerator * derivative * New Complex(2, 0)) / (Complex.Pow(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
                             delta *= Relaxation
                             ' Offset is added after Relaxation, so the convergence test sees the
                             ' shifted step. A non-zero Offset can keep delta above the threshold,
                             ' and such samples run to MaxIterations.
                             delta += Offset
                             z -= delta
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07
                         If iteration = MaxIterations AndAlso UseInteriorColor Then
                             red += (InteriorColor.R / 255.0#) ^ 2.2
                             green += (InteriorColor.G / 255.0#) ^ 2.2
@@ -558,9 +558,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -569,14 +569,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderHalleyRoots except that z starts from Complex.cb applied to the RootLocator.cj
+    ''' Same as RenderHalleyRoots except that z starts from Complex.Invert applied to the RootLocator.cj
     ''' value.
     ''' </summary>
     Private Sub RenderHalleyRootsFromPoint()
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.cb(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
                         iteration = 0
                         Do
                             iteration += 1
@@ -625,16 +625,16 @@ Partial Friend NotInheritable Class FractalForm
                                 iteration -= 1
                                 Exit Do
                             End If
-                            numerator = Complex.cb(z, Exponent) - Complex.ce()
-                            derivative = Complex.cb(z, Exponent - 1) * New Complex(Exponent, 0)
+                            numerator = Complex.Pow(z, Exponent) - Complex.One()
+                            derivative = Complex.Pow(z, Exponent - 1) * New Complex(Exponent, 0)
                             Dim secondDerivative As Complex
-                            secondDerivative = Complex.cb(z, Exponent - 2)
+                            secondDerivative = Complex.Pow(z, Exponent - 2)
                             secondDerivative *= New Complex(Exponent * (Exponent - 1), 0)
-                            delta = (numerator * derivative * New Complex(2, 0)) / (Complex.cb(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
+                            delta = (numerator * derivative * New Complex(2, 0)) / (Complex.Pow(derivative, 2) * New Complex(2, 0) - numerator * secondDerivative)
                             delta *= Relaxation
                             delta += Offset
                             z -= delta
-                        Loop While delta.ch ^ 2 > 1.0000000116860974E-07
+                        Loop While delta.Magnitude() ^ 2 > 1.0000000116860974E-07
                         If iteration = MaxIterations AndAlso UseInteriorColor Then
                             red += (InteriorColor.R / 255.0#) ^ 2.2
                             green += (InteriorColor.G / 255.0#) ^ 2.2
@@ -645,9 +645,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
                         End If
-                        samplePoint = New Complex(samplePoint.cb, samplePoint.cc - subStepY)
+                        samplePoint = New Complex(samplePoint.Real(), samplePoint.Imaginary() - subStepY)
                     Next
-                    samplePoint = New Complex(samplePoint.cb + subStepX, pixelPoint.cc)
+                    samplePoint = New Complex(samplePoint.Real() + subStepX, pixelPoint.Imaginary())
                 Next
                 red /= sampleCount ^ 2
                 green /= sampleCount ^ 2
@@ -656,14 +656,14 @@ Partial Friend NotInheritable Class FractalForm
                 green = green ^ (1 / 2.2) * 255
                 blue = blue ^ (1 / 2.2) * 255
                 Canvas.SetPixel(i, j, Color.FromArgb(CInt(red), CInt(green), CInt(blue)))
-                pixelPoint = New Complex(pixelPoint.cb, pixelPoint.cc - stepY)
+                pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
             StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
-            pixelPoint = New Complex(pixelPoint.cb + stepX, MaxImaginary)
+            pixelPoint = New Complex(pixelPoint.Real() + stepX, MaxImaginary)
         Next
         If CancelRequested Then
             CancelRequested = False

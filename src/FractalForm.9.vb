@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class FractalForm
                         ' can be set while this loop is running.
                         My.Application.DoEvents()
                         'Obtenemos la posicion en la cuadricula
-                        z = Complex.Copy(RootLocator.Evaluate(Roots, sample))
+                        z = Complex.Invert(RootLocator.Evaluate(Roots, sample))
 
                         'Iniciamos el contador de iteraciones
                         iterations = 0
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class FractalForm
                     For l As Integer = 0 To grid - 1
                         My.Application.DoEvents()
                         'Obtenemos la posicion en la cuadricula
-                        z = Complex.Copy(RootLocator.Evaluate(Roots, sample))
+                        z = Complex.Invert(RootLocator.Evaluate(Roots, sample))
 
                         'Iniciamos el contador de iteraciones
                         iterations = 0
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class FractalForm
                     For l As Integer = 0 To grid - 1
                         My.Application.DoEvents()
                         'Obtenemos la posicion en la cuadricula
-                        z = Complex.Copy(RootLocator.Evaluate(Roots, sample))
+                        z = Complex.Invert(RootLocator.Evaluate(Roots, sample))
 
                         'Iniciamos el contador de iteraciones
                         iterations = 0

@@ -262,10 +262,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaMandelbrot.Enabled = False
                         End If
                         Me.CHKInvertirMandelbrot.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
+                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
                         ' Changing SelectedTab raises SelectedIndexChanged, which is ignored here
                         ' because the loading flag is set.
                         Me.TCFractales.SelectedTab = Me.TPMandelbrot
@@ -284,16 +284,16 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaPhoenix.Enabled = False
                         End If
                         Me.CHKInvertirPhoenix.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cc(), 17, True)
-                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.cb(), 17, True)
+                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.Imaginary(), 17, True)
+                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.Real(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPPhoenix
                     Case FlagsHelper.IsRootFinding(tipo) 'IRF
-                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
-                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
+                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
+                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
                         Me.RBIRFNewton.Checked = FlagsHelper.IsNewtonMethod(tipo)
                         Me.RBIRFHalley.Checked = FlagsHelper.IsHalleyMethod(tipo)
                         Me.RBIRFSecante.Checked = FlagsHelper.IsSecantMethod(tipo)
@@ -317,12 +317,12 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaNova.Enabled = False
                         End If
                         Me.CHKInvertirNova.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
-                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cc(), 17, True)
-                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), 17, True)
+                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
+                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
                         Select Case True
                             Case FlagsHelper.IsNewtonMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519752)
@@ -349,10 +349,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaBShip.Enabled = False
                         End If
                         Me.CHKInvertirBShip.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), 17, True)
-                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.cc(), 17, True)
-                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cc(), 17, True)
-                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
+                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPBurningShip
                     Case FlagsHelper.IsBifurcation(tipo) 'Bifurcaciones y Lyapunov
                         ' The radio buttons and the Lyapunov box are set only from the four BIF
@@ -378,9 +378,9 @@ Partial Class FractalForm2
                             Me.CargarSecuencia(True)
                         End If
                         If Me.CHKLyapunov.Checked Then
-                            ' Shows InitialValue.cb(), the same value the TXTZReal fields show; without
+                            ' Shows InitialValue.Real(), the same value the TXTZReal fields show; without
                             ' Lyapunov the field is left blank.
-                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), 17, True)
+                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
                         Else
                             Me.TXTXInicial.Text = String.Empty
                         End If
@@ -1374,13 +1374,13 @@ Partial Class FractalForm2
                     Case EditTarget.ConstanteC
                         ' Only one component changes. The other is read from the current value and
                         ' passed into the new Complex unchanged.
-                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Offset.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary())
                     Case EditTarget.Relajacion
-                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Relaxation.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary())
                     Case EditTarget.Distorsion
-                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Momentum.cc())
+                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.Momentum.Imaginary())
                     Case EditTarget.ZInicial
-                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.InitialValue.cc())
+                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary())
                     Case EditTarget.Centro
                         ' Moving the center keeps the width. For MinReal = -2, MaxReal = 1 and a new
                         ' center of 0, dimension is 3 and the range becomes -1.5..1.5.
@@ -1393,13 +1393,13 @@ Partial Class FractalForm2
             Case EditAction.ParteImaginaria
                 Select Case destino
                     Case EditTarget.ConstanteC
-                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(AppHost.Forms.MainForm.ActiveChild.Offset.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Offset = New Complex(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Relajacion
-                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(AppHost.Forms.MainForm.ActiveChild.Relaxation.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Relaxation = New Complex(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Distorsion
-                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(AppHost.Forms.MainForm.ActiveChild.Momentum.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.Momentum = New Complex(AppHost.Forms.MainForm.ActiveChild.Momentum.Real(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.ZInicial
-                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(AppHost.Forms.MainForm.ActiveChild.InitialValue.cb(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
+                        AppHost.Forms.MainForm.ActiveChild.InitialValue = New Complex(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture))
                     Case EditTarget.Centro
                         ' Same as for X: the height MaxImaginary - MinImaginary is kept while the midpoint moves to
                         ' the typed value.

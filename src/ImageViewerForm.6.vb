@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                     GetPictureBox46.Image = preview
                     bigPos.X = bigPos.X + AppHost.Forms.MainForm.PreviousDocument.Canvas.Width
                     previewPos.X = previewPos.X + cellSize
-                    current = New Complex(current.cb + stepX, current.cc)
+                    current = New Complex(current.Real() + stepX, current.Imaginary())
 
                     ' Percent done counts tiles finished so far: 100 * ((row - 1) * V + column) /
                     ' V². With V = 4, row 2 and column 3 this is 100 * 7 / 16 = 43.75, shown as
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                 previewPos.Y = previewPos.Y + cellSize
                 ' Rows go top to bottom, so the imaginary part decreases by stepY and x returns to
                 ' the first column centre.
-                current = New Complex(start.cb, current.cc - stepY)
+                current = New Complex(start.Real(), current.Imaginary() - stepY)
             Next row
 
 FinishExport:
@@ -377,27 +377,27 @@ FinishExport:
                     End If
                     ' Keeps the view centre within ±(_defaultSize - zoom) on each axis, so the
                     ' zoomed window stays inside ±_defaultSize. With _defaultSize 2 and zoomX 0.5,
-                    ' Preview.cb is held to [-1.5, 1.5].
-                    If AppHost.Forms.MainForm.PreviousDocument.Preview.cb < -_defaultSize _
+                    ' Preview.Real() is held to [-1.5, 1.5].
+                    If AppHost.Forms.MainForm.PreviousDocument.Preview.Real() < -_defaultSize _
                     + zoomX Then
                         AppHost.Forms.MainForm.PreviousDocument.Preview = _
                             New Complex(-_defaultSize _
-                            + zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.cc)
-                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.cb > _defaultSize _
+                            + zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.Imaginary())
+                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.Real() > _defaultSize _
                     - zoomX Then
                         AppHost.Forms.MainForm.PreviousDocument.Preview = _
                             New Complex(_defaultSize _
-                            - zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.cc)
+                            - zoomX, AppHost.Forms.MainForm.PreviousDocument.Preview.Imaginary())
                     End If
-                    If AppHost.Forms.MainForm.PreviousDocument.Preview.cc < -_defaultSize _
+                    If AppHost.Forms.MainForm.PreviousDocument.Preview.Imaginary() < -_defaultSize _
                     + zoomY Then
                         AppHost.Forms.MainForm.PreviousDocument.Preview = _
-                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.cb, _
+                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.Real(), _
                                     -_defaultSize + zoomY)
-                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.cc > _defaultSize _
+                    ElseIf AppHost.Forms.MainForm.PreviousDocument.Preview.Imaginary() > _defaultSize _
                     - zoomY Then
                         AppHost.Forms.MainForm.PreviousDocument.Preview = _
-                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.cb, _
+                                    New Complex(AppHost.Forms.MainForm.PreviousDocument.Preview.Real(), _
                                     _defaultSize - zoomY)
                     End If
                     ' After a limit is reached, one more redraw is done and then redraws stop

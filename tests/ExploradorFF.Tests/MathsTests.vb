@@ -20,7 +20,7 @@ Public Class MathsTests
     Public Sub InvertedKindsSampleTheReciprocal()
         Dim z As New Complex(3, 4)
         AssertNear(New Complex(0.12, -0.16), Complex.Invert(z))
-        AssertNear(Complex.One(), z * Complex.Conjugate(z))
+        AssertNear(Complex.One(), z * Complex.Invert(z))
         ' The instance Conjugate used by the / operator stays the true conjugate.
         AssertNear(New Complex(3, -4), z.Conjugate())
     End Sub
