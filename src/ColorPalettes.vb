@@ -26,17 +26,13 @@ Friend Module ColorPalettes
         End Sub
 
         ''' <summary>
-        ''' The colour array. Colors, cqc, getColor and BColors are other names for it.
+        ''' The colour array. Colors, getColor and BColors are other names for it.
         ''' </summary>
         Friend Function GetColors() As Color()
             Return arrColores
         End Function
 
         Friend Function Colors() As Color()
-            Return GetColors()
-        End Function
-
-        Friend Function cqc() As Color()
             Return GetColors()
         End Function
 
@@ -49,15 +45,11 @@ Friend Module ColorPalettes
         End Function
 
         ''' <summary>
-        ''' The number of colours. cqb, GetCount, ColorCount, GetColorCount, Num, GetWidth and
-        ''' GetLength are other names for it.
+        ''' The number of colours. GetCount, ColorCount, GetColorCount, Num, GetWidth and GetLength
+        ''' are other names for it.
         ''' </summary>
         Friend Function Count() As Integer
             Return intNumerodeFilas
-        End Function
-
-        Friend Function cqb() As Integer
-            Return Count()
         End Function
 
         Friend Function GetCount() As Integer
@@ -85,15 +77,12 @@ Friend Module ColorPalettes
         End Function
 
         ''' <summary>
-        ''' The palette's name. cqa is another name for it.
+        ''' The palette's name.
         ''' </summary>
         Friend Function GetName() As String
             Return strNombre
         End Function
 
-        Friend Function cqa() As String
-            Return GetName()
-        End Function
     End Structure
 
     ''' <summary>

@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class FractalForm
                         ' This runs once per sample, Width × Height × Samples² times in all. It is
                         ' what lets a UI event set CancelRequested while this loop is running.
                         My.Application.DoEvents()
-                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.Transform(Roots, ptoMando))
                         auxPuntIter = 0
                         ' The loop runs until the square of fncOptC.Magnitude() drops to 1.0E-7F or the cap
                         ' is hit. The literal is a Single widened to Double, so the bound is close
@@ -68,9 +68,9 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (InteriorColor.G / 255.0) ^ 2.2
                             promedEst += (InteriorColor.B / 255.0) ^ 2.2
                         Else
-                            ' Integer Mod throws when Palette.cqb() returns 0, so it must not
+                            ' Integer Mod throws when Palette.Count() returns 0, so it must not
                             ' return 0 here.
-                            colorP = ColorPalettes.GetWrappedColor(Palette.cqc(), auxPuntIter Mod Palette.cqb(), PaletteOffset)
+                            colorP = ColorPalettes.GetWrappedColor(Palette.GetColors(), auxPuntIter Mod Palette.Count(), PaletteOffset)
                             promedMX += (colorP.R / 255.0) ^ 2.2
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class FractalForm
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
             ' This is Double division, so 150 of 600 columns shows 25 and the last column shows
             ' 100.
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             ' Cancel is checked only after a whole column, so a pause takes effect at the end of
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.Transform(Roots, ptoMando))
                         auxPuntIter = 0
                         ' The reset matters when the cap is hit before MapToPixel has run, which
                         ' happens when MaxIterations is below 1. GetPixelColor then gets -1 rather
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -231,9 +231,9 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ' Unlike RenderNewtonEarlyExit, the start point is RootLocator.cj's result
+                        ' Unlike RenderNewtonEarlyExit, the start point is RootLocator.Transform's result
                         ' as is, not passed through Complex.Invert.
-                        ptoC = RootLocator.cj(Roots, ptoMando)
+                        ptoC = RootLocator.Transform(Roots, ptoMando)
                         auxPuntIter = 0
                         p1.X = -1
                         Do
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -307,9 +307,9 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ' Unlike RenderHalleyCopy, the start point is RootLocator.cj's result as
+                        ' Unlike RenderHalleyCopy, the start point is RootLocator.Transform's result as
                         ' is, not passed through Complex.Invert.
-                        ptoC = RootLocator.cj(Roots, ptoMando)
+                        ptoC = RootLocator.Transform(Roots, ptoMando)
                         auxPuntIter = 0
                         Do
                             auxPuntIter += 1
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (InteriorColor.G / 255.0) ^ 2.2
                             promedEst += (InteriorColor.B / 255.0) ^ 2.2
                         Else
-                            colorP = ColorPalettes.GetWrappedColor(Palette.cqc(), auxPuntIter Mod Palette.cqb(), PaletteOffset)
+                            colorP = ColorPalettes.GetWrappedColor(Palette.GetColors(), auxPuntIter Mod Palette.Count(), PaletteOffset)
                             promedMX += (colorP.R / 255.0) ^ 2.2
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.Transform(Roots, ptoMando))
                         auxPuntIter = 0
                         Do
                             auxPuntIter += 1
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class FractalForm
                             promedMY += (InteriorColor.G / 255.0) ^ 2.2
                             promedEst += (InteriorColor.B / 255.0) ^ 2.2
                         Else
-                            colorP = ColorPalettes.GetWrappedColor(Palette.cqc(), auxPuntIter Mod Palette.cqb(), PaletteOffset)
+                            colorP = ColorPalettes.GetWrappedColor(Palette.GetColors(), auxPuntIter Mod Palette.Count(), PaletteOffset)
                             promedMX += (colorP.R / 255.0) ^ 2.2
                             promedMY += (colorP.G / 255.0) ^ 2.2
                             promedEst += (colorP.B / 255.0) ^ 2.2
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ptoC = Complex.Invert(RootLocator.cj(Roots, ptoMando))
+                        ptoC = Complex.Invert(RootLocator.Transform(Roots, ptoMando))
                         auxPuntIter = 0
                         p1.X = -1
                         Do
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -533,9 +533,9 @@ Partial Friend NotInheritable Class FractalForm
                 For floatX As Integer = 0 To numPmX - 1
                     For floatY As Integer = 0 To numPmX - 1
                         My.Application.DoEvents()
-                        ' Unlike RenderHalleyEarlyExit, the start point is RootLocator.cj's result
+                        ' Unlike RenderHalleyEarlyExit, the start point is RootLocator.Transform's result
                         ' as is, not passed through Complex.Invert.
-                        ptoC = RootLocator.cj(Roots, ptoMando)
+                        ptoC = RootLocator.Transform(Roots, ptoMando)
                         auxPuntIter = 0
                         p1.X = -1
                         Do
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class FractalForm
                 ptoMandMax = New Complex(ptoMandMax.Real(), ptoMandMax.Imaginary() - razonImy)
             Next
             CurrentColumn = ix + 1 'Permite reinicializar rel for cuando se reinicia la creación del fractal a la mitad (PAUSE)
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, CByte(2), False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then Call GetPictureBox().Refresh()
             If CancelRequested Then Exit For

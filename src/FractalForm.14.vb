@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class FractalForm
                         zw = Me.InitialValue
                         zp = Complex.Zero()
                         x = 0
-                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.Transform(Me.Roots, paso))
                         Do While ((((x < Me.MaxIterations) AndAlso (zw.Magnitude() <= Me.EscapeRadius)))) 'Mandelbrot Function
 
                             zw1 = zw
@@ -68,9 +68,9 @@ Partial Friend NotInheritable Class FractalForm
                             ref2 += (((Me.InteriorColor.G / 255) ^ 2.2))
                             d += (((Me.InteriorColor.B / 255) ^ 2.2))
                         Else
-                            ' x Mod cqb wraps the iteration count into 0..cqb−1 for a positive
+                            ' x Mod cqb wraps the iteration count into 0..Count()−1 for a positive
                             ' cqb. A cqb of zero throws DivideByZeroException.
-                            col = ColorPalettes.GetWrappedColor(Me.Palette.cqc, x Mod Me.Palette.cqb, Me.PaletteOffset)
+                            col = ColorPalettes.GetWrappedColor(Me.Palette.GetColors(), x Mod Me.Palette.Count(), Me.PaletteOffset)
                             ref1 += (((col.R / 255) ^ 2.2))
                             ref2 += (((col.G / 255) ^ 2.2))
                             d += (((col.B / 255) ^ 2.2))
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class FractalForm
             ' and the finished one is not redrawn.
             Me.CurrentColumn = j + 1
             ' Percentage of columns done, computed in floating point: 150 of 600 columns gives 25.
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class FractalForm
                         zw = Me.InitialValue
                         zp = Complex.Zero()
                         x = 0
-                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.Transform(Me.Roots, paso))
 
                         ' Reset before every sample. The loop below tests xt.X before its first
                         ' step, so a hit kept from the previous sample would skip iterating
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderSupersampledTrapped, except that the RootLocator.cj point is added to each
+    ''' Same as RenderSupersampledTrapped, except that the RootLocator.Transform point is added to each
     ''' step directly.
     ''' </summary>
     Private Sub RenderSupersampledFixed()
@@ -249,9 +249,9 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        ' Unlike the orbit and trapped versions, the point from RootLocator.cj is
+                        ' Unlike the orbit and trapped versions, the point from RootLocator.Transform is
                         ' added as it is, without passing through Complex.Invert.
-                        dix = RootLocator.cj(Me.Roots, paso)
+                        dix = RootLocator.Transform(Me.Roots, paso)
                         zw = Me.InitialValue
                         zp = Complex.Zero()
                         x = 0
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class FractalForm
     ''' <summary>
     ''' Root-finding render. Each sample point is refined by the step below until it settles or
     ''' MaxIterations is reached, and the step count picks the palette colour. Here the
-    ''' RootLocator.cj point is the start as it is.
+    ''' RootLocator.Transform point is the start as it is.
     ''' </summary>
     Private Sub RenderNewtonSupersampled()
         Dim x As Integer = 0
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = RootLocator.cj(Me.Roots, paso)
+                        origen = RootLocator.Transform(Me.Roots, paso)
 
                         x = 0
 
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class FractalForm
                             ref2 += (((Me.InteriorColor.G / 255) ^ 2.2))
                             d += (((Me.InteriorColor.B / 255) ^ 2.2))
                         Else
-                            col = ColorPalettes.GetWrappedColor(Me.Palette.cqc, x Mod Me.Palette.cqb, Me.PaletteOffset)
+                            col = ColorPalettes.GetWrappedColor(Me.Palette.GetColors(), x Mod Me.Palette.Count(), Me.PaletteOffset)
                             ref1 += (((col.R / 255) ^ 2.2))
                             ref2 += (((col.G / 255) ^ 2.2))
                             d += (((col.B / 255) ^ 2.2))
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.Transform(Me.Roots, paso))
 
                         x = 0
 
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class FractalForm
                             ref2 += (((Me.InteriorColor.G / 255) ^ 2.2))
                             d += (((Me.InteriorColor.B / 255) ^ 2.2))
                         Else
-                            col = ColorPalettes.GetWrappedColor(Me.Palette.cqc, x Mod Me.Palette.cqb, Me.PaletteOffset)
+                            col = ColorPalettes.GetWrappedColor(Me.Palette.GetColors(), x Mod Me.Palette.Count(), Me.PaletteOffset)
                             ref1 += (((col.R / 255) ^ 2.2))
                             ref2 += (((col.G / 255) ^ 2.2))
                             d += (((col.B / 255) ^ 2.2))
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = Complex.Invert(RootLocator.cj(Me.Roots, paso))
+                        origen = Complex.Invert(RootLocator.Transform(Me.Roots, paso))
 
                         x = 0
 
@@ -578,7 +578,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderPointSupersampled, except that the RootLocator.cj point is the start without
+    ''' Same as RenderPointSupersampled, except that the RootLocator.Transform point is the start without
     ''' Complex.Invert.
     ''' </summary>
     Private Sub RenderPointFixed()
@@ -625,7 +625,7 @@ Partial Friend NotInheritable Class FractalForm
                 For k As Integer = 0 To cuenta - 1
                     For l As Integer = 0 To cuenta - 1
                         System.Windows.Forms.Application.DoEvents()
-                        origen = RootLocator.cj(Me.Roots, paso)
+                        origen = RootLocator.Transform(Me.Roots, paso)
 
                         x = 0
 
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class FractalForm
                 centro0 = New Complex((centro0.Real()), (centro0.Imaginary()) - dy)
             Next m
             Me.CurrentColumn = j + 1
-            Me.StatusParts(0) = LocalizationSettings.dm(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            Me.StatusParts(0) = LocalizationSettings.FormatValue(100 * Me.CurrentColumn / Me.Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Me.Text = Join(Me.StatusParts, StringDecoder.GetText(-671535689))
             If Me.RefreshWhileRendering Then Me.GetPictureBox.Refresh()
             If Me.CancelRequested = True Then Exit For

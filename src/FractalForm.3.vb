@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class FractalForm
             ' The center is taken as Max - span / 2, which is the midpoint of the domain. For a
             ' real range of -2 to 1 the center is 1 - 3 / 2 = -0.5. Offset is rewritten only for
             ' kinds where FlagsHelper.IsMandelbrotType is true.
-            Offset = RootLocator.cj(Roots, New Complex(MaxReal - (MaxReal - MinReal) / 2, MaxImaginary - (MaxImaginary - MinImaginary) / 2))
+            Offset = RootLocator.Transform(Roots, New Complex(MaxReal - (MaxReal - MinReal) / 2, MaxImaginary - (MaxImaginary - MinImaginary) / 2))
         End If
 
         ' Actualizamos el control
@@ -687,21 +687,21 @@ Partial Friend NotInheritable Class FractalForm
     Friend Sub ExportParameters(ByVal e As FractalRenderer, ByVal [as] As Boolean)
 
         ' Metemos en las variables las representaciones del dominio, la iteración actual y el color
-        Dim by As String = RootLocator.cl(Offset)
+        Dim by As String = RootLocator.ComplexToString(Offset)
         Dim [do], [if] As String
         Dim [in]() As String
         Dim [is] As String
         Dim [on] As String
         Dim [or] As String
-        Dim add As String = RootLocator.cl(InitialValue)
-        [on] = RootLocator.cl(Relaxation)
-        [if] = RootLocator.cl(Momentum)
+        Dim add As String = RootLocator.ComplexToString(InitialValue)
+        [on] = RootLocator.ComplexToString(Relaxation)
+        [if] = RootLocator.ComplexToString(Momentum)
 
         ' Parámetros del colores
-        Dim daw As Object = String.Concat(UCase(Palette.cqa()) & StringDecoder.GetText(-671535737), CStr(PaletteOffset)) & IIf(UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(InteriorColor, False, True), String.Empty)
+        Dim daw As Object = String.Concat(UCase(Palette.GetName()) & StringDecoder.GetText(-671535737), CStr(PaletteOffset)) & IIf(UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(InteriorColor, False, True), String.Empty)
 
         ' Parámetros del antialias
-        [do] = CStr(daw & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.cqa() & StringDecoder.GetText(-671535737) & RootLocator.cl(Preview), String.Empty))
+        [do] = CStr(daw & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.GetName() & StringDecoder.GetText(-671535737) & RootLocator.ComplexToString(Preview), String.Empty))
 
         ' Si hay que incluir la imagen generamos la cadena que la representa
         [is] = String.Empty
@@ -720,7 +720,7 @@ Partial Friend NotInheritable Class FractalForm
         End Select
 
         ' Escribimos los datos en el objeto
-        [in] = {String.Empty, MinReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MinImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), CStr(MaxIterations), [do], [or], Exponent.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), by, add, [on], [if], RootLocator.cj(Roots), Caption, [is]}
+        [in] = {String.Empty, MinReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MinImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), CStr(MaxIterations), [do], [or], Exponent.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), by, add, [on], [if], RootLocator.RootsToString(Roots), Caption, [is]}
         ' Element 0 is empty. The order of the elements, from the bounds through to the image,
         ' must stay the same for every reader of this array. All Double values use the same format
         ' and culture.
@@ -993,11 +993,11 @@ Partial Friend NotInheritable Class FractalForm
                 Case FlagsHelper.IsBuddhabrot(ActiveTool)
                     ' For kinds where FlagsHelper.IsBuddhabrot is true, progress is measured against
                     ' MaxIterations.
-                    StatusParts(0) = LocalizationSettings.dm(100.0 * CurrentColumn / MaxIterations, 2, False) & StringDecoder.GetText(-671546033)
+                    StatusParts(0) = LocalizationSettings.FormatValue(100.0 * CurrentColumn / MaxIterations, 2, False) & StringDecoder.GetText(-671546033)
                 Case Else
                     ' Otherwise progress is the share of canvas columns done. Example: 200 of 800
                     ' gives 25.
-                    StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+                    StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             End Select
         Else
             StatusParts(0) = String.Empty
@@ -1038,11 +1038,11 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_X
                 If Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
-                    ' The index grows linearly with distance: 0 at Preview and ColorMap.cqb() - 1
-                    ' at SelectionRadius. Example: a radius of 0.5, a cqb() of 256 and a distance
+                    ' The index grows linearly with distance: 0 at Preview and ColorMap.Count() - 1
+                    ' at SelectionRadius. Example: a radius of 0.5, a Count() of 256 and a distance
                     ' of 0.25 give CInt(127.5) = 128, because CInt rounds halves to even. A result
                     ' of X = -1 means the point lies outside the antialias region.
-                    MapToPixel = New Point(CInt(Abs(e.Imaginary() - Preview.Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs(e.Imaginary() - Preview.Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1051,7 +1051,7 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_Y
                 If Abs(e.Real() - Preview.Real()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(e.Real() - Preview.Real()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs(e.Real() - Preview.Real()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1063,7 +1063,7 @@ Partial Friend NotInheritable Class FractalForm
                 ' smaller of the two distances is then never above SelectionRadius, and the index
                 ' stays inside the map.
                 If Abs(e.Real() - Preview.Real()) <= SelectionRadius Or Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Min(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Min(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1072,7 +1072,7 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XMY
                 If Abs((e - Preview).Real() - (e - Preview).Imaginary()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() - (e - Preview).Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() - (e - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1083,7 +1083,7 @@ Partial Friend NotInheritable Class FractalForm
 
                 If Abs((e - Preview).Real() + (e - Preview).Imaginary()) <= SelectionRadius Then
                     ' Indica que debe pintarse
-                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() + (e - Preview).Imaginary()) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() + (e - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1093,7 +1093,7 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XZmY
                 If Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1104,7 +1104,7 @@ Partial Friend NotInheritable Class FractalForm
                 ' Pasamos el número de píxeles que abarca el dominio, de tal forma que el entero
                 ' calculado vale para averiguar el color que hay que asignar en la escala del pixel
                 If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1113,7 +1113,7 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_MODULO_1
                 If ((e - Preview).Magnitude() <= SelectionRadius) Then
-                    MapToPixel = New Point(CInt((e - Preview).Magnitude() * (ColorMap.cqb() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt((e - Preview).Magnitude() * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1126,9 +1126,9 @@ Partial Friend NotInheritable Class FractalForm
                 half = SelectionRadius / 2
                 ' Only a band from SelectionRadius / 2 to SelectionRadius is colored, and the
                 ' index is rescaled over the half-width band. Example: with a radius of 0.4 the
-                ' half is 0.2, so a distance of 0.3 maps to 0.5 * (ColorMap.cqb() - 1).
+                ' half is 0.2, so a distance of 0.3 maps to 0.5 * (ColorMap.Count() - 1).
                 If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius And Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) >= SelectionRadius - half Then
-                    MapToPixel = New Point(CInt((Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) - half) * (ColorMap.cqb() - 1) / half))
+                    MapToPixel = New Point(CInt((Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) - half) * (ColorMap.Count() - 1) / half))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1141,7 +1141,7 @@ Partial Friend NotInheritable Class FractalForm
 
                 ' This is the same band rule as the mode above, applied to (e - Preview).Magnitude().
                 If (e - Preview).Magnitude() <= SelectionRadius And (e - Preview).Magnitude() >= SelectionRadius - [as] Then
-                    MapToPixel = New Point(CInt(((e - Preview).Magnitude() - [as]) * (ColorMap.cqb() - 1) / [as]))
+                    MapToPixel = New Point(CInt(((e - Preview).Magnitude() - [as]) * (ColorMap.Count() - 1) / [as]))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1208,12 +1208,12 @@ Partial Friend NotInheritable Class FractalForm
                 ' makes the palette color by [as] show through instead.
                 Return Color.FromArgb(CInt(FallbackColor.R), CInt(FallbackColor.G), CInt(FallbackColor.B))
             Else
-                Return ColorPalettes.GetWrappedColor(Palette.cqc(), [as] Mod Palette.cqb(), PaletteOffset)
+                Return ColorPalettes.GetWrappedColor(Palette.GetColors(), [as] Mod Palette.Count(), PaletteOffset)
             End If
 
         ElseIf Not Mode2 = KindTextConverter.ItemKind.CAF_FONDO_SAMPLE Then
             ' The alpha of the color map is dropped, so these colors are always returned opaque.
-            Return Color.FromArgb(CInt(ColorMap.cqc()(e.X).R), CInt(ColorMap.cqc()(e.X).G), CInt(ColorMap.cqc()(e.X).B))
+            Return Color.FromArgb(CInt(ColorMap.GetColors()(e.X).R), CInt(ColorMap.GetColors()(e.X).G), CInt(ColorMap.GetColors()(e.X).B))
 
         ElseIf Mode2 = KindTextConverter.ItemKind.CAF_FONDO_SAMPLE Then
             Dim pixelColor As Color = Snapshot.GetPixel(e.X, e.Y)

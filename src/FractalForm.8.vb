@@ -2,7 +2,7 @@ Partial Friend NotInheritable Class FractalForm
     Inherits Form
 
     ''' <summary>
-    ''' Iterates z from InitialValue, adding the parameter from RootLocator.cj for each sample, and
+    ''' Iterates z from InitialValue, adding the parameter from RootLocator.Transform for each sample, and
     ''' colours each sample by where and when MapToPixel first reports a hit.
     ''' </summary>
     Private Sub RenderMultibrot()
@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class FractalForm
                         ' a cancel can set CancelRequested. The flag is only read after a whole
                         ' column, so a cancelled render never leaves a column half drawn.
                         Application.DoEvents()
-                        parameter = RootLocator.cj(Roots, samplePoint)
+                        parameter = RootLocator.Transform(Roots, samplePoint)
                         z = InitialValue
                         iteration = 0
                         ' Reset for every sample. Otherwise a hit left over from the previous
@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class FractalForm
             ' yet drawn.
             CurrentColumn = i + 1
             ' Progress is the share of finished columns: 200 of 800 columns gives 25.
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             ' Refreshing once per column shows partial output but adds one redraw for every
             ' column.
@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Newton iteration started from the RootLocator.cj value for each sample and coloured by the
+    ''' Newton iteration started from the RootLocator.Transform value for each sample and coloured by the
     ''' number of steps to convergence.
     ''' </summary>
     Private Sub RenderNewtonRoots()
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = RootLocator.cj(Roots, samplePoint)
+                        z = RootLocator.Transform(Roots, samplePoint)
                         iteration = 0
                         Do
                             iteration += 1
@@ -178,9 +178,9 @@ Partial Friend NotInheritable Class FractalForm
                             green += (InteriorColor.G / 255.0#) ^ 2.2
                             blue += (InteriorColor.B / 255.0#) ^ 2.2
                         Else
-                            ' Mod keeps the index below Palette.cqb: iteration 37 with a cqb of 16
+                            ' Mod keeps the index below Palette.Count(): iteration 37 with a Count() of 16
                             ' gives index 5.
-                            sampleColor = ColorPalettes.GetWrappedColor(Palette.cqc, iteration Mod Palette.cqb, PaletteOffset)
+                            sampleColor = ColorPalettes.GetWrappedColor(Palette.GetColors(), iteration Mod Palette.Count(), PaletteOffset)
                             red += (sampleColor.R / 255.0#) ^ 2.2
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderNewtonRoots except that z starts from Complex.Invert applied to the RootLocator.cj
+    ''' Same as RenderNewtonRoots except that z starts from Complex.Invert applied to the RootLocator.Transform
     ''' value. A change to the shared loop has to be made in both.
     ''' </summary>
     Private Sub RenderNewtonRootsFromPoint()
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.Transform(Roots, samplePoint))
                         iteration = 0
                         Do
                             iteration += 1
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class FractalForm
                             green += (InteriorColor.G / 255.0#) ^ 2.2
                             blue += (InteriorColor.B / 255.0#) ^ 2.2
                         Else
-                            sampleColor = ColorPalettes.GetWrappedColor(Me.Palette.cqc, iteration Mod Palette.cqb, PaletteOffset)
+                            sampleColor = ColorPalettes.GetWrappedColor(Me.Palette.GetColors(), iteration Mod Palette.Count(), PaletteOffset)
                             red += (sampleColor.R / 255.0#) ^ 2.2
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.Transform(Roots, samplePoint))
                         iteration = 0
                         pixel.X = -1
                         Do
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderNewtonEscapeTimes except that z starts directly from RootLocator.cj, without
+    ''' Same as RenderNewtonEscapeTimes except that z starts directly from RootLocator.Transform, without
     ''' Complex.Invert.
     ''' </summary>
     Private Sub RenderNewtonEscapeTimesDirect()
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = RootLocator.cj(Roots, samplePoint)
+                        z = RootLocator.Transform(Roots, samplePoint)
                         iteration = 0
                         pixel.X = -1
                         Do
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = RootLocator.cj(Roots, samplePoint)
+                        z = RootLocator.Transform(Roots, samplePoint)
                         iteration = 0
                         Do
                             iteration += 1
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class FractalForm
                             green += (InteriorColor.G / 255.0#) ^ 2.2
                             blue += (InteriorColor.B / 255.0#) ^ 2.2
                         Else
-                            sampleColor = ColorPalettes.GetWrappedColor(Palette.cqc, iteration Mod Palette.cqb, PaletteOffset)
+                            sampleColor = ColorPalettes.GetWrappedColor(Palette.GetColors(), iteration Mod Palette.Count(), PaletteOffset)
                             red += (sampleColor.R / 255.0#) ^ 2.2
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class FractalForm
     End Sub
 
     ''' <summary>
-    ''' Same as RenderHalleyRoots except that z starts from Complex.Invert applied to the RootLocator.cj
+    ''' Same as RenderHalleyRoots except that z starts from Complex.Invert applied to the RootLocator.Transform
     ''' value.
     ''' </summary>
     Private Sub RenderHalleyRootsFromPoint()
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class FractalForm
                 For iy As Integer = 0 To sampleCount - 1
                     For ix As Integer = 0 To sampleCount - 1
                         Application.DoEvents()
-                        z = Complex.Invert(RootLocator.cj(Roots, samplePoint))
+                        z = Complex.Invert(RootLocator.Transform(Roots, samplePoint))
                         iteration = 0
                         Do
                             iteration += 1
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class FractalForm
                             green += (InteriorColor.G / 255.0#) ^ 2.2
                             blue += (InteriorColor.B / 255.0#) ^ 2.2
                         Else
-                            sampleColor = ColorPalettes.GetWrappedColor(Palette.cqc, iteration Mod Palette.cqb, PaletteOffset)
+                            sampleColor = ColorPalettes.GetWrappedColor(Palette.GetColors(), iteration Mod Palette.Count(), PaletteOffset)
                             red += (sampleColor.R / 255.0#) ^ 2.2
                             green += (sampleColor.G / 255.0#) ^ 2.2
                             blue += (sampleColor.B / 255.0#) ^ 2.2
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class FractalForm
                 pixelPoint = New Complex(pixelPoint.Real(), pixelPoint.Imaginary() - stepY)
             Next
             CurrentColumn = i + 1
-            StatusParts(0) = LocalizationSettings.dm(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
+            StatusParts(0) = LocalizationSettings.FormatValue(100 * CurrentColumn / Canvas.Width, 2, False) & StringDecoder.GetText(-671546033)
             Text = Join(StatusParts, StringDecoder.GetText(-671535689))
             If RefreshWhileRendering Then GetPictureBox().Refresh()
             If CancelRequested Then Exit For

@@ -236,10 +236,10 @@ Partial Class FractalForm2
                 ' This is the same midpoint for MinImaginary..MaxImaginary; for MinImaginary = -1.5 and MaxImaginary = 1.5 the center
                 ' is 0.
                 Dim centroY As Double = AppHost.Forms.MainForm.ActiveChild.MaxImaginary - ((AppHost.Forms.MainForm.ActiveChild.MaxImaginary - AppHost.Forms.MainForm.ActiveChild.MinImaginary) / 2)
-                Me.TXTCoordenadaCentralX.Text = LocalizationSettings.dm(centroX, 17, True)
-                Me.TXTCoordenadaCentralY.Text = LocalizationSettings.dm(centroY, 17, True)
+                Me.TXTCoordenadaCentralX.Text = LocalizationSettings.FormatValue(centroX, 17, True)
+                Me.TXTCoordenadaCentralY.Text = LocalizationSettings.FormatValue(centroY, 17, True)
                 Me.TXTIteraciones.Text = CStr(AppHost.Forms.MainForm.ActiveChild.MaxIterations)
-                Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Exponent, 17, True)
+                Me.TXTExponenteDeZ.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Exponent, 17, True)
                 Dim tipo As FractalKind = AppHost.Forms.MainForm.ActiveChild.ActiveTool 'Modo del fractal
                 ' Select Case True runs only the first Case whose test is True, so if a kind
                 ' passes more than one FlagsHelper test, the earlier family wins.
@@ -262,10 +262,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaMandelbrot.Enabled = False
                         End If
                         Me.CHKInvertirMandelbrot.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
-                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
-                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
-                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTCRealMandelbrot.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaMandelbrot.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZRealMandelbrot.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTZImaginariaMandelbrot.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
                         ' Changing SelectedTab raises SelectedIndexChanged, which is ignored here
                         ' because the loading flag is set.
                         Me.TCFractales.SelectedTab = Me.TPMandelbrot
@@ -284,16 +284,16 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaPhoenix.Enabled = False
                         End If
                         Me.CHKInvertirPhoenix.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
-                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
-                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
-                        Me.TXTZRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
-                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.Imaginary(), 17, True)
-                        Me.TXTDRealPhoenix.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Momentum.Real(), 17, True)
+                        Me.TXTCRealPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTDImaginariaPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Momentum.Imaginary(), 17, True)
+                        Me.TXTDRealPhoenix.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Momentum.Real(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPPhoenix
                     Case FlagsHelper.IsRootFinding(tipo) 'IRF
-                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
-                        Me.TXTRRealIRF.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
+                        Me.TXTRImaginariaIRF.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
+                        Me.TXTRRealIRF.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
                         Me.RBIRFNewton.Checked = FlagsHelper.IsNewtonMethod(tipo)
                         Me.RBIRFHalley.Checked = FlagsHelper.IsHalleyMethod(tipo)
                         Me.RBIRFSecante.Checked = FlagsHelper.IsSecantMethod(tipo)
@@ -317,12 +317,12 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaNova.Enabled = False
                         End If
                         Me.CHKInvertirNova.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
-                        Me.TXTCImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
-                        Me.TXTZImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
-                        Me.TXTZRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
-                        Me.TXTRImaginariaNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
-                        Me.TXTRRealNova.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
+                        Me.TXTCRealNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTRImaginariaNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Relaxation.Imaginary(), 17, True)
+                        Me.TXTRRealNova.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Relaxation.Real(), 17, True)
                         Select Case True
                             Case FlagsHelper.IsNewtonMethod(tipo)
                                 Me.CBMetodoIRF.SelectedItem = StringDecoder.GetText(-671519752)
@@ -349,10 +349,10 @@ Partial Class FractalForm2
                             Me.TXTZImaginariaBShip.Enabled = False
                         End If
                         Me.CHKInvertirBShip.Checked = FlagsHelper.IsInverted(tipo)
-                        Me.TXTCRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
-                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
-                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
-                        Me.TXTZRealBShip.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                        Me.TXTCRealBShip.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Real(), 17, True)
+                        Me.TXTCImaginariaBShip.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.Offset.Imaginary(), 17, True)
+                        Me.TXTZImaginariaBShip.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Imaginary(), 17, True)
+                        Me.TXTZRealBShip.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
                         Me.TCFractales.SelectedTab = Me.TPBurningShip
                     Case FlagsHelper.IsBifurcation(tipo) 'Bifurcaciones y Lyapunov
                         ' The radio buttons and the Lyapunov box are set only from the four BIF
@@ -380,7 +380,7 @@ Partial Class FractalForm2
                         If Me.CHKLyapunov.Checked Then
                             ' Shows InitialValue.Real(), the same value the TXTZReal fields show; without
                             ' Lyapunov the field is left blank.
-                            Me.TXTXInicial.Text = LocalizationSettings.dm(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
+                            Me.TXTXInicial.Text = LocalizationSettings.FormatValue(AppHost.Forms.MainForm.ActiveChild.InitialValue.Real(), 17, True)
                         Else
                             Me.TXTXInicial.Text = String.Empty
                         End If
@@ -509,30 +509,6 @@ Partial Class FractalForm2
         End Get
     End Property
 
-    Friend ReadOnly Property kp As CheckBox
-        Get
-            Return CHKJuliaSet
-        End Get
-    End Property
-
-    Friend ReadOnly Property lr As CheckBox
-        Get
-            Return CHKJuliaPhoenix
-        End Get
-    End Property
-
-    Friend ReadOnly Property ku As CheckBox
-        Get
-            Return CHKJuliaNova
-        End Get
-    End Property
-
-    Friend ReadOnly Property mf As CheckBox
-        Get
-            Return CHKJuliaBShip
-        End Get
-    End Property
-
     ''' <summary>
     ''' Only digits and control keys such as Backspace get through, so neither the
     ''' GetText(-671543668) character nor a separator can be typed here. Enter commits the value
@@ -649,7 +625,7 @@ Partial Class FractalForm2
                     ElseIf Me.TXTExponenteDeZ.Text < Integer.MinValue + 1 Then
                         Me.TXTExponenteDeZ.Text = CStr(Integer.MinValue + 1)
                     Else
-                        Me.TXTExponenteDeZ.Text = LocalizationSettings.dm(Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture), 17, True)
+                        Me.TXTExponenteDeZ.Text = LocalizationSettings.FormatValue(Double.Parse(Me.TXTExponenteDeZ.Text, LocalizationSettings._tertiaryCulture), 17, True)
                     End If
                 Else
                     ' A zero exponent is never kept; it is replaced with the GetText(-671533280)
@@ -1233,7 +1209,7 @@ Partial Class FractalForm2
         ' The length the text would have with this key appended, ignoring any selection; 1 means
         ' the box is empty.
         Dim longitud As Integer = Len(sender.Text + e.KeyChar) 'Longitud del texto del control después de concatenarle el char
-        ' The same 17 is passed to every LocalizationSettings.dm call in this form, so change them
+        ' The same 17 is passed to every LocalizationSettings.FormatValue call in this form, so change them
         ' together.
         Dim maxDecimales As Integer = 17
         If Asc(e.KeyChar) = Keys.Enter Then
@@ -1330,7 +1306,7 @@ Partial Class FractalForm2
 
 
     ''' <summary>
-    ''' Normalises the text, rewrites it through LocalizationSettings.dm and stores the value into
+    ''' Normalises the text, rewrites it through LocalizationSettings.FormatValue and stores the value into
     ''' the active child. Empty, zero and non-numeric text all become the GetText(-671533280) text.
     ''' The text must pass IsNumeric, then the InvariantCulture parse, and is finally read with
     ''' _tertiaryCulture.
@@ -1352,7 +1328,7 @@ Partial Class FractalForm2
                     ' convert the text to a number at run time.
                     If Not sender.Text > Integer.MaxValue Then
                         If Not sender.Text < Integer.MinValue Then
-                            sender.Text = LocalizationSettings.dm(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), 17, True)
+                            sender.Text = LocalizationSettings.FormatValue(Double.Parse(sender.Text, LocalizationSettings._tertiaryCulture), 17, True)
                         Else
                             sender.Text = Integer.MinValue + 1
                         End If

@@ -39,10 +39,10 @@ Partial Friend NotInheritable Class ImageViewerForm
             savedRepeat = AppHost.Forms.MainForm.ActiveChild.Mode
             savedColorize = AppHost.Forms.MainForm.ActiveChild.Quality
             savedOption = AppHost.Forms.MainForm.ActiveChild.SaveSnapshots
-            palette1 = If((AppHost.Forms.MainForm.ActiveChild.Palette.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.Forms.MainForm.ActiveChild.Palette.cqa = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.Palette, Nothing)
-            palette2 = If((AppHost.Forms.MainForm.ActiveChild.ColorMap.cqa = LocalizedResources.GetString03()) _
-            Or (AppHost.Forms.MainForm.ActiveChild.ColorMap.cqa = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.ColorMap, Nothing)
+            palette1 = If((AppHost.Forms.MainForm.ActiveChild.Palette.GetName() = LocalizedResources.GetString03()) _
+            Or (AppHost.Forms.MainForm.ActiveChild.Palette.GetName() = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.Palette, Nothing)
+            palette2 = If((AppHost.Forms.MainForm.ActiveChild.ColorMap.GetName() = LocalizedResources.GetString03()) _
+            Or (AppHost.Forms.MainForm.ActiveChild.ColorMap.GetName() = LocalizedResources.GetString02()), AppHost.Forms.MainForm.ActiveChild.ColorMap, Nothing)
             GetButton45.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515358), LocalizationSettings._primaryCulture)
             AppHost.Forms.ImportService.AddPoint(StringDecoder.GetText(-671544892), True, Nothing)
             AppHost.Forms.ImportService.AbrirFichero(AppHost.Forms.MainForm.ChildTags.Length - 1, ImportService.ImportKind.None)
@@ -96,10 +96,10 @@ Partial Friend NotInheritable Class ImageViewerForm
                 AppHost.Forms.MainForm.PreviousDocument.MaxImaginary = AppHost.Forms.MainForm.PreviousDocument.ImagMax
             End If
 
-            If Not IsNothing(palette1.cqa) Then
+            If Not IsNothing(palette1.GetName()) Then
                 AppHost.Forms.MainForm.PreviousDocument.Palette = palette1
             End If
-            If Not IsNothing(palette2.cqa) Then
+            If Not IsNothing(palette2.GetName()) Then
                 AppHost.Forms.MainForm.PreviousDocument.ColorMap = palette2
             End If
 
@@ -115,13 +115,13 @@ Partial Friend NotInheritable Class ImageViewerForm
             ' The first matching case wins. If none match, no menu item is checked.
             Select Case True
                 Case FlagsHelper.IsMandelbrotOrJulia(kind) And FlagsHelper.IsMandelbrotType(kind)
-                    AppHost.Forms.FractalForm2.kp.Checked = True
+                    AppHost.Forms.FractalForm2.CHKJuliaSet.Checked = True
                 Case FlagsHelper.IsPhoenix(kind) And FlagsHelper.IsMandelbrotType(kind)
-                    AppHost.Forms.FractalForm2.lr.Checked = True
+                    AppHost.Forms.FractalForm2.CHKJuliaPhoenix.Checked = True
                 Case FlagsHelper.IsNova(kind) And FlagsHelper.IsMandelbrotType(kind)
-                    AppHost.Forms.FractalForm2.ku.Checked = True
+                    AppHost.Forms.FractalForm2.CHKJuliaNova.Checked = True
                 Case FlagsHelper.IsBurningShip(kind) And FlagsHelper.IsMandelbrotType(kind)
-                    AppHost.Forms.FractalForm2.mf.Checked = True
+                    AppHost.Forms.FractalForm2.CHKJuliaBShip.Checked = True
             End Select
 
             AppHost.Forms.MainForm.PreviousDocument.Mode = savedRepeat
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class ImageViewerForm
                         Exit For
                     End If
 
-                    AppHost.Forms.MainForm.PreviousDocument.Offset = RootLocator.cj(AppHost.Forms.MainForm.PreviousDocument.Roots, current)
+                    AppHost.Forms.MainForm.PreviousDocument.Offset = RootLocator.Transform(AppHost.Forms.MainForm.PreviousDocument.Roots, current)
                     AppHost.Forms.MainForm.PreviousDocument.Render(False, True, AppHost.Forms.MainForm.IsActiveDocumentUnchanged(), False)
 
                     ' _image was sized from GetPictureBox, but positions advance by Canvas's size. The two must
@@ -518,10 +518,10 @@ FinishExport:
             ' IIf evaluates both branches, so dm is called even when the value is whole. A whole
             ' quotient is shown as an integer: _increment 10 and value 30 shows 3, while 25 gives
             ' 2.5 and goes through dm. _increment must not be zero.
-            GetLabel10.Text = StringDecoder.GetText(-671514655) & IIf(CInt(GetHScrollBar9.Value / Me._increment) - GetHScrollBar9.Value / Me._increment = 0, CInt(GetHScrollBar9.Value / Me._increment), LocalizationSettings.dm(GetHScrollBar9.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
+            GetLabel10.Text = StringDecoder.GetText(-671514655) & IIf(CInt(GetHScrollBar9.Value / Me._increment) - GetHScrollBar9.Value / Me._increment = 0, CInt(GetHScrollBar9.Value / Me._increment), LocalizationSettings.FormatValue(GetHScrollBar9.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
         ElseIf GetHScrollBar9.Value < 0 _
         And GetHScrollBar9.Value >= GetHScrollBar9.Minimum Then
-            GetLabel10.Text = StringDecoder.GetText(-671514639) & IIf(CInt(GetHScrollBar9.Value / Me._increment) - GetHScrollBar9.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar9.Value / Me._increment)), LocalizationSettings.dm(Math.Abs(GetHScrollBar9.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
+            GetLabel10.Text = StringDecoder.GetText(-671514639) & IIf(CInt(GetHScrollBar9.Value / Me._increment) - GetHScrollBar9.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar9.Value / Me._increment)), LocalizationSettings.FormatValue(Math.Abs(GetHScrollBar9.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
         End If
         GetButton11.Enabled = True
     End Sub
@@ -529,10 +529,10 @@ FinishExport:
     Private Sub UpdateXOffsetLabel(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If GetHScrollBar69.Value >= 0 _
         And GetHScrollBar69.Value <= GetHScrollBar69.Maximum Then
-            GetLabel70.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515516), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar69.Value / Me._increment) - GetHScrollBar69.Value / Me._increment = 0, CInt(GetHScrollBar69.Value / Me._increment), LocalizationSettings.dm(GetHScrollBar69.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
+            GetLabel70.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515516), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar69.Value / Me._increment) - GetHScrollBar69.Value / Me._increment = 0, CInt(GetHScrollBar69.Value / Me._increment), LocalizationSettings.FormatValue(GetHScrollBar69.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
         ElseIf GetHScrollBar69.Value < 0 _
         And GetHScrollBar69.Value >= GetHScrollBar69.Minimum Then
-            GetLabel70.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515516), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar69.Value / Me._increment) - GetHScrollBar69.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar69.Value / Me._increment)), LocalizationSettings.dm(Math.Abs(GetHScrollBar69.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
+            GetLabel70.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515516), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar69.Value / Me._increment) - GetHScrollBar69.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar69.Value / Me._increment)), LocalizationSettings.FormatValue(Math.Abs(GetHScrollBar69.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
         End If
         GetButton72.Enabled = True
     End Sub
@@ -540,10 +540,10 @@ FinishExport:
     Private Sub UpdateYOffsetLabel(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If GetHScrollBar71.Value >= 0 _
         And GetHScrollBar71.Value <= GetHScrollBar71.Maximum Then
-            GetLabel68.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515417), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar71.Value / Me._increment) - GetHScrollBar71.Value / Me._increment = 0, CInt(GetHScrollBar71.Value / Me._increment), LocalizationSettings.dm(GetHScrollBar71.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
+            GetLabel68.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515417), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar71.Value / Me._increment) - GetHScrollBar71.Value / Me._increment = 0, CInt(GetHScrollBar71.Value / Me._increment), LocalizationSettings.FormatValue(GetHScrollBar71.Value / Me._increment, Me.GetTrackBar4.Maximum, False))
         ElseIf GetHScrollBar71.Value < 0 _
         And GetHScrollBar71.Value >= GetHScrollBar71.Minimum Then
-            GetLabel68.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515417), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar71.Value / Me._increment) - GetHScrollBar71.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar71.Value / Me._increment)), LocalizationSettings.dm(Math.Abs(GetHScrollBar71.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
+            GetLabel68.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515417), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar71.Value / Me._increment) - GetHScrollBar71.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar71.Value / Me._increment)), LocalizationSettings.FormatValue(Math.Abs(GetHScrollBar71.Value / Me._increment), Me.GetTrackBar4.Maximum, False))
         End If
         GetButton72.Enabled = True
     End Sub
@@ -551,10 +551,10 @@ FinishExport:
     Private Sub UpdateZoomLabel(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If GetHScrollBar53.Value >= 0 _
         And GetHScrollBar53.Value <= GetHScrollBar53.Maximum Then
-            GetLabel54.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515303), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar53.Value / Me._increment) - GetHScrollBar53.Value / Me._increment = 0, CInt(GetHScrollBar53.Value / Me._increment), LocalizationSettings.dm(GetHScrollBar53.Value / Me._increment, Me.GetTrackBar4.Maximum, False)) & StringDecoder.GetText(-671543675)
+            GetLabel54.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515303), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514687) & IIf(CInt(GetHScrollBar53.Value / Me._increment) - GetHScrollBar53.Value / Me._increment = 0, CInt(GetHScrollBar53.Value / Me._increment), LocalizationSettings.FormatValue(GetHScrollBar53.Value / Me._increment, Me.GetTrackBar4.Maximum, False)) & StringDecoder.GetText(-671543675)
         ElseIf GetHScrollBar53.Value < 0 _
         And GetHScrollBar53.Value >= GetHScrollBar53.Minimum Then
-            GetLabel54.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515303), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar53.Value / Me._increment) - GetHScrollBar53.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar53.Value / Me._increment)), LocalizationSettings.dm(Math.Abs(GetHScrollBar53.Value / Me._increment), Me.GetTrackBar4.Maximum, False)) & StringDecoder.GetText(-671543675)
+            GetLabel54.Text = LocalizationSettings.Resources.GetString(StringDecoder.GetText(-671515303), LocalizationSettings._primaryCulture) & StringDecoder.GetText(-671514677) & IIf(CInt(GetHScrollBar53.Value / Me._increment) - GetHScrollBar53.Value / Me._increment = 0, CInt(Math.Abs(GetHScrollBar53.Value / Me._increment)), LocalizationSettings.FormatValue(Math.Abs(GetHScrollBar53.Value / Me._increment), Me.GetTrackBar4.Maximum, False)) & StringDecoder.GetText(-671543675)
         End If
         GetButton55.Enabled = True
     End Sub

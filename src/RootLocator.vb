@@ -27,8 +27,8 @@ Friend Module RootLocator
 
     ''' <summary>
     ''' Maps a point of the view onto the fractal's plane, applying the steps of the chain from the
-    ''' first to the last. Evaluate, Apply, Locate, the two-argument cj and OffsetRoots are other
-    ''' names for it.
+    ''' first to the last. Evaluate, Apply, Locate and OffsetRoots are other names for
+    ''' it.
     ''' </summary>
     Friend Function Transform(ByVal roots() As Root, ByVal z As Complex) As Complex
         Dim resultado As Complex = z
@@ -54,10 +54,6 @@ Friend Module RootLocator
     End Function
 
     Friend Function Locate(ByVal roots() As Root, ByVal z As Complex) As Complex
-        Return Transform(roots, z)
-    End Function
-
-    Friend Function cj(ByVal roots() As Root, ByVal z As Complex) As Complex
         Return Transform(roots, z)
     End Function
 
@@ -104,15 +100,11 @@ Friend Module RootLocator
 
     ''' <summary>
     ''' Text of a complex value for the parameter records: both parts in the record's number format
-    ''' and culture. cl, FormatValue, FormatComplex and ColorText are other names for it.
+    ''' and culture. FormatValue, FormatComplex and ColorText are other names for it.
     ''' </summary>
     Friend Function ComplexToString(ByVal z As Complex) As String
         Return z.Real().ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture) & StringDecoder.GetText(-671536415) &
                z.Imaginary().ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture)
-    End Function
-
-    Friend Function cl(ByVal z As Complex) As String
-        Return ComplexToString(z)
     End Function
 
     Friend Function FormatValue(ByVal z As Complex) As String
@@ -128,16 +120,12 @@ Friend Module RootLocator
     End Function
 
     ''' <summary>
-    ''' Text of a chain: for each step its centre and its angle, all with the same separator. The
-    ''' one-argument cj, FormatRoots and IntegerText are other names for it.
+    ''' Text of a chain: for each step its centre and its angle, all with the same separator.
+    ''' FormatRoots and IntegerText are other names for it.
     ''' </summary>
     Friend Function RootsToString(ByVal roots() As Root) As String
         Return String.Join(StringDecoder.GetText(-671536415), roots.Select(Function(paso) ComplexToString(paso.Center) & StringDecoder.GetText(-671536415) &
                                                                              paso.Angle.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture)))
-    End Function
-
-    Friend Function cj(ByVal roots() As Root) As String
-        Return RootsToString(roots)
     End Function
 
     Friend Function FormatRoots(ByVal roots() As Root) As String

@@ -29,7 +29,7 @@ Friend Module LocalizationSettings
     ''' <summary>
     ''' Writes a number with at most the given count of decimals, in _tertiaryCulture so that the
     ''' same culture reads it back. Plain text (True, for edit boxes) has only digits, the decimal
-    ''' separator and the sign; otherwise thousands are grouped for display. FormatDecimal, dm,
+    ''' separator and the sign; otherwise thousands are grouped for display. FormatDecimal,
     ''' Redondear, FormatNumber, MiGuayNuevoFormatoDeStrinPadre and FormatoNumero are other names
     ''' for it.
     ''' </summary>
@@ -39,10 +39,6 @@ Friend Module LocalizationSettings
     End Function
 
     Friend Function FormatDecimal(ByVal valor As Double, ByVal decimales As Integer, ByVal plano As Boolean) As String
-        Return FormatValue(valor, decimales, plano)
-    End Function
-
-    Friend Function dm(ByVal valor As Double, ByVal decimales As Integer, ByVal plano As Boolean) As String
         Return FormatValue(valor, decimales, plano)
     End Function
 

@@ -73,7 +73,7 @@ Public Class FormatsTests
     ' Edit boxes read the text back with _tertiaryCulture and the invariant culture.
     <Fact>
     Public Sub NumberTextReadsBack()
-        Dim texto As String = LocalizationSettings.dm(-1234567.125, 17, True)
+        Dim texto As String = LocalizationSettings.FormatValue(-1234567.125, 17, True)
         Assert.Equal(-1234567.125, Double.Parse(texto, CultureInfo.InvariantCulture))
         Assert.Equal(-1234567.125, Double.Parse(texto, LocalizationSettings._tertiaryCulture))
         Assert.Equal("9.25", LocalizationSettings.FormatDecimal(100 * 37 / 400, 2, False))
