@@ -114,15 +114,15 @@ Partial Friend NotInheritable Class FractalForm
     '******************************************************************************************
     ' Esta función es el método de acceso a las funciones de pintado para todos los iteradores
     ' Entrada de parámetros:
-    ' e: Activa el ajuste de escala a los nuevos parámetros
-    ' [as]: Activa el repintado de los menus secundarios
-    ' by: Activa el ajuste del nivel de carga
+    ' rescale: Activa el ajuste de escala a los nuevos parámetros
+    ' addToHistory: Activa el repintado de los menus secundarios
+    ' setLoadLevel: Activa el ajuste del nivel de carga
     '******************************************************************************************
     Friend Sub Render( _
-      ByVal e As Boolean, _
-      ByVal [as] As Boolean, _
-      ByVal by As Boolean, _
-      ByVal [do] As Boolean)
+      ByVal rescale As Boolean, _
+      ByVal addToHistory As Boolean, _
+      ByVal setLoadLevel As Boolean, _
+      ByVal continuing As Boolean)
 
         ' Si ya se está pintando o si no hay espacio visible terminamos
         If CloseLocked And Not BatchMode Or Canvas.Width = 0 Or Canvas.Height = 0 Then Exit Sub
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class FractalForm
             ' batch mode the guard above lets later calls through while the lock is held.
             SetBusyState(True)
             ' Both this call and the one at the end pass False, which selects LoadLevel.COMPLETO.
-            If by Then SetDetailLevel(False)
+            If setLoadLevel Then SetDetailLevel(False)
         End If
 
         ' Si solicitan usar un sample como fondo de la imagen lo cargamos
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class FractalForm
         ' de 0 en dimensiones. Para ello hay que controlar que no esté minimizada
         ' En caso que debamos cambiar la escala o las dimensiones de la ventana cambiamos el bitmap
         ' y redimensionamos el control
-        If e And (Not WindowState = FormWindowState.Minimized) And GetPictureBox().ClientSize.Width > 0 And GetPictureBox().ClientSize.Height > 0 Then
+        If rescale And (Not WindowState = FormWindowState.Minimized) And GetPictureBox().ClientSize.Width > 0 And GetPictureBox().ClientSize.Height > 0 Then
             ' The control is detached from the old canvas before a new one is created at the
             ' current client size.
             GetPictureBox().Image = Nothing
@@ -185,11 +185,12 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Ajustamos el dominio a la ventana y comprobamos el modo de repetición
         AdjustAspectRatio()
-        ' And binds tighter than Or, so this reads Mode = No Or (Mode = OnceMore And Not [do]). A
-        ' plain pass draws one sample, and OnceMore that is not a continuation falls back to No.
+        ' And binds tighter than Or, so this reads
+        ' Mode = No Or (Mode = OnceMore And Not continuing). A plain pass draws one sample, and
+        ' OnceMore that is not a continuation falls back to No.
         ' Any other mode, or OnceMore on a continuation, draws CByte(Quality) samples, and
         ' OnceMore turns into Once.
-        If Mode = RepeatChoice.No Or Mode = RepeatChoice.OnceMore And Not [do] Then
+        If Mode = RepeatChoice.No Or Mode = RepeatChoice.OnceMore And Not continuing Then
             Samples = 1
             If Mode = RepeatChoice.OnceMore Then Mode = RepeatChoice.No
         Else
@@ -199,7 +200,7 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Si esta llamada no debe ser usada para efectuar desplazamientos ponemos a cero
         ' la variable que controla los desplazamientos
-        If Not [do] Then CurrentColumn = 0
+        If Not continuing Then CurrentColumn = 0
 
 
         ' Pintamos
@@ -246,8 +247,8 @@ Partial Friend NotInheritable Class FractalForm
             End Try
         End If
 
-        ' Pintamos los historiales si la variable 'as' así lo indica 
-        If [as] Then
+        ' Pintamos los historiales si la variable 'addToHistory' así lo indica 
+        If addToHistory Then
             ' Select Case True takes the first flag that matches, so each render updates at most
             ' one history menu.
             Select Case True
@@ -271,7 +272,7 @@ Partial Friend NotInheritable Class FractalForm
         ' Si esto es la secuela de un pintado en modo acumulativo pasamos a modo sólo
         If Mode = RepeatChoice.Once And Not CurrentColumn = 0 Then
             ' This closes the repeat cycle with the step above. A Once pass that stopped partway
-            ' (CurrentColumn not 0) goes back to OnceMore so that the next call with [do] can
+            ' (CurrentColumn not 0) goes back to OnceMore so that the next continuing call can
             ' resume it. A Once pass that finished drops to No.
             Mode = RepeatChoice.OnceMore
         ElseIf Mode = RepeatChoice.Once Then
@@ -289,7 +290,7 @@ Partial Friend NotInheritable Class FractalForm
         End If
 
 
-        If by Then SetDetailLevel(False)
+        If setLoadLevel Then SetDetailLevel(False)
 
     End Sub
 
@@ -681,50 +682,50 @@ Partial Friend NotInheritable Class FractalForm
     ' de un objeto FractalRenderer que se pasa como parámetro
     '******************************************************************************************
     ' Entrada de parámetros:
-    ' e: Objeto de tipo FractalRenderer (menú) que se va a actualizar
-    ' [as]: Determina si hay que incluir la imagen del conjunto en el historial
+    ' history: Objeto de tipo FractalRenderer (menú) que se va a actualizar
+    ' withImage: Determina si hay que incluir la imagen del conjunto en el historial
     '******************************************************************************************
-    Friend Sub ExportParameters(ByVal e As FractalRenderer, ByVal [as] As Boolean)
+    Friend Sub ExportParameters(ByVal history As FractalRenderer, ByVal withImage As Boolean)
 
         ' Metemos en las variables las representaciones del dominio, la iteración actual y el color
-        Dim by As String = RootLocator.ComplexToString(Offset)
-        Dim [do], [if] As String
-        Dim [in]() As String
-        Dim [is] As String
-        Dim [on] As String
-        Dim [or] As String
-        Dim add As String = RootLocator.ComplexToString(InitialValue)
-        [on] = RootLocator.ComplexToString(Relaxation)
-        [if] = RootLocator.ComplexToString(Momentum)
+        Dim offsetText As String = RootLocator.ComplexToString(Offset)
+        Dim colorAndTrapText, momentumText As String
+        Dim record() As String
+        Dim imageText As String
+        Dim relaxationText As String
+        Dim kindText As String
+        Dim initialText As String = RootLocator.ComplexToString(InitialValue)
+        relaxationText = RootLocator.ComplexToString(Relaxation)
+        momentumText = RootLocator.ComplexToString(Momentum)
 
         ' Parámetros del colores
-        Dim daw As Object = String.Concat(UCase(Palette.GetName()) & StringDecoder.GetText(-671535737), CStr(PaletteOffset)) & IIf(UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(InteriorColor, False, True), String.Empty)
+        Dim colorText As Object = String.Concat(UCase(Palette.GetName()) & StringDecoder.GetText(-671535737), CStr(PaletteOffset)) & IIf(UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(InteriorColor, False, True), String.Empty)
 
         ' Parámetros del antialias
-        [do] = CStr(daw & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.GetName() & StringDecoder.GetText(-671535737) & RootLocator.ComplexToString(Preview), String.Empty))
+        colorAndTrapText = CStr(colorText & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.GetName() & StringDecoder.GetText(-671535737) & RootLocator.ComplexToString(Preview), String.Empty))
 
         ' Si hay que incluir la imagen generamos la cadena que la representa
-        [is] = String.Empty
-        If [as] Then
+        imageText = String.Empty
+        If withImage Then
             ' The current image is encoded only on request. Otherwise the field stays an empty
             ' string.
-            [is] = Cipher.Encode(GetPictureBox().Image, True, Cipher.ImageEncoding.NORMAL)
+            imageText = Cipher.Encode(GetPictureBox().Image, True, Cipher.ImageEncoding.NORMAL)
         End If
 
         ' Nombre del tipo de conjunto
-        [or] = ActiveTool.ToString
+        kindText = ActiveTool.ToString
         ' The mask text is appended only for kinds where FlagsHelper.UsesMask is true.
         Select Case True
             Case FlagsHelper.UsesMask(ActiveTool)
-                [or] &= StringDecoder.GetText(-671535737) & MaskToString(Nothing)
+                kindText &= StringDecoder.GetText(-671535737) & MaskToString(Nothing)
         End Select
 
         ' Escribimos los datos en el objeto
-        [in] = {String.Empty, MinReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MinImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), CStr(MaxIterations), [do], [or], Exponent.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), by, add, [on], [if], RootLocator.RootsToString(Roots), Caption, [is]}
+        record = {String.Empty, MinReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxReal.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MinImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), MaxImaginary.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), CStr(MaxIterations), colorAndTrapText, kindText, Exponent.ToString(StringDecoder.GetText(-671535699), LocalizationSettings._secondaryCulture), offsetText, initialText, relaxationText, momentumText, RootLocator.RootsToString(Roots), Caption, imageText}
         ' Element 0 is empty. The order of the elements, from the bounds through to the image,
         ' must stay the same for every reader of this array. All Double values use the same format
         ' and culture.
-        e.AddRecord([in])
+        history.AddRecord(record)
 
     End Sub
 
