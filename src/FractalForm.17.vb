@@ -13,24 +13,24 @@ Partial Friend NotInheritable Class FractalForm
         Return _pictureCanvas
     End Function
 
-    Friend Sub Redraw(ByVal e As Boolean, ByVal [as] As Boolean, ByVal by As Boolean, ByVal [do] As Boolean)
-        Render(e, [as], by, [do])
+    Friend Sub Redraw(ByVal rescale As Boolean, ByVal addToHistory As Boolean, ByVal setLoadLevel As Boolean, ByVal continuing As Boolean)
+        Render(rescale, addToHistory, setLoadLevel, continuing)
     End Sub
 
-    Friend Sub RenderImage(ByVal e As Boolean, ByVal [as] As Boolean, ByVal by As Boolean, ByVal [do] As Boolean)
-        Render(e, [as], by, [do])
+    Friend Sub RenderImage(ByVal rescale As Boolean, ByVal addToHistory As Boolean, ByVal setLoadLevel As Boolean, ByVal continuing As Boolean)
+        Render(rescale, addToHistory, setLoadLevel, continuing)
     End Sub
 
     Friend Function DescribeOptions(ByVal values As Boolean()) As String
         Return MaskToString(values)
     End Function
 
-    Friend Sub SetManualSelection(ByVal e As Boolean)
-        SetBusyState(e)
+    Friend Sub SetManualSelection(ByVal busy As Boolean)
+        SetBusyState(busy)
     End Sub
 
-    Friend Sub SetGridSelection(ByVal e As Boolean)
-        SetDetailLevel(e)
+    Friend Sub SetGridSelection(ByVal light As Boolean)
+        SetDetailLevel(light)
     End Sub
 
     Friend Sub UpdateAnchors()

@@ -105,8 +105,8 @@ Partial Friend NotInheritable Class FractalForm
     ''' e is the client width and [as] the client height. SetClientSizeCore sets them without going
     ''' through the ClientSize property.
     ''' </summary>
-    Friend Sub ResizeClientArea(ByVal e As Integer, ByVal [as] As Integer)
-        SetClientSizeCore(e, [as])
+    Friend Sub ResizeClientArea(ByVal width As Integer, ByVal height As Integer)
+        SetClientSizeCore(width, height)
     End Sub
 
     '******************************************************************************************
@@ -226,19 +226,19 @@ Partial Friend NotInheritable Class FractalForm
                 ' Frames are written only when CurrentColumn is 0, so a pass that stopped partway
                 ' is not saved. Frames go to a folder named Author under the library data
                 ' directory, and the folder is created on first use.
-                Dim [in] As New DirectoryInfo(AppPaths.LibraryDataDirectory & StringDecoder.GetText(-671537927) & Author)
-                If Not [in].Exists Then [in].Create()
+                Dim framesFolder As New DirectoryInfo(AppPaths.LibraryDataDirectory & StringDecoder.GetText(-671537927) & Author)
+                If Not framesFolder.Exists Then framesFolder.Create()
                 ' The loop raises Revision until the file name is free, so a frame never
                 ' overwrites one already on disk. DoEvents keeps the window responsive while it
                 ' scans a folder that holds many frames.
-                While File.Exists([in].FullName & StringDecoder.GetText(-671537927) & Author & StringDecoder.GetText(-671543668) & Format(Revision, StringDecoder.GetText(-671539567)) & StringDecoder.GetText(-671539553))
+                While File.Exists(framesFolder.FullName & StringDecoder.GetText(-671537927) & Author & StringDecoder.GetText(-671543668) & Format(Revision, StringDecoder.GetText(-671539567)) & StringDecoder.GetText(-671539553))
                     AppHost.Application.DoEvents()
                     Revision += 1
                 End While
 
                 ' This must build the same name that the loop above found free. If the two
                 ' expressions differ, the file can land on an existing frame.
-                Canvas.Save([in].FullName & StringDecoder.GetText(-671537927) & Author & StringDecoder.GetText(-671543668) & Format(Revision, StringDecoder.GetText(-671539567)) & StringDecoder.GetText(-671539553), Imaging.ImageFormat.Png)
+                Canvas.Save(framesFolder.FullName & StringDecoder.GetText(-671537927) & Author & StringDecoder.GetText(-671543668) & Format(Revision, StringDecoder.GetText(-671539567)) & StringDecoder.GetText(-671539553), Imaging.ImageFormat.Png)
 
             Catch When Err.Number <> 0
                 ' A failure to create the folder or write the file is shown to the user, and the
@@ -614,12 +614,12 @@ Partial Friend NotInheritable Class FractalForm
     ' Cambia el puntero
     ' Desactiva el movimiento de ventana y el redimensionamiento
     ' Entrada de parámetros:
-    ' e: True activa el modo pintado, False desactiva el modo pintado
+    ' busy: True activa el modo pintado, False desactiva el modo pintado
     '******************************************************************************************
 
-    Friend Sub SetBusyState(ByVal e As Boolean)
+    Friend Sub SetBusyState(ByVal busy As Boolean)
 
-        If e Then
+        If busy Then
 
             ' The lock is set before anything else, and on the way out it is cleared last. This
             ' keeps the guard in Render closed for the whole busy period.
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class FractalForm
                 Me.ParentForm.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
             End If
 
-        ElseIf Not e Then
+        ElseIf Not busy Then
 
             ' Restablecemos el puntero normal
             Me.Cursor = Cursors.Default
@@ -740,8 +740,8 @@ Partial Friend NotInheritable Class FractalForm
         ' 3 and a 400 x 300 canvas has aspect 0.75, so the imaginary span becomes 3 * 0.75 = 2.25,
         ' which gives -1.125..1.125. MaxReal must differ from MinReal. The function assigns no
         ' return value, so it always returns False.
-        Dim [as] As Double = 0
-        Dim by As Double = 0
+        Dim imaginarySpan As Double = 0
+        Dim realSpan As Double = 0
         Dim half, asp_v, asp_d As Double
         half = 0
         asp_v = 0
@@ -755,16 +755,16 @@ Partial Friend NotInheritable Class FractalForm
 
         ' Si el aspecto del dominio es mayor que el de la ventana hay que crecer el width
         If asp_d > asp_v Then
-            by = (MaxImaginary - MinImaginary) / asp_v
+            realSpan = (MaxImaginary - MinImaginary) / asp_v
             half = (MinReal + MaxReal) / 2
-            MinReal = half - by / 2
-            MaxReal = half + by / 2
+            MinReal = half - realSpan / 2
+            MaxReal = half + realSpan / 2
         ElseIf asp_d < asp_v Then
             ' Y viceversa
-            [as] = (MaxReal - MinReal) * asp_v
+            imaginarySpan = (MaxReal - MinReal) * asp_v
             half = (MinImaginary + MaxImaginary) / 2
-            MinImaginary = half - [as] / 2
-            MaxImaginary = half + [as] / 2
+            MinImaginary = half - imaginarySpan / 2
+            MaxImaginary = half + imaginarySpan / 2
         End If
 
     End Function
@@ -777,12 +777,13 @@ Partial Friend NotInheritable Class FractalForm
     ' Valores del dominio para el que estamos pidiendo la comprobación
     '******************************************************************************************
 
-    Friend Function IsPrecisionLimit(ByVal e As Double, ByVal [as] As Double, ByVal by As Double, ByVal [do] As Double) As Boolean
+    Friend Function IsPrecisionLimit(ByVal minImaginary As Double, ByVal maxImaginary As Double, ByVal minReal As Double, ByVal maxReal As Double) As Boolean
 
         ' This is True when one pixel step is too small to change the coordinate in Double.
-        ' Example: with e = 1 and a span of 1e-17 over 300 rows, 1 + 3.3e-20 is still 1. Or
-        ' evaluates both sides. The pair e/[as] is split by Height and the pair by/[do] by Width.
-        If e = e + ([as] - e) / (Canvas.Height - 1) Or by = by + ([do] - by) / (Canvas.Width - 1) Then
+        ' Example: with minImaginary = 1 and a span of 1e-17 over 300 rows, 1 + 3.3e-20 is still
+        ' 1. Or evaluates both sides. The imaginary pair is split by Height and the real pair by
+        ' Width.
+        If minImaginary = minImaginary + (maxImaginary - minImaginary) / (Canvas.Height - 1) Or minReal = minReal + (maxReal - minReal) / (Canvas.Width - 1) Then
             Return True
         Else
             Return False
@@ -797,37 +798,37 @@ Partial Friend NotInheritable Class FractalForm
     ' Las coordenadas son las del dominio
     '******************************************************************************************
 
-    Friend Function FitAspectCheckPrecision(ByVal e As Double, ByVal [as] As Double, ByVal by As Double, ByVal [do] As Double) As Boolean
+    Friend Function FitAspectCheckPrecision(ByVal minImaginary As Double, ByVal maxImaginary As Double, ByVal minReal As Double, ByVal maxReal As Double) As Boolean
 
         ' This applies the same aspect widening as AdjustAspectRatio to the candidate bounds, then
         ' runs the precision test. The parameters are ByVal, so neither the caller's values nor
         ' the domain fields change. The sizes come from GetPictureBox().Height and Width, not from
         ' the canvas.
         Dim half As Double
-        Dim daw, [in], [is], [on] As Double
-        daw = 0
-        [in] = 0
-        [is] = 0
-        [on] = 0
+        Dim imaginarySpan, realSpan, domainRatio, boxRatio As Double
+        imaginarySpan = 0
+        realSpan = 0
+        domainRatio = 0
+        boxRatio = 0
 
         ' Averiguamos que valor tenemos que usar para el multiplicador
-        [is] = ([as] - e) / ([do] - by)
-        [on] = GetPictureBox().Height / GetPictureBox().Width
+        domainRatio = (maxImaginary - minImaginary) / (maxReal - minReal)
+        boxRatio = GetPictureBox().Height / GetPictureBox().Width
 
         ' Comprobamos el multiplicador que vamos a usar
-        If [is] > [on] Then
-            [in] = ([as] - e) / [on]
-            half = (by + [do]) / 2
-            by = half - [in] / 2
-            [do] = half + [in] / 2
-        ElseIf [is] < [on] Then
-            daw = ([do] - by) * [on]
-            half = (e + [as]) / 2
-            e = half - daw / 2
-            [as] = half + daw / 2
+        If domainRatio > boxRatio Then
+            realSpan = (maxImaginary - minImaginary) / boxRatio
+            half = (minReal + maxReal) / 2
+            minReal = half - realSpan / 2
+            maxReal = half + realSpan / 2
+        ElseIf domainRatio < boxRatio Then
+            imaginarySpan = (maxReal - minReal) * boxRatio
+            half = (minImaginary + maxImaginary) / 2
+            minImaginary = half - imaginarySpan / 2
+            maxImaginary = half + imaginarySpan / 2
         End If
 
-        If e = e + ([as] - e) / (GetPictureBox().Height - 1) Or by = by + ([do] - by) / (GetPictureBox().Width - 1) Then
+        If minImaginary = minImaginary + (maxImaginary - minImaginary) / (GetPictureBox().Height - 1) Or minReal = minReal + (maxReal - minReal) / (GetPictureBox().Width - 1) Then
             Return True
         Else
             Return False
@@ -839,126 +840,126 @@ Partial Friend NotInheritable Class FractalForm
     ' como parámetro, o cadena vacia si es un nombre inválido 
     '******************************************************************************************
     ' Entrada de parámetros:
-    ' e: Indica el tipo de iterador
-    ' [as]: Indica si el nombre es el servido por el recurso internacionalizado o el usado por la 
+    ' kind: Indica el tipo de iterador
+    ' forRecord: Indica si el nombre es el servido por el recurso internacionalizado o el usado por la 
     ' representación paramétrica
     '******************************************************************************************
 
-    Friend Function GetFractalName(ByVal e As FractalKind, ByVal [as] As Boolean) As String
-        ' With [as] set, names come from a fixed culture, so stored parameters do not depend on
-        ' the interface language. Some kinds return the same text in every culture.
-        Dim by As CultureInfo = If([as], New CultureInfo(StringDecoder.GetText(-671535729)), LocalizationSettings._primaryCulture)
+    Friend Function GetFractalName(ByVal kind As FractalKind, ByVal forRecord As Boolean) As String
+        ' With forRecord set, names come from a fixed culture, so stored parameters do not depend
+        ' on the interface language. Some kinds return the same text in every culture.
+        Dim culture As CultureInfo = If(forRecord, New CultureInfo(StringDecoder.GetText(-671535729)), LocalizationSettings._primaryCulture)
 
-        Select Case e
+        Select Case kind
 
             Case FractalKind.MANDELBROT2, FractalKind.MANDELBROT
                 Return StringDecoder.GetText(-671539203)
             Case FractalKind.MANDELBROTI
-                Return Resources.GetString(StringDecoder.GetText(-671539480), by)
+                Return Resources.GetString(StringDecoder.GetText(-671539480), culture)
 
             Case FractalKind.JULIA2, FractalKind.JULIA
                 Return StringDecoder.GetText(-671539516)
             Case FractalKind.JULIAI
-                Return Resources.GetString(StringDecoder.GetText(-671539504), by)
+                Return Resources.GetString(StringDecoder.GetText(-671539504), culture)
 
             Case FractalKind.PHOENIXM
                 Return StringDecoder.GetText(-671539671)
             Case FractalKind.PHOENIXMI
-                Return Resources.GetString(StringDecoder.GetText(-671539710), by)
+                Return Resources.GetString(StringDecoder.GetText(-671539710), culture)
             Case FractalKind.PHOENIXJ
                 Return StringDecoder.GetText(-671539684)
             Case FractalKind.PHOENIXJI
-                Return Resources.GetString(StringDecoder.GetText(-671539598), by)
+                Return Resources.GetString(StringDecoder.GetText(-671539598), culture)
 
             Case FractalKind.BURNINGSHIPM
                 Return StringDecoder.GetText(-671539636)
             Case FractalKind.BURNINGSHIPMI
-                Return Resources.GetString(StringDecoder.GetText(-671540820), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540820), culture)
 
             Case FractalKind.BURNINGSHIPJ
                 Return StringDecoder.GetText(-671540854)
             Case FractalKind.BURNINGSHIPJI
-                Return Resources.GetString(StringDecoder.GetText(-671540761), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540761), culture)
 
             Case FractalKind.NEWTON
                 Return StringDecoder.GetText(-671540795)
             Case FractalKind.NEWTONI
-                Return Resources.GetString(StringDecoder.GetText(-671540778), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540778), culture)
 
             Case FractalKind.HALLEY
                 Return StringDecoder.GetText(-671540946)
             Case FractalKind.HALLEYI
-                Return Resources.GetString(StringDecoder.GetText(-671540989), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540989), culture)
 
 
             Case FractalKind.SECANTE
-                Return Resources.GetString(StringDecoder.GetText(-671540965), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540965), culture)
             Case FractalKind.SECANTEI
-                Return Resources.GetString(StringDecoder.GetText(-671540877), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540877), culture)
 
             Case FractalKind.HOUSEHOLDER
                 Return StringDecoder.GetText(-671540918)
             Case FractalKind.HOUSEHOLDERI
-                Return Resources.GetString(StringDecoder.GetText(-671541086), by)
+                Return Resources.GetString(StringDecoder.GetText(-671541086), culture)
 
             Case FractalKind.SCHRODER
                 Return StringDecoder.GetText(-671541119)
             Case FractalKind.SCHRODERI
-                Return Resources.GetString(StringDecoder.GetText(-671541100), by)
+                Return Resources.GetString(StringDecoder.GetText(-671541100), culture)
 
             Case FractalKind.STEFFENSEN
                 Return StringDecoder.GetText(-671541010)
             Case FractalKind.STEFFENSENI
-                Return Resources.GetString(StringDecoder.GetText(-671541049), by)
+                Return Resources.GetString(StringDecoder.GetText(-671541049), culture)
 
             Case FractalKind.NOVAMN
                 Return StringDecoder.GetText(-671541213)
             Case FractalKind.NOVAMNI
-                Return Resources.GetString(StringDecoder.GetText(-671541248), by)
+                Return Resources.GetString(StringDecoder.GetText(-671541248), culture)
 
             Case FractalKind.NOVAJN
                 Return StringDecoder.GetText(-671541224)
             Case FractalKind.NOVAJNI
-                Return Resources.GetString(StringDecoder.GetText(-671541134), by)
+                Return Resources.GetString(StringDecoder.GetText(-671541134), culture)
 
             Case FractalKind.NOVAMH
                 Return StringDecoder.GetText(-671541174)
             Case FractalKind.NOVAMHI
-                Return Resources.GetString(StringDecoder.GetText(-671540309), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540309), culture)
 
             Case FractalKind.NOVAJH
                 Return StringDecoder.GetText(-671540349)
             Case FractalKind.NOVAJHI
-                Return Resources.GetString(StringDecoder.GetText(-671540323), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540323), culture)
 
             Case FractalKind.NOVAMHO
                 Return StringDecoder.GetText(-671540235)
             Case FractalKind.NOVAMHOI
-                Return Resources.GetString(StringDecoder.GetText(-671540263), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540263), culture)
 
             Case FractalKind.NOVAJHO
                 Return StringDecoder.GetText(-671540432)
             Case FractalKind.NOVAJHOI
-                Return Resources.GetString(StringDecoder.GetText(-671540463), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540463), culture)
 
             Case FractalKind.NOVAMSC
                 Return StringDecoder.GetText(-671540376)
             Case FractalKind.NOVAMSCI
-                Return Resources.GetString(StringDecoder.GetText(-671540405), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540405), culture)
 
             Case FractalKind.NOVAJSC
                 Return StringDecoder.GetText(-671540574)
             Case FractalKind.NOVAJSCI
-                Return Resources.GetString(StringDecoder.GetText(-671540546), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540546), culture)
 
             Case FractalKind.BIFMANDELBROT
-                Return Resources.GetString(StringDecoder.GetText(-671540583), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540583), culture)
 
             Case FractalKind.BIFLOGISTICA
-                Return Resources.GetString(StringDecoder.GetText(-671540489), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540489), culture)
 
             Case FractalKind.BIFLYAPUNOVL
-                Return Resources.GetString(StringDecoder.GetText(-671540526), by)
+                Return Resources.GetString(StringDecoder.GetText(-671540526), culture)
 
             Case FractalKind.BIFLYAPUNOVM
                 Return StringDecoder.GetText(-671540687)
@@ -977,9 +978,9 @@ Partial Friend NotInheritable Class FractalForm
     End Function
 
     ' Establece el nivel de carga
-    Friend Sub SetDetailLevel(ByVal e As Boolean)
+    Friend Sub SetDetailLevel(ByVal light As Boolean)
         ' True selects LoadLevel.LIGERO and False selects LoadLevel.COMPLETO.
-        AppHost.Forms.MainForm.ApplyLayoutMode(CByte(IIf(e, LoadLevel.LIGERO, LoadLevel.COMPLETO)))
+        AppHost.Forms.MainForm.ApplyLayoutMode(CByte(IIf(light, LoadLevel.LIGERO, LoadLevel.COMPLETO)))
     End Sub
 
     '******************************************************************************************
@@ -1018,32 +1019,32 @@ Partial Friend NotInheritable Class FractalForm
     ' Devuelve las coordenadas del píxel representativo de la coordenada del dominio
     '******************************************************************************************
     ' Entrada de parámetros:
-    ' e: Coordenadas del punto en coordenadas del dominio
+    ' point: Coordenadas del punto en coordenadas del dominio
     ' Valor de retorno: Coordenadas del píxel representativo, o, [X]=-1 si el punto
     ' queda fuera del antialias
     '******************************************************************************************
 
-    Private Function MapToPixel(ByVal e As Complex) As Point
+    Private Function MapToPixel(ByVal point As Complex) As Point
 
-        Dim half, [in], [on] As Double
-        Dim daw, [do] As Integer
-        Dim [as] As Double
+        Dim half, halfHeight, halfWidth As Double
+        Dim row, column As Integer
+        Dim scale As Double
         half = 0
-        [in] = 0
-        [on] = 0
-        [as] = 0
-        [do] = 0
-        daw = 0
+        halfHeight = 0
+        halfWidth = 0
+        scale = 0
+        column = 0
+        row = 0
 
         Select Case True
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_X
-                If Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
+                If Abs(point.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
                     ' The index grows linearly with distance: 0 at Preview and ColorMap.Count() - 1
                     ' at SelectionRadius. Example: a radius of 0.5, a Count() of 256 and a distance
                     ' of 0.25 give CInt(127.5) = 128, because CInt rounds halves to even. A result
                     ' of X = -1 means the point lies outside the antialias region.
-                    MapToPixel = New Point(CInt(Abs(e.Imaginary() - Preview.Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs(point.Imaginary() - Preview.Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1051,8 +1052,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_Y
-                If Abs(e.Real() - Preview.Real()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(e.Real() - Preview.Real()) * (ColorMap.Count() - 1) / SelectionRadius))
+                If Abs(point.Real() - Preview.Real()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs(point.Real() - Preview.Real()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1063,8 +1064,8 @@ Partial Friend NotInheritable Class FractalForm
                 ' The test uses Or, so the point passes when either axis is within the radius. The
                 ' smaller of the two distances is then never above SelectionRadius, and the index
                 ' stays inside the map.
-                If Abs(e.Real() - Preview.Real()) <= SelectionRadius Or Abs(e.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Min(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
+                If Abs(point.Real() - Preview.Real()) <= SelectionRadius Or Abs(point.Imaginary() - Preview.Imaginary()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Min(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1072,8 +1073,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XMY
-                If Abs((e - Preview).Real() - (e - Preview).Imaginary()) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() - (e - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
+                If Abs((point - Preview).Real() - (point - Preview).Imaginary()) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs((point - Preview).Real() - (point - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1082,9 +1083,9 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XPY
 
-                If Abs((e - Preview).Real() + (e - Preview).Imaginary()) <= SelectionRadius Then
+                If Abs((point - Preview).Real() + (point - Preview).Imaginary()) <= SelectionRadius Then
                     ' Indica que debe pintarse
-                    MapToPixel = New Point(CInt(Abs((e - Preview).Real() + (e - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
+                    MapToPixel = New Point(CInt(Abs((point - Preview).Real() + (point - Preview).Imaginary()) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1093,8 +1094,8 @@ Partial Friend NotInheritable Class FractalForm
 
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_COEFICIENTE_LUMINANCIA_XZmY
-                If Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Abs(Abs((e - Preview).Real()) - Abs((e - Preview).Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
+                If Abs(Abs((point - Preview).Real()) - Abs((point - Preview).Imaginary())) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Abs(Abs((point - Preview).Real()) - Abs((point - Preview).Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1104,8 +1105,8 @@ Partial Friend NotInheritable Class FractalForm
             Case Mode2 = KindTextConverter.ItemKind.CAF_MAXIMO
                 ' Pasamos el número de píxeles que abarca el dominio, de tal forma que el entero
                 ' calculado vale para averiguar el color que hay que asignar en la escala del pixel
-                If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius Then
-                    MapToPixel = New Point(CInt(Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
+                If Max(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) <= SelectionRadius Then
+                    MapToPixel = New Point(CInt(Max(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1113,8 +1114,8 @@ Partial Friend NotInheritable Class FractalForm
                 End If
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_MODULO_1
-                If ((e - Preview).Magnitude() <= SelectionRadius) Then
-                    MapToPixel = New Point(CInt((e - Preview).Magnitude() * (ColorMap.Count() - 1) / SelectionRadius))
+                If ((point - Preview).Magnitude() <= SelectionRadius) Then
+                    MapToPixel = New Point(CInt((point - Preview).Magnitude() * (ColorMap.Count() - 1) / SelectionRadius))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1128,8 +1129,8 @@ Partial Friend NotInheritable Class FractalForm
                 ' Only a band from SelectionRadius / 2 to SelectionRadius is colored, and the
                 ' index is rescaled over the half-width band. Example: with a radius of 0.4 the
                 ' half is 0.2, so a distance of 0.3 maps to 0.5 * (ColorMap.Count() - 1).
-                If Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) <= SelectionRadius And Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) >= SelectionRadius - half Then
-                    MapToPixel = New Point(CInt((Max(Abs(e.Real() - Preview.Real()), Abs(e.Imaginary() - Preview.Imaginary())) - half) * (ColorMap.Count() - 1) / half))
+                If Max(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) <= SelectionRadius And Max(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) >= SelectionRadius - half Then
+                    MapToPixel = New Point(CInt((Max(Abs(point.Real() - Preview.Real()), Abs(point.Imaginary() - Preview.Imaginary())) - half) * (ColorMap.Count() - 1) / half))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1138,11 +1139,11 @@ Partial Friend NotInheritable Class FractalForm
 
             Case Mode2 = KindTextConverter.ItemKind.CAF_MODULO_LIMITADO_1
                 ' Antialias multidireccional de rango reducido
-                [as] = SelectionRadius / 2
+                scale = SelectionRadius / 2
 
-                ' This is the same band rule as the mode above, applied to (e - Preview).Magnitude().
-                If (e - Preview).Magnitude() <= SelectionRadius And (e - Preview).Magnitude() >= SelectionRadius - [as] Then
-                    MapToPixel = New Point(CInt(((e - Preview).Magnitude() - [as]) * (ColorMap.Count() - 1) / [as]))
+                ' This is the same band rule as the mode above, applied to (point - Preview).Magnitude().
+                If (point - Preview).Magnitude() <= SelectionRadius And (point - Preview).Magnitude() >= SelectionRadius - scale Then
+                    MapToPixel = New Point(CInt(((point - Preview).Magnitude() - scale) * (ColorMap.Count() - 1) / scale))
                     Exit Function
                 Else
                     MapToPixel = New Point(-1, 0)
@@ -1156,27 +1157,27 @@ Partial Friend NotInheritable Class FractalForm
                 ' side of the bitmap spans 2 * SelectionRadius and the other side keeps the bitmap
                 ' aspect. Example: a 200 x 100 bitmap with a radius of 1 gives a half-width of 1
                 ' and a half-height of 0.5.
-                [on] = IIf(Snapshot.Width >= Snapshot.Height, SelectionRadius, Snapshot.Width * SelectionRadius / Snapshot.Height)
-                [in] = IIf(Snapshot.Width >= Snapshot.Height, Snapshot.Height * SelectionRadius / Snapshot.Width, SelectionRadius)
+                halfWidth = IIf(Snapshot.Width >= Snapshot.Height, SelectionRadius, Snapshot.Width * SelectionRadius / Snapshot.Height)
+                halfHeight = IIf(Snapshot.Width >= Snapshot.Height, Snapshot.Height * SelectionRadius / Snapshot.Width, SelectionRadius)
 
                 ' Comprobamos si el pixel pertenece al rectángulo
-                If Abs(e.Real() - Preview.Real()) <= [on] And Abs(e.Imaginary() - Preview.Imaginary()) <= [in] Then
+                If Abs(point.Real() - Preview.Real()) <= halfWidth And Abs(point.Imaginary() - Preview.Imaginary()) <= halfHeight Then
                     ' Retornamos las coordenadas del píxel del bitmap si pasa el test del color
-                    half = (Snapshot.Width - 1) / ([on] * 2)
-                    [as] = (Snapshot.Height - 1) / ([in] * 2)
-                    ' [do] and daw are Integer, so each assignment rounds the Double, and the
+                    half = (Snapshot.Width - 1) / (halfWidth * 2)
+                    scale = (Snapshot.Height - 1) / (halfHeight * 2)
+                    ' column and row are Integer, so each assignment rounds the Double, and the
                     ' value is rounded twice before use.
-                    [do] = (([on] + e.Real()) * half)
+                    column = ((halfWidth + point.Real()) * half)
                     ' The vertical term is subtracted, so a higher imaginary value maps to a lower
                     ' bitmap row, which puts it nearer the top.
-                    daw = (([in] - e.Imaginary()) * [as])
-                    [do] = CInt([do] - (Preview.Real() * half))
-                    daw = CInt(daw + (Preview.Imaginary() * [as]))
+                    row = ((halfHeight - point.Imaginary()) * scale)
+                    column = CInt(column - (Preview.Real() * half))
+                    row = CInt(row + (Preview.Imaginary() * scale))
                     ' Bitmap pixels with alpha of 128 or less count as transparent and fall back
                     ' like points outside the rectangle. This mode signals outside with (-1, -1)
                     ' rather than (-1, 0).
-                    If GetPixelColor(New Point([do], daw), 0).A > 128 Then
-                        MapToPixel = New Point([do], daw)
+                    If GetPixelColor(New Point(column, row), 0).A > 128 Then
+                        MapToPixel = New Point(column, row)
                         Exit Function
                     Else
                         MapToPixel = New Point(-1, -1)
@@ -1194,33 +1195,33 @@ Partial Friend NotInheritable Class FractalForm
     ' Devuelve el color del punto identificado por las coordenadas de píxel
     '******************************************************************************************
     ' Entrada de parámetros:
-    ' e: Punto, o, X=-1
-    ' [as]: Número de escala
+    ' pixel: Punto, o, X=-1
+    ' index: Número de escala
     '******************************************************************************************
 
-    Private Function GetPixelColor(ByVal e As Point, ByVal [as] As Integer) As Color
+    Private Function GetPixelColor(ByVal pixel As Point, ByVal index As Integer) As Color
 
         ' X = -1 covers every outside point, including the (-1, -1) points of the sample mode.
-        If e.X = -1 Then
+        If pixel.X = -1 Then
             ' Si el punto queda fuera del antialias usamos el color de relleno si es opaco,
             ' o el color de la escala en caso contrario
             If FallbackColor.A = 255 Then
                 ' An opaque fallback color takes the place of the palette. Any alpha below 255
-                ' makes the palette color by [as] show through instead.
+                ' makes the palette color by index show through instead.
                 Return Color.FromArgb(CInt(FallbackColor.R), CInt(FallbackColor.G), CInt(FallbackColor.B))
             Else
-                Return ColorPalettes.GetWrappedColor(Palette.GetColors(), [as] Mod Palette.Count(), PaletteOffset)
+                Return ColorPalettes.GetWrappedColor(Palette.GetColors(), index Mod Palette.Count(), PaletteOffset)
             End If
 
         ElseIf Not Mode2 = KindTextConverter.ItemKind.CAF_FONDO_SAMPLE Then
             ' The alpha of the color map is dropped, so these colors are always returned opaque.
-            Return Color.FromArgb(CInt(ColorMap.GetColors()(e.X).R), CInt(ColorMap.GetColors()(e.X).G), CInt(ColorMap.GetColors()(e.X).B))
+            Return Color.FromArgb(CInt(ColorMap.GetColors()(pixel.X).R), CInt(ColorMap.GetColors()(pixel.X).G), CInt(ColorMap.GetColors()(pixel.X).B))
 
         ElseIf Mode2 = KindTextConverter.ItemKind.CAF_FONDO_SAMPLE Then
-            Dim pixelColor As Color = Snapshot.GetPixel(e.X, e.Y)
+            Dim pixelColor As Color = Snapshot.GetPixel(pixel.X, pixel.Y)
             ' Unlike the other branches, this one keeps the alpha of the bitmap. MapToPixel reads
             ' that alpha for its transparency test.
-            Return Color.FromArgb(CInt(pixelColor.A), CInt(Snapshot.GetPixel(e.X, e.Y).R), CInt(Snapshot.GetPixel(e.X, e.Y).G), CInt(Snapshot.GetPixel(e.X, e.Y).B))
+            Return Color.FromArgb(CInt(pixelColor.A), CInt(Snapshot.GetPixel(pixel.X, pixel.Y).R), CInt(Snapshot.GetPixel(pixel.X, pixel.Y).G), CInt(Snapshot.GetPixel(pixel.X, pixel.Y).B))
 
         End If
 

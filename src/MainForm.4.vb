@@ -112,8 +112,8 @@ Partial Friend NotInheritable Class MainForm
         End Select
     End Sub
 #End Region
-    Friend Sub ApplyLayoutMode(ByVal e As LoadLevel)
-        Select Case e
+    Friend Sub ApplyLayoutMode(ByVal level As LoadLevel)
+        Select Case level
             Case LoadLevel.LIGERO
                 ' LIGERO reloads only the overview and preview panels, and only when they are
                 ' visible.
