@@ -592,10 +592,10 @@ Partial Friend NotInheritable Class FractalForm
                 RenderLogisticDiagram()
 
             Case FractalKind.BIFLYAPUNOVL
-                RenderSelected(CType(43, FractalKind))
+                RenderSelected(FractalKind.BIFLOGISTICA)
 
             Case FractalKind.BIFLYAPUNOVM
-                RenderSelected(CType(42, FractalKind))
+                RenderSelected(FractalKind.BIFMANDELBROT)
 
             Case FractalKind.BUDDHABROT
                 RenderBuddhabrot(False)
