@@ -21,22 +21,6 @@ Partial Friend NotInheritable Class FractalForm
         Render(rescale, addToHistory, setLoadLevel, continuing)
     End Sub
 
-    Friend Function DescribeOptions(ByVal values As Boolean()) As String
-        Return MaskToString(values)
-    End Function
-
-    Friend Sub SetManualSelection(ByVal busy As Boolean)
-        SetBusyState(busy)
-    End Sub
-
-    Friend Sub SetGridSelection(ByVal light As Boolean)
-        SetDetailLevel(light)
-    End Sub
-
-    Friend Sub UpdateAnchors()
-        UpdateTitle()
-    End Sub
-
 #Region "View bounds"
     Friend Property XMin As Double
         Get

@@ -549,11 +549,11 @@ Partial Friend NotInheritable Class ImageViewerForm
             AppHost.GetInstance().GetMainForm().EditingView = Nothing
             AppHost.GetInstance().GetMainForm().ActiveView.IsEditing = False
             AppHost.GetInstance().GetMainForm().ActiveView.Focus()
-            ' Manual and grid selections are cleared on the restored view before UpdateAnchors
-            ' runs.
-            AppHost.GetInstance().GetMainForm().ActiveView.SetManualSelection(False)
-            AppHost.GetInstance().GetMainForm().ActiveView.SetGridSelection(False)
-            AppHost.GetInstance().GetMainForm().ActiveView.UpdateAnchors()
+            ' The restored view leaves the busy state and reloads the tool windows before its title
+            ' is updated.
+            AppHost.GetInstance().GetMainForm().ActiveView.SetBusyState(False)
+            AppHost.GetInstance().GetMainForm().ActiveView.SetDetailLevel(False)
+            AppHost.GetInstance().GetMainForm().ActiveView.UpdateTitle()
         End If
 
         ' Button6 is enabled only outside editing, and only when the TabPage61 tab is not

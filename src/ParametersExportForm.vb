@@ -67,7 +67,7 @@ Friend NotInheritable Class ParametersExportForm
         Dim S As String = MainForm.ActiveChild.RenderMode.ToString
 
         If FlagsHelper.UsesMask(MainForm.ActiveChild.RenderMode) Then
-            S = S & Constantes.TipoEnter & MainForm.ActiveChild.DescribeOptions(Nothing)
+            S = S & Constantes.TipoEnter & MainForm.ActiveChild.MaskToString(Nothing)
         End If
 
         ' Numbers use NumeroEntero with the secondary culture, so the exported text does not
@@ -252,7 +252,7 @@ Friend NotInheritable Class ParametersExportForm
 
         Dim S As String = MainForm.ActiveChild.RenderMode.ToString
         If FlagsHelper.UsesMask(MainForm.ActiveChild.RenderMode) Then
-            S = S & Constantes.TipoEnter & MainForm.ActiveChild.DescribeOptions(Nothing)
+            S = S & Constantes.TipoEnter & MainForm.ActiveChild.MaskToString(Nothing)
         End If
 
         Dim DatosProyecto As Object = Constantes.TipoEnter &
