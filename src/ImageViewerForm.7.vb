@@ -1,6 +1,19 @@
 Partial Friend NotInheritable Class ImageViewerForm
 	Inherits Form
 
+	''' <summary>
+	''' The outline is drawn on a fresh copy of SourceImage each time, so earlier
+	''' outlines do not pile up and the source stays untouched. The Graphics must come
+	''' from this new bitmap, not the previous one. The old copy and its Graphics are released
+	''' first; the caller shows the new copy before anything repaints.
+	''' </summary>
+	Private Sub RenewOverlay()
+		If AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics IsNot Nothing Then AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.Dispose()
+		If AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot Nothing AndAlso AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot AppHost.GetForms().GetMainForm().PreviewState.SourceImage Then AppHost.GetForms().GetMainForm().PreviewState.OverlayImage.Dispose()
+		AppHost.GetForms().GetMainForm().PreviewState.OverlayImage = New Bitmap(AppHost.GetForms().GetMainForm().PreviewState.SourceImage)
+		AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics = Graphics.FromImage(AppHost.GetForms().GetMainForm().PreviewState.OverlayImage)
+	End Sub
+
 	''' <summary>Cuando se cambia el zoom de una imagen</summary>
 	Private Sub UpdateOverlayPreview(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -42,13 +55,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 				GetLabel14().Text = StringDecoder.GetText(-671514667) & IIf(CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width) - GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width = 0, CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width), LocalizationSettings.Redondear(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width, 2, False)) & StringDecoder.GetText(-671514845)
 				Dim GreenDotted As Pen = New Pen(Color.Green)
 				GreenDotted.DashStyle = Drawing2D.DashStyle.Dash
-				' The outline is drawn on a fresh copy of SourceImage each time, so earlier
-				' outlines do not pile up and the source stays untouched. The Graphics must come
-				' from this new bitmap, not the previous one.
-				If AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics IsNot Nothing Then AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.Dispose()
-				If AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot Nothing AndAlso AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot AppHost.GetForms().GetMainForm().PreviewState.SourceImage Then AppHost.GetForms().GetMainForm().PreviewState.OverlayImage.Dispose()
-				AppHost.GetForms().GetMainForm().PreviewState.OverlayImage = New Bitmap(AppHost.GetForms().GetMainForm().PreviewState.SourceImage)
-				AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics = Graphics.FromImage(AppHost.GetForms().GetMainForm().PreviewState.OverlayImage)
+				RenewOverlay()
 
 				' Zoom 0 enters this branch but draws nothing, so the preview shows a clean copy
 				' and any old outline is cleared.
@@ -77,10 +84,7 @@ Partial Friend NotInheritable Class ImageViewerForm
 				GetLabel14().Text = StringDecoder.GetText(-671514838) & IIf(CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width) - GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width = 0, Math.Abs(CInt(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width)), LocalizationSettings.Redondear(Math.Abs(GetHScrollBar12().Value * 100 / AppHost.GetForms().GetMainForm().PreviewState.SourceImage.Width), 2, False)) & StringDecoder.GetText(-671514845)
 				Dim RedDotted As Pen = New Pen(Color.Red)
 				RedDotted.DashStyle = Drawing2D.DashStyle.Dash
-				If AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics IsNot Nothing Then AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.Dispose()
-				If AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot Nothing AndAlso AppHost.GetForms().GetMainForm().PreviewState.OverlayImage IsNot AppHost.GetForms().GetMainForm().PreviewState.SourceImage Then AppHost.GetForms().GetMainForm().PreviewState.OverlayImage.Dispose()
-				AppHost.GetForms().GetMainForm().PreviewState.OverlayImage = New Bitmap(AppHost.GetForms().GetMainForm().PreviewState.SourceImage)
-				AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics = Graphics.FromImage(AppHost.GetForms().GetMainForm().PreviewState.OverlayImage)
+				RenewOverlay()
 
 				If ProportionalBorder.Width > 2 Then
 					AppHost.GetForms().GetMainForm().PreviewState.OverlayGraphics.DrawRectangle(Pens.White, ProportionalBorder)
