@@ -93,7 +93,7 @@ Public Class FRMHibernacion
                                 IIf(.UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(.InteriorColor, False, True), String.Empty) &
                                 IIf(Not .Mode2 = KindTextConverter.ItemKind.None,
                                     StringDecoder.GetText(-671533921) & CByte(.Mode2) &
-                                    StringDecoder.GetText(-671535737) & .SelectionRadius &
+                                    StringDecoder.GetText(-671535737) & .SelectionRadius.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                     StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(.FallbackColor, False, True) &
                                     StringDecoder.GetText(-671535737) & .BitmapFileName &
                                     StringDecoder.GetText(-671535737) & .ColorMap.GetName() &

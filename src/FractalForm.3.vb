@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class FractalForm
         Dim colorText As Object = String.Concat(UCase(Palette.GetName()) & StringDecoder.GetText(-671535737), CStr(PaletteOffset)) & IIf(UseInteriorColor, StringDecoder.GetText(-671533931) & ColorPalettes.FormatColor(InteriorColor, False, True), String.Empty)
 
         ' Parámetros del antialias
-        colorAndTrapText = CStr(colorText & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.GetName() & StringDecoder.GetText(-671535737) & RootLocator.ComplexToString(Preview), String.Empty))
+        colorAndTrapText = CStr(colorText & IIf(Not Mode2 = KindTextConverter.ItemKind.CAF_SIN_SUAVIZADO, StringDecoder.GetText(-671533921) & CByte(Mode2) & StringDecoder.GetText(-671535737) & SelectionRadius.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) & StringDecoder.GetText(-671535737) & ColorPalettes.FormatColor(FallbackColor, False, True) & StringDecoder.GetText(-671535737) & BitmapFileName & StringDecoder.GetText(-671535737) & ColorMap.GetName() & StringDecoder.GetText(-671535737) & RootLocator.ComplexToString(Preview), String.Empty))
 
         ' Si hay que incluir la imagen generamos la cadena que la representa
         imageText = String.Empty

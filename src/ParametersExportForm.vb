@@ -96,7 +96,7 @@ Friend NotInheritable Class ParametersExportForm
         ' when Kind is Ninguna. Concatenating Kind writes its underlying number.
         Dim DatosPersonaje As Object = IIf(Personaje,
                                        "DCC=" & MainForm.ActiveChild.Mode2 & Constantes.TipoEnter &
-                                       MainForm.ActiveChild.SelectionRadius &
+                                       MainForm.ActiveChild.SelectionRadius.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                        Constantes.TipoEnter &
                                        ColorPalettes.FormatColor(MainForm.ActiveChild.FallbackColor, False, True) &
                                        Constantes.TipoEnter &
@@ -277,7 +277,7 @@ Friend NotInheritable Class ParametersExportForm
 
         Dim DatosPersonaje As Object = IIf(Personaje,
                                        "DCC=" & MainForm.ActiveChild.Mode2 & Constantes.TipoEnter &
-                                       MainForm.ActiveChild.SelectionRadius &
+                                       MainForm.ActiveChild.SelectionRadius.ToString(NumeroEntero, LocalizationSettings._secondaryCulture) &
                                        Constantes.TipoEnter &
                                        ColorPalettes.FormatColor(MainForm.ActiveChild.FallbackColor, False, True) &
                                        Constantes.TipoEnter &

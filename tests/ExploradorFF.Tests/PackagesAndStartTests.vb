@@ -116,9 +116,13 @@ Public Class PackagesAndStartTests
         Dim options As StartupOptions = AppHost.Forms.StartupOptions
         Dim line As String = options.StartupLine
         Dim names As String() = {"al arrancar", "y otro"}
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Dim main As MainForm = StartMainWindow()
         Try
+            ' The points are recorded where the decimal separator is a comma, the first with a trap.
             main.NewFractal(FractalKind.HALLEY)
+            main.ActiveChild.Mode2 = KindTextConverter.ItemKind.Cruz : main.ActiveChild.SelectionRadius = 0.37
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
             Answering(names(0), Sub() main.menuItem11.PerformClick())
             main.NewFractal(FractalKind.PHOENIXM)
             Answering(names(1), Sub() main.menuItem11.PerformClick())
@@ -136,10 +140,11 @@ Public Class PackagesAndStartTests
             main.Close()
             main = StartMainWindow()
             Assert.Equal(3, main.MdiChildren.Length)
-            Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.HALLEY)
+            Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.HALLEY AndAlso child.SelectionRadius = 0.37)
             Assert.Contains(main.MdiChildren.OfType(Of FractalForm)(), Function(child) child.ActiveTool = FractalKind.PHOENIXM)
             Assert.Equal(names(1), main.menuItem10.DropDownItems(main.ChildTags.Length - 1).Text)
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             options.StartupLine = line
             File.WriteAllText(AppPaths.ExportDirectory, line & vbCrLf)
             main.ChildTags = main.ChildTags.Where(Function(point) Not names.Contains(point(0))).ToArray()

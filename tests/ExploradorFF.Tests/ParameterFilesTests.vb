@@ -28,12 +28,13 @@ Public Class ParameterFilesTests
     End Function
 
     ''' <summary>
-    ''' A zoomed Julia window exported through the dialog's simple (clipboard) export.
+    ''' A zoomed Julia window with a trap exported through the dialog's simple (clipboard) export.
     ''' </summary>
     Private Shared Function ExportZoomedJulia(ByVal main As MainForm) As String
         Dim child As FractalForm = main.NewFractal(FractalKind.JULIA2)
         child.MinReal = -0.7512 : child.MaxReal = 0.4137 : child.MinImaginary = -0.3101 : child.MaxImaginary = 0.8548
         child.MaxIterations = 321
+        child.Mode2 = KindTextConverter.ItemKind.Cruz : child.SelectionRadius = 0.37
         Dim export As ParametersExportForm = AppHost.Forms.ParametersExportForm
         export.Show()
         export.RBSencillo.Checked = True
@@ -52,12 +53,16 @@ Public Class ParameterFilesTests
         Assert.Equal(expected.MaxImaginary, actual.MaxImaginary, 9)
         Assert.Equal(expected.MaxIterations, actual.MaxIterations)
         Assert.Equal(expected.Exponent, actual.Exponent)
+        Assert.Equal(expected.SelectionRadius, actual.SelectionRadius)
     End Sub
 
     <Fact>
     Public Sub ExportedTextAndPackageImportIntoWindowsWithTheSameFractal()
         Dim main As MainForm = StartMainWindow()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Try
+            ' Written and read where the decimal separator is a comma.
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
             Dim text As String = ExportZoomedJulia(main)
             Dim exported As FractalForm = main.ActiveChild
             Dim import As ImportForm = AppHost.Forms.ImportForm
@@ -75,6 +80,7 @@ Public Class ParameterFilesTests
             import.OnImportRequested(New String() {package}, Nothing)
             AssertSameFractal(exported, main.ActiveChild)
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             main.Close()
         End Try
     End Sub
@@ -123,13 +129,18 @@ Public Class ParameterFilesTests
         Dim main As MainForm = StartMainWindow()
         Dim child As FractalForm = main.NewFractal(FractalKind.JULIA2)
         child.MaxIterations = 77
+        child.Mode2 = KindTextConverter.ItemKind.Cruz : child.SelectionRadius = 0.37
         child.BatchMode = True
         child.CurrentColumn = 12
         Dim author As String = child.Author
         Dim sep As String = StringDecoder.GetText(-671537927)
         Dim package As String = AppPaths.ReportDirectory & sep & author & StringDecoder.GetText(-671537347)
         File.Delete(package)
+        ' Written where the decimal separator is a comma.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         ClosingMessages(Sub() main.Close())
+        Threading.Thread.CurrentThread.CurrentCulture = culture
         ' The package holds the image and the record that ends in its control code.
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Call New ImportSession(package).ExtractTo(folder)
@@ -145,6 +156,7 @@ Public Class ParameterFilesTests
             main._filters = {author & StringDecoder.GetText(-671537347) & sep & StaticDefaults.DescomprimirInformacion(CStr(StaticDefaults.CodificarTexto(text, False)), String.Empty, String.Empty)}
             Dim resumed As FractalForm = ImportService.AbrirFichero(0, ImportService.ImportKind.ABRFICHAHIBERNADA)
             Assert.Equal(77, resumed.MaxIterations)
+            Assert.Equal(0.37, resumed.SelectionRadius)
             Assert.Equal(FractalKind.JULIA2, resumed.ActiveTool)
         Finally
             main.Close()
