@@ -121,10 +121,8 @@ Friend Class PointsEditorForm
         ' Calculamos la cadena de producción previa:
         Dim STRCadena As String
 
-        ' Ponemos el idioma y las opciones de importación:
-        STRCadena = IIf(InStr(AppHost.Forms.StartupOptions.StartupLine, _
-        "ES-ES", CompareMethod.Binary) > 0, "ES-ES", String.Empty) & _
-        IIf(AppHost.Forms.StartupOptions.AutoRenderCheck.Checked, _
+        ' Ponemos las opciones de importación:
+        STRCadena = IIf(AppHost.Forms.StartupOptions.AutoRenderCheck.Checked, _
         "ImportAutoRender", String.Empty) & _
         IIf(AppHost.Forms.StartupOptions.AutoSaveImageCheck.Checked, _
         "ImportSaveOutput", String.Empty) & _
@@ -134,10 +132,7 @@ Friend Class PointsEditorForm
         ' Estudiamos el idioma:
         Select Case LanguageBox.SelectedIndex
 
-            ' The prefix already holds ES-ES when the current line contains it, so the language
-            ' can appear twice. Load picks whichever token sits later. For example, an old line
-            ' with ES-ES plus the choice English gives "ES-ES…EN-UK", and EN-UK wins. Choosing
-            ' System keeps a carried-over ES-ES.
+            ' Only the choice made here names the language; System names none.
             Case 0  ' Sistema
 
                 STRCadena &= String.Empty

@@ -177,6 +177,14 @@ Public Class ParameterFilesTests
             editor.Show()
             Assert.Equal(2, editor.LanguageBox.SelectedIndex)
             Assert.True(editor.ImportWizardCheck.Checked)
+            ' Spanish, then System: the line saved last names no language.
+            For Each choice As Integer In {1, 0}
+                editor.LanguageBox.SelectedIndex = choice
+                ClosingMessages(Sub() editor.SaveButton.PerformClick())
+                editor = AppHost.Forms.PointsEditorForm
+                editor.Show()
+            Next
+            Assert.Equal(0, editor.LanguageBox.SelectedIndex)
             editor.Close()
         Finally
             main.Close()
