@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class MainForm
         Next
         ' If the overview is active it is sent behind the others. Otherwise, if it is visible, its
         ' timer is started.
-        If ActiveMdiChild.Equals(My.Forms.OverviewForm) Then
+        If Object.Equals(ActiveMdiChild, My.Forms.OverviewForm) Then
             My.Forms.OverviewForm.SendToBack()
         ElseIf My.Forms.OverviewForm.Visible And Not My.Forms.OverviewForm.Disposing Then
             My.Forms.OverviewForm.RestoreTimer.Start()
@@ -330,11 +330,11 @@ Partial Friend NotInheritable Class MainForm
             GetMenuItem333().DropDown.Enabled = IIf(ActiveChild.WindowState = FormWindowState.Maximized And Me.WindowState = FormWindowState.Maximized, False, True)
             GetMenuItem52().DropDown.Enabled = IIf(ActiveChild.WindowState = FormWindowState.Maximized And Me.WindowState = FormWindowState.Maximized, False, True)
         End If
-        ' Items with an empty image are unchecked. The others are checked only if there is an
+        ' Items with no image are unchecked. The others are checked only if there is an
         ' active child and the overview is not the only child.
         If IsNothing(ActiveMdiChild) Or (ActiveChild.WindowState = FormWindowState.Maximized And ActiveChild.CloseLocked) Or (MdiChildren.Length = 1 And My.Forms.OverviewForm.Visible) Then
             For Each item As Object In GetMenuDropDown1().DropDownItems
-                If item.GetType.Name = GetType(ToolStripMenuItem).Name Then If item.Image.Size.Width = 0 Then item.Checked = False Else item.Checked = IIf(Not IsNothing(ActiveMdiChild) And Not (MdiChildren.Length = 1 And My.Forms.OverviewForm.Visible), True, False)
+                If item.GetType.Name = GetType(ToolStripMenuItem).Name Then If IsNothing(item.Image) OrElse item.Image.Size.Width = 0 Then item.Checked = False Else item.Checked = IIf(Not IsNothing(ActiveMdiChild) And Not (MdiChildren.Length = 1 And My.Forms.OverviewForm.Visible), True, False)
             Next
         Else
             If ActiveChild.WindowState = FormWindowState.Maximized And Not ActiveChild.CloseLocked Then

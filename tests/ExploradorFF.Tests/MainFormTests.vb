@@ -97,6 +97,13 @@ Public Class MainFormTests
             main.menuItem27.PerformClick()
             Application.DoEvents()
             Assert.Empty(main.MdiChildren)
+            ' With no fractal window, and a tool window shown and hidden again, the Window menu
+            ' opens and minimizes the others, though no window is active.
+            main.menuItem15.PerformClick()
+            main.menuItem15.PerformClick()
+            main.GetMenuDropDown1().ShowDropDown()
+            main.menuItem39.PerformClick()
+            main.GetMenuDropDown1().HideDropDown()
         Finally
             main.Close()
         End Try
